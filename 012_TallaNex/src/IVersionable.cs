@@ -1,0 +1,12 @@
+using System;
+
+namespace TallaNex
+{
+    public interface IVersionable
+    {
+        string GetLabel(string title);
+        DateTime GetBaseDate();
+        string GetReleaseLabel();
+        string GetMilestoneLabel();
+    }   
+}

@@ -1,0 +1,17 @@
+Namespace DalbeTra.Api
+
+    ''' <summary>
+    ''' No member is zero, so an unset category matches none.
+    ''' </summary>
+    Public Enum DataSourceCategory
+        Database = 1
+        Cloud = 2
+        AssetManagement = 4
+        DocumentControl = 8
+        Planning = 16
+        File = 32
+        Other = 64
+        Evil = 666
+    End Enum
+
+End Namespace

@@ -1,0 +1,27 @@
+Imports System.Net
+
+Namespace DalbeTra.Api
+    Public Class ProxyHelper
+        Public Shared Function CreateProxyRequest(ByVal url As String) As HttpWebRequest
+            Dim req = CType(WebRequest.Create(url), HttpWebRequest)
+
+            ' Use the default credentials of the logged on user to authenticate the connection to the proxy 
+            req.UseDefaultCredentials = True
+
+            ' Set the default credentials of the proxy to be the credentials of the request
+            WebRequest.DefaultWebProxy.Credentials = req.Credentials
+
+            Return req
+        End Function
+
+        Public Shared Sub DownloadProxyFile(ByVal url As String, ByVal path As String)
+            ' The proxy address is the one the system default proxy picks for this URL.
+            Dim proxy = New WebProxy(WebRequest.DefaultWebProxy.GetProxy(New Uri(url))) With {
+                .UseDefaultCredentials = True
+            }
+            Using client As New WebClient With {.Proxy = proxy}
+                client.DownloadFile(url, path)
+            End Using
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,358 @@
+Imports System.Data.OleDb
+Imports System.ComponentModel
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Text.RegularExpressions
+
+Imports DalbeTra.Api.TimeManagement
+Imports DalbeTra.Api.Plan
+Imports DalbeTra.Api.DrawingSheets
+Imports DalbeTra.Api.Gui.GridFilters
+
+Namespace DalbeTra.Api.Gui
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class DalbeTraDataControl
+    Inherits System.Windows.Forms.UserControl
+    Implements ICrossFilteringControl
+    Implements IDelayControlLayout
+
+#Region "Declarations"
+#Region "Windows Form Designer generated code"
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' Fields in this region are maintained by the Windows Forms designer. Because WithEvents
+    ''' wiring goes by field name, renaming one of them also means updating every Handles clause
+    ''' that names it.
+    ''' </summary>
+    Friend WithEvents HeaderCM As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ColumnFormulaMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewCalculatedColumnMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransformMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorFilterHeaderSeparatorMI As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NewColorFilterHeaderMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FiltersSeparatorMI As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ClearColumnFiltersMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CustomFilterMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EqualsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotEqualsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContainsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GreaterThanMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GreaterThanOrEqualToMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LessThanMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LessThanOrEqualToMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BetweenMI As System.Windows.Forms.ToolStripMenuItem
+
+    ''' <summary>
+    ''' Typed as ViewColumnValuesFilterControlHost rather than ToolStripMenuItem, so it may only be
+    ''' placed where a ToolStripItem of that type is accepted.
+    ''' </summary>
+    Friend WithEvents FilterListMI As ViewColumnValuesFilterControlHost
+
+    ''' <summary>
+    ''' MainDGV is the grid itself. Its events are wired through Handles clauses because the field
+    ''' is WithEvents.
+    ''' </summary>
+    Friend WithEvents MainDGV As DalbeTraSearchGridView
+    Friend WithEvents DGVMultiLevelHeaders As DataGridViewMultiHeader
+    Friend WithEvents MainTS As ToolStripQuickAccess
+    Friend WithEvents ColorFilterBtn As ToolStripButtonBindable
+    Friend WithEvents TransferBtn As ToolStripButtonBindable
+    ''' <summary>
+    ''' GridCM and HeaderCM are separate context menus, so items added to one do not appear in the
+    ''' other.
+    ''' </summary>
+    Friend WithEvents GridCM As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents EditMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditSequenceMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InspectItemsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyValueQuickMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyOptionsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WithHeadersMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyValueMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyRowValueMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopySelectedRowsValuesMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyAllValuesMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FindSameMI As ToolStripMenuItemBindable
+    Friend WithEvents SelectSameMI As ToolStripMenuItemBindable
+    Friend WithEvents ErrorMessageLbl As System.Windows.Forms.Label
+    Friend WithEvents ErrorMessagePnl As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ErrorMessageCloseBtn As HoverButton
+    Friend WithEvents FilterOrphansBtn As ToolStripMenuItemBindable
+    Friend WithEvents Select3DBtn As ToolStripMenuItemBindable
+    Friend WithEvents InfoMessagePnl As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents InfoMessageCloseBtn As HoverButton
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents RefreshLlbl As System.Windows.Forms.LinkLabel
+    Friend WithEvents MainSS As System.Windows.Forms.StatusStrip
+    Friend WithEvents DataStatusLbl As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents GridStatusLbl As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents FilterStatusLbl As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectAllBtn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Separator3D As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DownloadSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DownloadBtn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RefreshDataBtn As ToolStripButtonBindable
+    Friend WithEvents QuickSearchTB As ToolStripTextBoxCue
+    Friend WithEvents QuickSearchBtn As ToolStripButtonBindable
+    Friend WithEvents RefreshSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FreezeMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BookmarksBtn As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents BookmarksCM As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ManageBookmarksMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FilterExcludeMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupByMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MergeHeadersMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HideColumnMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuickFormattingMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MoreFormattingOptionsMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PivotMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorByValueMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FormatAsDateMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FormatAsTimeMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FormatAsNumberMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FormatAsPercentageMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FormatAsUrlMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FormatWrapTextMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AddFillerBtn As System.Windows.Forms.ToolStripMenuItem
+
+
+#End Region
+#Region "Automatic Properties"
+
+    ''' <summary>
+    ''' Holds the data view to bind to, if this control is not yet created at the time the view is set.
+    ''' </summary>
+    Private _PendingViewBinding As SensDataView
+
+    ''' <summary>
+    ''' Holds the viewer control that will provide the selection to use for the selected rows color filter.
+    ''' </summary>
+    ''' <remarks>If the selection changes and the color filter is applied, it will be refreshed.</remarks>
+    Private _PendingViewerBinding As DalbeTraViewer
+
+    ''' <summary>
+    '''  Holds the visibility of the toolbar and menu options.
+    ''' </summary>
+    ''' <value><c>DataControlToolbarVisibility</c> flags to set which input controls should be visible.</value>
+    Private _Toolbarvisibility As DataControlToolbarVisibility
+
+    ''' <summary>
+    ''' Gets or sets whether a refresh button is visible at the top of the control and in the Table menu.
+    ''' </summary>
+    ''' <value><c>True</c> if the refresh button is visible; otherwise, <c>False</c>.</value>
+    ''' <remarks>Only applies if the control's visibility is set to <c>ManuallyManaged</c>.</remarks>
+    Private _ShowRefresh As Boolean
+
+    ''' <summary>
+    ''' Gets or sets whether a search box is visible at the top of the control.
+    ''' </summary>
+    ''' <value><c>True</c> if the search box is visible; otherwise, <c>False</c>.</value>
+    ''' <remarks>Only applies if the control's visibility is set to <c>ManuallyManaged</c>.</remarks>
+    Private _ShowSearch As Boolean
+
+    ''' <summary>
+    ''' Gets or sets whether an action dropdown is visible above the control and in rows where enabled.
+    ''' </summary>
+    ''' <value><c>True</c> if the actions are enabled; otherwise, <c>False</c>.</value>
+    ''' <remarks>Only applies if the control's visibility is set to <c>ManuallyManaged</c>.</remarks>
+    Private _ShowActions As Boolean
+
+    ''' <summary>
+    ''' Gets or sets whether the datacontrol's toolbar with transfer options and filters is visible.
+    ''' </summary>
+    ''' <value><c>True</c> if the filters are visible; otherwise, <c>False</c>.</value>
+    ''' <remarks>Only applies if the control's visibility is set to <c>ManuallyManaged</c>.</remarks>
+    Private _ShowTransfers As Boolean
+
+    ''' <summary>
+    ''' Gets or sets whether the toolbar with color filters options is visible. The color filters toolbar should not be visible in the model card.
+    ''' </summary>
+    ''' <value><c>True</c> if the color filters is visible; otherwise, <c>False</c>.</value>
+    ''' <remarks>Only applies if the control's visibility is set to <c>ManuallyManaged</c>.</remarks>
+    Private _ShowColorFilters As Boolean
+
+    ''' <summary>
+    ''' Gets or sets whether the toolbar, filters and actions are in compact mode.
+    ''' </summary>
+    ''' <value><c>True</c> if the compact mode is set; otherwise, <c>False</c>.</value>
+    Private _CompactLayout As Boolean
+
+    ''' <summary>
+    '''  Occurs when <c>CompactLayout</c> has changed.
+    ''' </summary>
+    Public Event CompactLayoutChanged As CompactLayoutChangedEventHandler
+
+#End Region
+#Region "Member Fields"
+
+    ''' <summary>
+    ''' The dataview to be bound to the grid.
+    ''' </summary>
+    Private _DataView As SensDataView
+
+    ''' <summary>
+    ''' Holds the last data view bound to the grid.
+    ''' </summary>
+    ''' <remarks>It is used to compare to the current view and decide if the view changed, and only reapply the layout to the grid columns when it changed.
+    ''' This prevents having grid scroll bars reset.</remarks>
+    Private _LastBoundView As SensDataView
+    ''' <summary>
+    ''' Holds the last layout bound to the grid, kept beside _LastBoundView. It is Nothing until a
+    ''' layout has been bound.
+    ''' </summary>
+    Private _LastBoundLayout As SensLayout
+
+    ''' <summary>
+    '''  Holds the layout when the grid was loaded. When a view is displayed with ApplyCachedLayout, view updates will not refresh the layout.
+    '''  They will only refresh the view. This allows filtering while the next layout is being modified in the layout editor and no layout is being selected.
+    '''  This member field holds the cached layout so that the grid is not updated when then view is updated. The view is updated, however, so the background
+    '''  processes are reflected in the view filtered by the displayed layout. 
+    ''' </summary>
+    Private _ViewRefreshCachedLayout As SensLayout
+
+    ''' <summary>
+    '''  Holds the cached view when <see cref="_ViewRefreshCachedLayout"/> is applied, it holds the original view with filters from the next view.
+    ''' </summary>
+    Private _ViewRefreshCachedView As SensDataView
+
+    ''' <summary>
+    ''' Holds the number of clients that have called for the layout to be suspended.
+    ''' </summary>
+    ''' <remarks>This is to prevent partial layouts; also a level count will help nested levels.</remarks>
+    Private _LayoutSuspensionLevel As Integer
+
+    ''' <summary>
+    ''' A <see cref="SequenceEditor"/> that contains the sequence that is being modified.
+    ''' Closing <see cref="_SequenceEditingForm"/> will discard the changes completely.
+    ''' </summary>
+    Private _EditingSequence As SequenceEditor
+
+    ''' <summary>
+    ''' The form in which a <see cref="ViewColumn.ColumnSequence"/> is currently being edited.
+    ''' </summary>
+    Private _SequenceEditingForm As EditSequenceUF
+
+    ''' <summary>
+    ''' Holds references to all <c>Actions</c> added to the table menu and toolbar.
+    ''' </summary>
+    ''' <remarks>It holds the list of actions so they can be bound to the datacontrol that will provide the data to the action.</remarks>
+    Private _ActionItems As List(Of ToolStripMenuItem)
+
+    ''' <summary>
+    ''' Holds the toolbar's loaded actions grouped by (the parent of group paths) .
+    ''' </summary>
+    Private _LoadedToolbarActionsGroups As Dictionary(Of String, ToolStripItem)
+
+    ''' <summary>
+    ''' Holds the toolbar's loaded root actions that are not grouped or to be placed at top level when one action only is present.
+    ''' </summary>
+    Private _LoadedToolbarActionsRootItems As List(Of ToolStripItem)
+
+    ''' <summary>
+    ''' Holds the menu's loaded actions grouped by (the parent of group paths).
+    ''' </summary>
+    Private _LoadedMenuActionsGroups As Dictionary(Of String, ToolStripMenuItem)
+
+
+    ''' <summary>
+    ''' Holds the menu's loaded root actions that are not grouped or to be placed at top level when one action only is present.
+    ''' </summary>
+    Private _LoadedMenuActionsRootItems As List(Of ToolStripMenuItem)
+
+    ''' <summary>
+    ''' An Action from the grid that has been selected for execution. It is an action in at least a grid row where the row has been selected.
+    ''' </summary>
+    Private _PendingAction As Actionable
+
+    ''' <summary>
+    '''  Sets the height of each line in the grid.
+    ''' </summary>
+    ''' <remarks>Every line has the same height here.</remarks>
+    Private Const GRID_ROWS_DEFAULT_HEIGHT = 30
+
+    ''' <summary>
+    ''' Kept apart from _LastBoundLayout and _ViewRefreshCachedLayout, which are separate fields, so
+    ''' the three can hold different layouts at the same time. It is Nothing until assigned.
+    ''' </summary>
+    Private _AppliedLayout As SensLayout
+
+    ''' <summary>
+    ''' Contains all columns in the grid that are action columns.
+    ''' </summary>
+    ''' <remarks>Allows for easier retrieval, rather than parsing through all the grid columns.</remarks>
+    Private _ActionColumns As List(Of DataGridViewActionsColumn)
+
+    ''' <summary>
+    ''' RaiseEvent on this event does nothing when no handler is attached, so raising it needs no
+    ''' subscriber check.
+    ''' </summary>
+    Public Event LayoutApplied As LayoutAppliedEventHandler
+
+    ''' <summary>
+    ''' These Boolean fields all start as False when the control is constructed.
+    ''' </summary>
+    Private _IsApplyRowFilterAppearances As Boolean
+
+    ''' <summary>
+    ''' Nothing until a Debouncer is assigned, so any use before that point must check for Nothing.
+    ''' </summary>
+    Private _SearchDebouncer As Debouncer
+
+    ''' <summary>
+    ''' Holds a column as a String rather than a column object. It is Nothing until assigned.
+    ''' </summary>
+    Private _HeaderMenuLastOpenedColumn As String
+
+    ''' <summary>
+    ''' Reference fields start as Nothing, so this list is Nothing, not empty, until it is created.
+    ''' Code reading it must tell the two states apart.
+    ''' </summary>
+    Private _ColumnValues As List(Of String)
+
+    Private _IsClearFilterClicked As Boolean
+
+    ''' <summary>
+    ''' Nothing, not an empty list, until it is created. Code reading it must check for Nothing
+    ''' first.
+    ''' </summary>
+    Private _BookmarkItems As List(Of ToolStripItem)
+
+    Private _IsApplyingSelectionOrFilter As Boolean
+
+    Private _IsSyncingViewGridSelection As Boolean
+
+    Private _CancelCopyMenuClosing As Boolean
+
+    ''' <summary>
+    ''' An enum field starts at the value zero. Until it is assigned, it holds whichever
+    ''' StatusBarStyle member has value 0, or an unnamed value if none does.
+    ''' </summary>
+    Private _StatusBarStyle As StatusBarStyle
+
+    ''' <summary>
+    ''' RaiseEvent on this event does nothing when no handler is attached, so raising it needs no
+    ''' subscriber check.
+    ''' </summary>
+    Public Event StatusBarStyleChanged As StatusBarStyleChangedEventHandler
+
+#End Region
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,28 @@
+Public Class DalbeTraDataViewer
+    Inherits DalbeTra.Api.DalbeTraViewer
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "DalbeTra"
+        End Get
+    End Property
+
+    Public Shared Sub ExecuteCommands(viewerName As String, Args() As String)
+        Application.EnableVisualStyles()
+
+        ' The form is shown modally, so this call returns only after the window closes, and Using
+        ' then disposes it.
+        Using MainUF As New MainUF
+            MainUF.ShowDialog()
+        End Using
+
+    End Sub
+
+    Public Shared Function CheckViewerEnabled(viewerName As String)
+        Return True
+    End Function
+End Class
