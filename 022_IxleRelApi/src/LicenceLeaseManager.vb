@@ -202,6 +202,11 @@ Friend Class LicenceLeaseManager
             End If
         End If
 
+        ' A lease end may not pass the seat expiry. For example, an expiry of 1 May with a lease
+        ' end of 2 May throws, while 1 May itself is allowed. The check comes first, so a refused
+        ' lease leaves the seat free.
+        If leaseEnd <> Nothing AndAlso ExpiryDate < leaseEnd Then Throw New ArgumentException("Attempt to lease a licence beyond its expiry date.")
+
         _Machine = machineID
         _User = clientUser
         _LeaseStartDate = Now
@@ -211,17 +216,7 @@ Friend Class LicenceLeaseManager
         _LeasesCount += 1
         _UserHandles += 1
 
-        ' A lease end may not pass the seat expiry. For example, an expiry of 1 May with a lease
-        ' end of 2 May throws, while 1 May itself is allowed.
-        If leaseEnd <> Nothing Then
-            If ExpiryDate < leaseEnd Then
-                Throw New ArgumentException("Attempt to lease a licence beyond its expiry date.")
-            Else
-                _LeaseEndDate = leaseEnd
-            End If
-        Else
-            _LeaseEndDate = Nothing
-        End If
+        _LeaseEndDate = leaseEnd
 
         Return Content
 

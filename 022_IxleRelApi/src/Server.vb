@@ -169,13 +169,13 @@ Public Class Server
     End Function
 
     Private Sub SaveLeasesStatus()
-        Dim x As New Xml.XmlDocument
-        Dim root As Xml.XmlElement = x.CreateElement("Leases")
+        Dim x As New System.Xml.XmlDocument
+        Dim root As System.Xml.XmlElement = x.CreateElement("Leases")
         root.SetAttribute("Timestamp", Now.ToString("yyyy-MM-dd HH:mm:ss"))
 
         For Each s In _Seats
             If Not s.IsBorrowed Then Continue For
-            Dim el As Xml.XmlElement = x.CreateElement("Seat")
+            Dim el As System.Xml.XmlElement = x.CreateElement("Seat")
             el.SetAttribute("Id", s.Id)
             el.SetAttribute("SeatNumber", s.SeatNumber.ToString())
             el.SetAttribute("IsBorrowed", s.IsBorrowed.ToString())
@@ -196,10 +196,10 @@ Public Class Server
         If Not IO.File.Exists(LeasesStatusPath) Then Exit Sub
         Dim protectedContents As Byte() = IO.File.ReadAllBytes(LeasesStatusPath)
         Dim contents As String = UnProtectText(protectedContents)
-        Dim x As New Xml.XmlDocument()
+        Dim x As New System.Xml.XmlDocument()
         x.LoadXml(contents)
 
-        For Each el As Xml.XmlElement In x.GetElementsByTagName("Seat")
+        For Each el As System.Xml.XmlElement In x.GetElementsByTagName("Seat")
             Dim isBorrowed As Boolean = Boolean.Parse(el.GetAttribute("IsBorrowed"))
             Dim leaseEnd As Date = Date.ParseExact(el.GetAttribute("LeaseEndDate"), "yyyy-MM-dd HH:mm:ss", Nothing)
             'Skip resetting from expired borrowed leses
