@@ -1,6 +1,7 @@
 using Gltf;
 using Gltf.Extended;
 using Gltf.Schema;
+using Utils = Gltf.Extended.Utils;
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -2,6 +2,7 @@ using Autodesk.Navisworks.Api;
 using Autodesk.Navisworks.Api.ComApi;
 using Autodesk.Navisworks.Api.Interop.ComApi;
 using Gltf.Extended;
+using Pango.Utils;
 using System;
 using System.Collections.Generic;
 using System.Linq;

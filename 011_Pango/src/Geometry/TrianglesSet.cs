@@ -361,7 +361,7 @@ namespace Pango.Geometry
                 _OptimizedOutlineEdges.Clear();
                 _OutlineKeptMin = double.MaxValue;
                 _OutlineSkippedMax = -1;
-                if (format.SagMethod == PolygonOptimization.NonOptimized || format.MaxSag <= 0)
+                if (format.SagMethod == PolygonOptimization.Exact || format.MaxSag <= 0)
                 {
                     _OptimizedOutlineEdges.AddRange(OutlineEdges);
                     outline = pts;

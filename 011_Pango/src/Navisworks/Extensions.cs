@@ -11,6 +11,7 @@ using Pango.Geometry;
 
 namespace Pango.Navisworks
 {
+    using Application = Autodesk.Navisworks.Api.Application;
     public static class Extensions
     {
         public static System.Windows.Forms.IWin32Window NavisWin()

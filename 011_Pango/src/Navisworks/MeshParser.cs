@@ -8,6 +8,7 @@ using Pango.Utils;
 
 namespace Pango.Navisworks
 {
+    using Application = Autodesk.Navisworks.Api.Application;
     /// <summary>
     /// Receives the primitives of one fragment at a time from GenerateSimplePrimitives and collects
     /// them into one mesh; a new instance is made per parse so collected state never leaks between

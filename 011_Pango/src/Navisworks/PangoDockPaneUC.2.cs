@@ -116,8 +116,8 @@ namespace Pango.Navisworks
     void PolyOptiMethodCB_SelectedIndexChanged(object sender, EventArgs e)
     {
       _PolyFormat.SagMethod = (PolygonOptimization)PolyOptiMethodCB.SelectedItem;
-      OutlineOptimisePnl.Visible = _PolyFormat.SagMethod != PolygonOptimization.None;
-      OutlineOptimizeParamPnl.Visible = _PolyFormat.SagMethod != PolygonOptimization.None;
+      OutlineOptimisePnl.Visible = _PolyFormat.SagMethod != PolygonOptimization.Exact;
+      OutlineOptimizeParamPnl.Visible = _PolyFormat.SagMethod != PolygonOptimization.Exact;
 
       if (_PolyFormat.SagMethod == PolygonOptimization.OptimizedProportional)
       {
@@ -172,7 +172,7 @@ namespace Pango.Navisworks
           ChainagePoint chng = ChainagePoints.FirstOrDefault(x => x.Alignment == item.Alignment);
           item.DisplayChainageFor(chng);
         }
-        else item.DisplayChainageFor(null);
+        else item.DisplayChainageFor((ChainagePoint)null);
       }
     }
 
@@ -216,7 +216,7 @@ namespace Pango.Navisworks
         };
         net.Add(alignment);
 
-        AlignmentControl newLine = new AlignmentControl(alignment, isTopLevel: true);
+        AlignmentControl newLine = new AlignmentControl(alignment, collapsed: false);
         newLine.DeleteAlignement += DeleteAlignment;
         newLine.PointRequired += PointRequired;
         newLine.Dock = DockStyle.Top;

@@ -7,10 +7,11 @@ using Autodesk.Navisworks.Api.DocumentParts;
 using Pango.Geometry;
 using Pango.Properties;
 using Pango.UI;
-using Application = Autodesk.Navisworks.Api.Application;
 
 namespace Pango.Navisworks
 {
+	using Application = Autodesk.Navisworks.Api.Application;
+	using Color = System.Drawing.Color;
 	public partial class PangoDockPaneUC : UserControl
 	{
 	

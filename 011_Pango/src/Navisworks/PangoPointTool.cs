@@ -181,7 +181,7 @@ namespace Pango.Navisworks
             {
                 if (_CursorChainage == null) return;
                 graphics.Color(_View.IsCursorPositionExplicit ? Color.White : Color.FromByteRGB(180, 180, 180), 1.0);
-                PangoRenderer.OverlayPoint(view, graphics, _CursorChainage.Projection);
+                PangoRenderer.OverlayPoint(view, graphics, _CursorChainage.Projection, 3, null);
                 // A "~" prefix marks values extrapolated beyond the alignment ends.
                 var ex = _CursorChainage.Extrapolated ? "~" : "";
                 graphics.LineStipple(1, 0xF0F0);
@@ -201,7 +201,7 @@ namespace Pango.Navisworks
                 if (_CursorChainage.Extrapolated)
                 {
                     graphics.Color(Color.FromByteRGB(255, 255, 0), 1.0);
-                    PangoRenderer.OverlayLine(view, graphics, new Line(_CursorChainage.Projection, _CursorChainage.Chainage < _CursorChainage.Alignment.StartChainage ? _CursorChainage.Alignment.Start : _CursorChainage.Alignment.End), opacity: 0.5);
+                    PangoRenderer.OverlayLine(view, graphics, new Line(_CursorChainage.Projection, _CursorChainage.Chainage < _CursorChainage.Alignment.StartChainage ? _CursorChainage.Alignment.Start : _CursorChainage.Alignment.End), r: 0.5);
                 }
                 // The stipple is reset to solid so that later overlay drawing is not dashed.
                 graphics.LineStipple(1, 0xFFFF);

@@ -9,7 +9,7 @@ using Autodesk.Navisworks.Api.Plugins;
 
 using Pango.Geometry;
 using Pango.Utils;
-using Pango.Classes;
+using View = Autodesk.Navisworks.Api.View;
 using Pango.UI;
 using Pango.Properties;
 
@@ -116,10 +116,10 @@ namespace Pango.Navisworks
 
         public bool IsRendering()
         {
-            // AlwaysRender draws regardless of the active tool; AutoRender draws only while
+            // AlwaysRender draws regardless of the active tool; RenderWhileActive draws only while
             // PangoMeshTool is active.
             return RenderOptions.OPT_RENDER_MODE == RenderMode.AlwaysRender ||
-                (RenderOptions.OPT_RENDER_MODE == RenderMode.AutoRender && PangoMeshTool.IsActiveTool());
+                (RenderOptions.OPT_RENDER_MODE == RenderMode.RenderWhileActive && PangoMeshTool.IsActiveTool());
         }
 
         public override void OverlayRender(View view, Graphics graphics)

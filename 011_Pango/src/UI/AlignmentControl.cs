@@ -5,6 +5,7 @@ using Autodesk.Navisworks.Api.Interop.ComApi;
 using Autodesk.Navisworks.Api.Plugins;
 using Autodesk.Navisworks.Api.ComApi;
 using Autodesk.Navisworks.Api.Interop;
+using Pango.Geometry;
 
 namespace Pango.UI
 {
@@ -149,7 +150,7 @@ namespace Pango.UI
     private void OverlayModeCB_SelectedIndexChanged(object sender, EventArgs e)
     {
       OverlayOptionsPnl.Visible = ((Geometry.AlignmentOverlay)OverlayModeCB.SelectedItem !=
-        Geometry.AlignmentOverlay.None);
+        Geometry.AlignmentOverlay.Never);
     }
 
     private void invertBtn_Click(object sender, EventArgs e)

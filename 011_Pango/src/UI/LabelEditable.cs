@@ -6,6 +6,7 @@ using System.Windows.Forms;
 
 namespace Pango.UI
 {
+    using Application = System.Windows.Forms.Application;
     public class LabelEditable : System.Windows.Forms.UserControl, System.Windows.Forms.IMessageFilter
     {
         const int WM_MOUSELEAVE = 0x02A3;
