@@ -10,6 +10,12 @@ Namespace DalbeTra.Api
         ModelProperty = 3 'From a model property of a selection
         ModelViewpoint = 4 'Camera status (from axon... etc...)
         Calculate = 5 'From value calculation
+        None = Null
+        [Static] = Value
+        LiteralValue = Value
+        [Property] = ModelProperty
+        CurrentView = RowValue
+        Datagrid = RowValue
     End Enum
 
     ''' <summary>
@@ -32,6 +38,15 @@ Namespace DalbeTra.Api
         Locked = 1 'Give a value but unable to change it
         [Optional] = 2 'Can change value
         Reference = 3 'Reference dialog
+        Mandatory = Required
+        RequiredReadOnly = Locked
+        NonEditable = Locked
+        [ReadOnly] = Locked
+        ConstantValue = Locked
+        Fixed = Locked
+        None = Locked
+        Writable = [Optional]
+        Nullable = [Optional]
     End Enum
 
 End Namespace

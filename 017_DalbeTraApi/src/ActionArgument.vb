@@ -254,7 +254,7 @@ Public Class ActionArgumentsList
     End Sub
     Protected Overrides Sub ClearItems()
         ' Every item is released before the base clear, so none keeps this owner as parent.
-        For Each item In Items
+        For Each item As ActionArgument In Items
             ReleaseItem(item)
         Next
         MyBase.ClearItems()

@@ -10,6 +10,8 @@ Namespace DalbeTra.Api
         Toolbar = 1 'Associated to a toolbar button
         GridMenu = 2 'Associated to a menu item in the more actions
         GridRow = 4 'Shows an update command on espeience rows
+        Button = Toolbar
+        ContextMenu = GridMenu
 
     End Enum
 

@@ -7,6 +7,14 @@ Namespace DalbeTra.Api
         Other = 0
         Create = 1
         Delete = 2
+        Modify = 3
+        [New] = Create
+        Insert = Create
+        CreateRecord = Create
+        CreateUpdate = Create
+        [Object] = Create
+        Alter = Modify
+        SqlCommand = Other
     End Enum
 
 End Namespace

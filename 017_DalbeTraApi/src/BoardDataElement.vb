@@ -233,8 +233,8 @@ Public MustInherit Class BoardDataElement
         ' LayoutId, so LayoutId is copied last. A reference element that is not a data element
         ' only contributes the base settings.
         MyBase.CopyConfigurationFrom(RefElement)
-        If IsDataElement(RefElement) Then
-            With AsDataElement(RefElement)
+        If BoardDataElementExtensions.IsDataElement(RefElement) Then
+            With BoardDataElementExtensions.AsDataElement(RefElement)
                 Me.ExternalProjectPath = .ExternalProjectPath
                 Me.ViewId = .ViewId
                 Me.LayoutId = .LayoutId
@@ -310,12 +310,14 @@ End Class
 
 Public Module BoardDataElementExtensions
 
+    <Runtime.CompilerServices.Extension>
     Public Function IsDataElement(Element As BoardElement) As Boolean
         ' IsSubclassOf is false for BoardDataElement itself, but that class is MustInherit, so
         ' every data element instance passes. A Nothing element throws.
         Return Element.GetType.IsSubclassOf(GetType(BoardDataElement))
     End Function
 
+    <Runtime.CompilerServices.Extension>
     Public Function AsDataElement(Element As BoardElement) As BoardDataElement
         ' Returns Nothing instead of throwing, so callers must check IsDataElement first or test
         ' the result.

@@ -229,7 +229,7 @@ Public MustInherit Class BoardElement
 #End Region
 
 #Region "Events"
-    Private Sub Board_ParentChanged(ByVal sender As Object, e As ComponentModel.PropertyChangedEventArgs)
+    Private Sub Board_ParentChanged(ByVal sender As Object, e As System.ComponentModel.PropertyChangedEventArgs)
         ' Only a change of the board's Parent matters, because data elements resolve their view
         ' through Board.Parent.
         If e.PropertyName = "Parent" Then OnBoardParentChanged(EventArgs.Empty)

@@ -3,6 +3,8 @@ Namespace DalbeTra.Api
     Public Enum DataChangeRefreshType
         View = 1
         Source = 2
+        AutoRefresh = 3
+        PartialDataLoad = 4
     End Enum
 
     ''' <summary>
@@ -16,6 +18,15 @@ Namespace DalbeTra.Api
         Modified = 2 'Old row was modified
         Deleted = 4 'Old row was removed from the view
         Other = 8 'Some other type of change
+        NoChange = None
+        RowAdded = Added
+        RowUpdated = Modified
+        RowDeleted = Deleted
+        Unknown = Other
+        DataChanged = Other
+        [Global] = Other
+        External = Other
+        Exception = [Error]
     End Enum
 
 End Namespace

@@ -12,6 +12,12 @@ Namespace DalbeTra.Api
         File = 32
         Other = 64
         Evil = 666
+        Web = 128
+        Local = 256
+        Books = 512
+        ADO = 1024
+        Files = File
+        ProjectManagement = Planning
     End Enum
 
 End Namespace

@@ -254,7 +254,7 @@ Namespace DalbeTra.Api
                         Log("Transfer cancelled by user", LogMessageLevel.Warning)
                         ' Cancelling goes through the same Catch as any failure, so the
                         ' transaction is rolled back and the exception reaches the caller.
-                        Throw New ComponentModel.WarningException("Operation cancelled.")
+                        Throw New System.ComponentModel.WarningException("Operation cancelled.")
                     End If
                     ' If the user accets, commiting transaction
                     Log("Transfer accepted by user (or not reviewed), committing transaction...")
@@ -436,7 +436,7 @@ Namespace DalbeTra.Api
     End Class
 
     Public Class TransferPreviewEventArgs
-        Inherits ComponentModel.CancelEventArgs
+        Inherits System.ComponentModel.CancelEventArgs
 
 #Region " Fields "
 
@@ -489,7 +489,7 @@ Namespace DalbeTra.Api
     End Class
 
     Public Class TransferConfigurationRequestedEventArgs
-        Inherits ComponentModel.CancelEventArgs
+        Inherits System.ComponentModel.CancelEventArgs
 
         ''' <summary>
         ''' The configurable orbject (a datatransfer or an internal object

@@ -14,6 +14,7 @@ Public Module RelationDirectionExtensions
 					 })
 	End Function
 
+	<Runtime.CompilerServices.Extension>
 	Public Function Symbol(Direction As RelationDirection) As String
 		Select Case Direction
 			Case RelationDirection.Both : Return "<-->"
@@ -24,6 +25,7 @@ Public Module RelationDirectionExtensions
 			Case Else : Return Nothing
 		End Select
 	End Function
+	<Runtime.CompilerServices.Extension>
 	Public Function ToRelationDirection(Symbol As String) As RelationDirection
 		Select Case Symbol
 			Case "-->" : Return RelationDirection.LeftToRight

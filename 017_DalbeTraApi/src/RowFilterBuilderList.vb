@@ -4,7 +4,7 @@ Public Class RowFilterBuilderList
     Protected Overrides Sub ClearItems()
 
         ' Unhook while Items still holds the builders; the base clear drops them.
-        For Each filter In Me.Items
+        For Each filter As RowFilterBuilder In Me.Items
             RemoveHandler filter.FilterChanged, AddressOf OnFilterChanged
         Next
         MyBase.ClearItems()

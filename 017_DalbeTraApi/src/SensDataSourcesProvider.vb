@@ -1,5 +1,5 @@
 Namespace DalbeTra.Api
-Public Class SensDataSourcesProvider
+Partial Public Class SensDataSourcesProvider
 
     ''' <summary>
     ''' Nothing here runs until the result is enumerated, so load and missing-file errors appear

@@ -44,7 +44,7 @@ Public NotInheritable Class SensDispatcher
 
     ' Displayed name
     Private _Name As String = DEFAULT_PROJECT_NAME
-    Public Property Name As String Implements ModelDescription.IVirtualizeStructure.Name
+    Public Property Name As String Implements IVirtualizeStructure.Name
         Get
             Return _Name
         End Get
@@ -53,7 +53,7 @@ Public NotInheritable Class SensDispatcher
         End Set
     End Property
 
-    Public Property VirtualPath As String Implements ModelDescription.IVirtualizeStructure.VirtualPath
+    Public Property VirtualPath As String Implements IVirtualizeStructure.VirtualPath
         Get
             ' This always returns Nothing, and assigned values are discarded.
             Return Nothing
@@ -76,7 +76,7 @@ Public NotInheritable Class SensDispatcher
     Public ReadOnly Property Viewer As DalbeTraViewer
 
     ' Serialized file info
-    Public ReadOnly Property Info As String Implements ModelDescription.IVirtualizeStructure.Info
+    Public ReadOnly Property Info As String Implements IVirtualizeStructure.Info
         Get
             Return SerializedFilePath
         End Get

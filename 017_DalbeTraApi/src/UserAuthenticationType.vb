@@ -10,6 +10,8 @@ Namespace DalbeTra.Api
         AccountAndPassword = 2
         Integrated = 3
         LoginMFA = 4
+        Basic = LoginAndPassword
+        APIBinaryCredentials = LoginAndPassword
     End Enum
 
 End Namespace

@@ -53,7 +53,7 @@ Public Class WebPublisher
                             AddFormContent(Content, "report/idmatch", IdMatchPath)
                         End If
                     End If
-                    Dim ModelExport = Viewer.ExportModelFiles(TempPath, "Model", ModelScope, IdMatchProperties)
+                    Dim ModelExport = Viewer.ExportModelFiles(TempPath, "Model", ModelScope, False, IdMatchProperties)
                     AddFormContent(Content, "report/model.gltf", ModelExport.TextFilePath)
                     AddFormContent(Content, "report/model.binary", ModelExport.BinaryFilePath)
                 End If

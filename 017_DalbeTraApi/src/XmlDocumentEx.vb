@@ -15,14 +15,14 @@ Namespace DalbeTra.Api
 
         Inherits XmlDocument
 
-        Public Function CreateElement(ByVal Name As String, ByVal Value As String) As XmlElement
+        Public Overloads Function CreateElement(ByVal Name As String, ByVal Value As String) As XmlElement
 
             Dim res As XmlElement = MyBase.CreateElement(Name)
             res.InnerText = Value
             Return res
         End Function
 
-        Public Function CreateElement(ByVal NodeName As String, ByVal AttributeName As String, ByVal AttributeValue As String) As XmlElement
+        Public Overloads Function CreateElement(ByVal NodeName As String, ByVal AttributeName As String, ByVal AttributeValue As String) As XmlElement
 
             Dim res As XmlElement = MyBase.CreateElement(NodeName)
             res.SetAttribute(AttributeName, AttributeValue)

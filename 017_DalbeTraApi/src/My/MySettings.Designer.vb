@@ -91,5 +91,69 @@ Namespace My
                 Me("BOARD_CASCADE_REFRESH") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property LIC_FILENAME() As String
+            Get
+                Return CType(Me("LIC_FILENAME"),String)
+            End Get
+            Set
+                Me("LIC_FILENAME") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Nodelock")>  _
+        Public Property LIC_MODE() As String
+            Get
+                Return CType(Me("LIC_MODE"),String)
+            End Get
+            Set
+                Me("LIC_MODE") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property LIC_SERVER_ADDRESS() As String
+            Get
+                Return CType(Me("LIC_SERVER_ADDRESS"),String)
+            End Get
+            Set
+                Me("LIC_SERVER_ADDRESS") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property LIC_PERSO() As String
+            Get
+                Return CType(Me("LIC_PERSO"),String)
+            End Get
+            Set
+                Me("LIC_PERSO") = value
+            End Set
+        End Property
     End Class
+End Namespace
+
+Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.My.MySettings
+            Get
+                Return Global.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace

@@ -1,10 +1,16 @@
-Namespace DalbeTra.Api.Gui
+Namespace DalbeTra.Api
 ''' <summary>
 ''' Holds four partial filters (search, column values, column custom, viewer) and their AND
 ''' combination. Every change to a part recomputes the combination and raises FilterChanged.
 ''' </summary>
 Public Class RowFilterBuilder
-    Public Event FilterChanged(sender As Object, e As RowFilterChangedEventArgs)
+    Public Event FilterChanged(sender As Object, e As RowFilterChangeEventArgs)
+
+    Public Sub New(view As SensDataView)
+        _ParentView = view
+    End Sub
+
+    Public ReadOnly Property ParentView As SensDataView
 
     Public ReadOnly Property SearchRowFilter As String
         Get
@@ -123,7 +129,7 @@ Public Class RowFilterBuilder
         ' first search raises nothing.
         If rf <> _SearchRowFilter Then
             _SearchRowFilter = rf
-            RaiseFilterChanged(RowFilterChangeSource.Search)
+            RaiseFilterChanged(RowFilterChangeSources.Search)
         End If
     End Sub
 
@@ -132,7 +138,7 @@ Public Class RowFilterBuilder
     ''' </summary>
     Public Sub ResetSearchRowFilter()
         _SearchRowFilter = ""
-        RaiseFilterChanged(RowFilterChangeSource.Search)
+        RaiseFilterChanged(RowFilterChangeSources.Search)
     End Sub
 
     Public Function HasColumnFilter(ColumnName As String) As Boolean
@@ -159,7 +165,7 @@ Public Class RowFilterBuilder
             Return _ColumnsValuesFilters(ColumnName)
         Else
             If Create Then
-                Dim cvf As New ColumnValuesFilter()
+                Dim cvf As New ColumnValuesFilter(ColumnName)
                 _ColumnsValuesFilters.Add(ColumnName, cvf)
                 Return cvf
             Else
@@ -180,7 +186,7 @@ Public Class RowFilterBuilder
     ''' </summary>
     Public Sub SetColumnValuesFilter(ColumnName As String, FilteredValues As String(), included As Boolean)
         Dim cvf = GetColumnValuesFilter(ColumnName, True)
-        cvf.SetValues(FilteredValues, included)
+        cvf.SetValues(FilteredValues, included, False)
         CalculateColumnsValuesRowFilter()
     End Sub
 
@@ -230,7 +236,7 @@ Public Class RowFilterBuilder
         Next
         If rf <> _ColumnsValuesRowFilter Then
             _ColumnsValuesRowFilter = rf
-            RaiseFilterChanged(RowFilterChangeSource.ColumnValues)
+            RaiseFilterChanged(RowFilterChangeSources.ColumnValues)
         End If
     End Sub
 
@@ -283,7 +289,7 @@ Public Class RowFilterBuilder
         Dim rf As String = String.Join(" AND ", _ColumnsCustomFilters.Values.Select(Function(cf) cf.RowFilter).ToArray)
         If rf <> _ColumnsCustomRowFilter Then
             _ColumnsCustomRowFilter = rf
-            RaiseFilterChanged(RowFilterChangeSource.ColumnCustom)
+            RaiseFilterChanged(RowFilterChangeSources.ColumnCustom)
         End If
     End Sub
 
@@ -301,7 +307,7 @@ Public Class RowFilterBuilder
         Set(value As String)
             If value <> _ViewerRowFilter Then
                 _ViewerRowFilter = value
-                RaiseFilterChanged(RowFilterChangeSource.Viewer)
+                RaiseFilterChanged(RowFilterChangeSources.Viewer)
             End If
         End Set
     End Property
@@ -333,6 +339,11 @@ Public Class RowFilterBuilder
             If rf.Length > 0 Then rf.Append(" AND ")
             rf.Append("(" & _ViewerRowFilter & ")")
         End If
+        For Each part In {ColumnsCrossRowFilter, ColumnsCrossSelectionRowFilter, DirectRowFilter}
+            If part = "" Then Continue For
+            If rf.Length > 0 Then rf.Append(" AND ")
+            rf.Append("(" & part & ")")
+        Next
         _CompleteRowFilter = rf.ToString()
     End Sub
 
@@ -346,19 +357,26 @@ Public Class RowFilterBuilder
         _ColumnsCustomRowFilter = ""
         _ColumnsValuesFilters.Clear()
         _ColumnsCustomFilters.Clear()
-        RaiseFilterChanged(RowFilterChangeSource.All)
+        _SearchValue = Nothing
+        _CrossFilters.Clear()
+        _CrossSelectionFilters.Clear()
+        _DirectFilters.Clear()
+        _ViewerRowsSignature = Nothing
+        _ViewerRowsGetter = Nothing
+        _ViewerRows = Nothing
+        RaiseFilterChanged(RowFilterChangeSources.All)
     End Sub
 
     ''' <summary>
     ''' The combination is recomputed before raising, so handlers read the current
     ''' CompleteRowFilter.
     ''' </summary>
-    Private Sub RaiseFilterChanged(source As RowFilterChangeSource)
+    Private Sub RaiseFilterChanged(source As RowFilterChangeSources)
         CalculateCompleteRowFilter()
-        OnFilterChanged(New RowFilterChangedEventArgs(_CompleteRowFilter, source))
+        OnFilterChanged(New RowFilterChangeEventArgs(source))
     End Sub
 
-    Protected Sub OnFilterChanged(ByVal e As RowFilterChangedEventArgs)
+    Protected Sub OnFilterChanged(ByVal e As RowFilterChangeEventArgs)
         RaiseEvent FilterChanged(Me, e)
     End Sub
 
@@ -370,41 +388,165 @@ Public Class RowFilterBuilder
         Return value.Replace("'", "''")
     End Function
 
-End Class
+#Region " Search on the parent view "
 
-Public Class RowFilterChangedEventArgs
-    Inherits EventArgs
+    ''' <summary>
+    ''' The text searched in every column of the parent view; Nothing when there is no search.
+    ''' </summary>
+    Public ReadOnly Property SearchValue As String
+        Get
+            Return _SearchValue
+        End Get
+    End Property
+    Private _SearchValue As String
 
-    Public Sub New(filter As String, source As RowFilterChangeSource)
-        _RowFilter = filter
-        _ChangeSource = source
+    Public Sub SetSearchValue(value As String)
+        value = CleanSearchText(value, True)
+        If String.IsNullOrEmpty(value) Then
+            ClearSearchValue()
+            Return
+        End If
+        _SearchValue = value
+        SetSearchRowFilter(ParentView.Columns.Cast(Of DataColumn).ToArray(), value)
     End Sub
 
-    Public ReadOnly Property RowFilter As String
-        Get
-            Return _RowFilter
-        End Get
-    End Property
-    Private _RowFilter As String
+    Public Sub ClearSearchValue()
+        _SearchValue = Nothing
+        ResetSearchRowFilter()
+    End Sub
 
-    Public ReadOnly Property ChangeSource As RowFilterChangeSource
+    ''' <summary>
+    ''' The search text without control characters; with singleLine, line breaks and tabs become
+    ''' spaces. Clean text comes back unchanged.
+    ''' </summary>
+    Public Shared Function CleanSearchText(text As String, singleLine As Boolean) As String
+        If text Is Nothing Then Return Nothing
+        Dim sb As New Text.StringBuilder(text.Length)
+        For Each c As Char In text
+            If c = vbCr OrElse c = vbLf OrElse c = vbTab Then
+                If singleLine Then sb.Append(" "c) Else sb.Append(c)
+            ElseIf Not Char.IsControl(c) Then
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
+
+#End Region
+
+#Region " Cross filters from related views "
+
+    Private ReadOnly _CrossFilters As New Dictionary(Of Guid, ColumnCrossFilter)
+    Private ReadOnly _CrossSelectionFilters As New Dictionary(Of Guid, ColumnCrossFilter)
+
+    ''' <summary>
+    ''' Keeps the rows whose targetColumn holds one of the values, for the filter of sourceView.
+    ''' </summary>
+    Public Sub SetColumnCrossFilter(sourceView As SensDataView, sourceColumn As String, targetColumn As String, values As IEnumerable(Of String))
+        SetCross(_CrossFilters, sourceView, sourceColumn, targetColumn, values, RowFilterChangeSources.ColumnCross)
+    End Sub
+
+    Public Sub RemoveCrossFilter(sourceViewId As Guid)
+        If _CrossFilters.Remove(sourceViewId) Then RaiseFilterChanged(RowFilterChangeSources.ColumnCross)
+    End Sub
+
+    Public Function HasCrossFilter(sourceViewId As Guid) As Boolean
+        Return _CrossFilters.ContainsKey(sourceViewId)
+    End Function
+
+    ''' <summary>
+    ''' Same as SetColumnCrossFilter, for the selection of sourceView.
+    ''' </summary>
+    Public Sub SetColumnCrossSelectionFilter(sourceView As SensDataView, sourceColumn As String, targetColumn As String, values As IEnumerable(Of String))
+        SetCross(_CrossSelectionFilters, sourceView, sourceColumn, targetColumn, values, RowFilterChangeSources.ColumnCrossSelection)
+    End Sub
+
+    Public Sub RemoveCrossSelectionFilter(sourceViewId As Guid)
+        If _CrossSelectionFilters.Remove(sourceViewId) Then RaiseFilterChanged(RowFilterChangeSources.ColumnCrossSelection)
+    End Sub
+
+    Private Sub SetCross(filters As Dictionary(Of Guid, ColumnCrossFilter), sourceView As SensDataView, sourceColumn As String, targetColumn As String, values As IEnumerable(Of String), source As RowFilterChangeSources)
+        Dim f As New ColumnCrossFilter(sourceView, sourceColumn, targetColumn)
+        f.SetValues(values.ToArray())
+        filters(sourceView.ViewId) = f
+        RaiseFilterChanged(source)
+    End Sub
+
+    Public ReadOnly Property ColumnsCrossRowFilter As String
         Get
-            Return _ChangeSource
+            Return String.Join(" AND ", _CrossFilters.Values.Select(Function(f) CStr(f.RowFilter())))
         End Get
     End Property
-    Private _ChangeSource As RowFilterChangeSource
+
+    Public ReadOnly Property ColumnsCrossSelectionRowFilter As String
+        Get
+            Return String.Join(" AND ", _CrossSelectionFilters.Values.Select(Function(f) CStr(f.RowFilter())))
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True when the only filter of this builder is the cross filter from the view viewId.
+    ''' </summary>
+    Public Function IsSoleFilterSource(viewId As Guid) As Boolean
+        Return _CrossFilters.Count = 1 AndAlso _CrossFilters.ContainsKey(viewId) AndAlso _CrossSelectionFilters.Count = 0 AndAlso
+            _DirectFilters.Count = 0 AndAlso _ViewerRowsSignature Is Nothing AndAlso
+            String.IsNullOrEmpty(_SearchRowFilter) AndAlso String.IsNullOrEmpty(_ColumnsValuesRowFilter) AndAlso
+            String.IsNullOrEmpty(_ColumnsCustomRowFilter) AndAlso String.IsNullOrEmpty(_ViewerRowFilter)
+    End Function
+
+#End Region
+
+#Region " Direct filters and viewer rows "
+
+    Private ReadOnly _DirectFilters As New Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' Sets a row filter expression under a name; reset removes the other direct filters first.
+    ''' An empty expression removes the named filter.
+    ''' </summary>
+    Public Sub SetDirectFilter(name As String, filter As String, reset As Boolean)
+        If reset Then _DirectFilters.Clear()
+        If String.IsNullOrWhiteSpace(filter) Then
+            _DirectFilters.Remove(name)
+        Else
+            _DirectFilters(name) = filter
+        End If
+        RaiseFilterChanged(RowFilterChangeSources.Direct)
+    End Sub
+
+    Public ReadOnly Property DirectRowFilter As String
+        Get
+            Return String.Join(" AND ", _DirectFilters.Values.Select(Function(f) "(" & f & ")"))
+        End Get
+    End Property
+
+    Private _ViewerRowsSignature As String
+    Private _ViewerRowsGetter As Func(Of DataRow())
+    Private _ViewerRows As DataRow()
+
+    ''' <summary>
+    ''' Restricts the view to the rows matched by the viewer selection. The rows are read from
+    ''' getRows when first asked for; signature tells selections apart, and Nothing removes the
+    ''' restriction.
+    ''' </summary>
+    Public Sub SetViewerRows(signature As String, getRows As Func(Of DataRow()))
+        _ViewerRowsGetter = If(signature Is Nothing, Nothing, getRows)
+        _ViewerRows = Nothing
+        If signature Is Nothing AndAlso _ViewerRowsSignature Is Nothing Then Return
+        _ViewerRowsSignature = signature
+        RaiseFilterChanged(RowFilterChangeSources.Viewer)
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the viewer restriction, or Nothing when there is none.
+    ''' </summary>
+    Public Function GetViewerRows() As DataRow()
+        If _ViewerRows Is Nothing AndAlso _ViewerRowsGetter IsNot Nothing Then _ViewerRows = _ViewerRowsGetter()
+        Return _ViewerRows
+    End Function
+
+#End Region
+
 End Class
 
-''' <summary>
-''' Flag values. All = 15 is the OR of the four sources.
-''' </summary>
-<Flags>
-Public Enum RowFilterChangeSource
-    Unknown = 0
-    ColumnValues = 1
-    Search = 2
-    ColumnCustom = 4
-    Viewer = 8
-    All = 15
-End Enum
 End Namespace

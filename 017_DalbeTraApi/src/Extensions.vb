@@ -1,0 +1,85 @@
+Imports System.ComponentModel
+Imports System.Globalization
+Imports System.Runtime.CompilerServices
+
+Namespace DalbeTra.Api
+
+    ''' <summary>
+    ''' General extension methods of the library.
+    ''' </summary>
+    Public Module Extensions
+
+        ''' <summary>
+        ''' True for Nothing or for a sequence (list, array, dictionary, string...) with no item.
+        ''' </summary>
+        <Extension>
+        Public Function IsNullOrEmpty(Of T)(source As IEnumerable(Of T)) As Boolean
+            Return source Is Nothing OrElse Not source.Any()
+        End Function
+
+        <Extension>
+        Public Function IndexOf(Of T)(array As T(), value As T) As Integer
+            Return System.Array.IndexOf(array, value)
+        End Function
+
+        ''' <summary>
+        ''' True for the numeric types, and for dates too when includeDate is set.
+        ''' </summary>
+        <Extension>
+        Public Function IsNumericType(t As Type, Optional includeDate As Boolean = False) As Boolean
+            If t Is Nothing Then Return False
+            t = If(Nullable.GetUnderlyingType(t), t)
+            Select Case Type.GetTypeCode(t)
+                Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32,
+                     TypeCode.Int64, TypeCode.UInt64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                    Return True
+                Case TypeCode.DateTime
+                    Return includeDate
+                Case Else
+                    Return False
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' Parses text as a value of the numeric type t (current culture). False when it does not
+        ''' parse or t is not numeric.
+        ''' </summary>
+        <Extension>
+        Public Function TryParseNumeric(t As Type, text As String, ByRef value As Object) As Boolean
+            value = Nothing
+            If Not IsNumericType(t) Then Return False
+            Dim d As Decimal
+            If Not Decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then Return False
+            Dim u As Type = If(Nullable.GetUnderlyingType(t), t)
+            Select Case Type.GetTypeCode(u)
+                Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                Case Else
+                    If d <> Decimal.Truncate(d) Then Return False
+            End Select
+            Try
+                value = Convert.ChangeType(d, u, CultureInfo.CurrentCulture)
+                Return True
+            Catch ex As OverflowException
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' True when a list change adds, removes, moves or resets items; with includeItemChanged,
+        ''' also when an item changes.
+        ''' </summary>
+        <Extension>
+        Public Function StructureChanged(t As ListChangedType, Optional includeItemChanged As Boolean = False) As Boolean
+            Select Case t
+                Case ListChangedType.ItemAdded, ListChangedType.ItemDeleted, ListChangedType.ItemMoved, ListChangedType.Reset
+                    Return True
+                Case ListChangedType.ItemChanged
+                    Return includeItemChanged
+                Case Else
+                    Return False
+            End Select
+        End Function
+
+    End Module
+
+End Namespace
