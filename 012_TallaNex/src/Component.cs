@@ -210,11 +210,11 @@ namespace TallaNex
         /// </summary>
         static Pango.Geometry.PolygonFormatter polyf = new Pango.Geometry.PolygonFormatter()
         {
-            CoordinateFormat = Pango.Geometry.CoordinateFormat.Double,
+            CoordinateFormat = Pango.Geometry.CoordinateFormat.XYZ,
             Format = "#.000",
             Scale = 1,
             CoordinateSeparator = " ",
-            SagMethod = Pango.Geometry.PolygonOptimization.Optimized,
+            SagMethod = Pango.Geometry.PolygonOptimization.OptimizedProportional,
             MaxSag = 0.05,
             PointsSeparator = ", "
         };

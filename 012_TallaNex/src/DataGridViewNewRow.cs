@@ -95,7 +95,7 @@ namespace TallaNex
                 // Drops the bottom border so the label row reads as a link rather than a grid
                 // line.
                 e.AdvancedBorderStyle.Bottom = DataGridViewAdvancedCellBorderStyle.None;
-                e.CellStyle.Override(NewRowStyle);
+                e.CellStyle.Override(NewRowStyle, false);
 
                 // While hovered, the label takes the selection fore color even though the row is
                 // not selected.

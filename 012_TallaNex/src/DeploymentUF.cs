@@ -63,9 +63,10 @@ namespace TallaNex
                 // Holding Ctrl while clicking writes the script to a file instead of deploying to
                 // the database.
                 var ctrl = (Control.ModifierKeys & Keys.Control) == Keys.Control;
+                string msg = null;
 
                 // Holding Ctrl skips this warning, because the script is only saved and not run.
-                if (!ctrl && IsUpgrade && _Store.GetVersionCompatibility(out _).IsBreakingUpdate())
+                if (!ctrl && IsUpgrade && _Store.GetVersionCompatibility(ref msg).IsBreakingUpdate())
                 {
 
                     if (MessageBox.Show("FINAL WARNING that this upgrade will require all users to upgrade their app to this version of TallaNex to continue using this Dumpster."

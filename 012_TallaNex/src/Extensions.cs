@@ -181,5 +181,15 @@ namespace TallaNex
         /// for emptiness.
         /// </summary>
         public static bool IsNullOrEmpty<T>(this IEnumerable<T> enumerable) => enumerable == null || enumerable.Count() == 0;
+
+        /// <summary>
+        /// The type and message of the exception and of each inner exception (all those of an
+        /// AggregateException), one per line, indented by depth.
+        /// </summary>
+        public static string ToDetailedString(this Exception e, int depth = 0)
+        {
+            var inner = e is AggregateException ae ? ae.InnerExceptions : (IEnumerable<Exception>)new[] { e.InnerException }.Where(x => x != null);
+            return new string(' ', 2 * depth) + e.GetType().Name + ": " + e.Message + string.Concat(inner.Select(x => "\r\n" + x.ToDetailedString(depth + 1)));
+        }
     }
 }

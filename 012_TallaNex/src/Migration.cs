@@ -64,7 +64,7 @@ namespace TallaNex
         }
         public static bool IsCompatible(this VersionCompatibility vc)
         {
-            // Mandatory updates block use. NoUpdate and optional updates leave the versions
+            // Mandatory updates block use. None and optional updates leave the versions
             // compatible.
             switch (vc)
             { 
@@ -76,8 +76,8 @@ namespace TallaNex
         }
         public static bool HasSchemaUpdate(this VersionCompatibility vc)
         {
-            // Every value except NoUpdate and MandatoryApp carries a schema change.
-            return vc != VersionCompatibility.NoUpdate && vc != VersionCompatibility.MandatoryApp;
+            // Every value except None and MandatoryApp carries a schema change.
+            return vc != VersionCompatibility.None && vc != VersionCompatibility.MandatoryApp;
         }
 
     }

@@ -4,6 +4,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Forms;
 using Autodesk.Navisworks.Api;
+using NWUnits = Autodesk.Navisworks.Api.Units;
 
 namespace TallaNex
 {
@@ -164,7 +165,7 @@ namespace TallaNex
 
     public static double UnitScaleFactor()
     {
-      return UnitConversion.ScaleFactor(Autodesk.Navisworks.Api.Application.ActiveDocument.Units, Units.Meters);
+      return UnitConversion.ScaleFactor(Autodesk.Navisworks.Api.Application.ActiveDocument.Units, NWUnits.Meters);
     }
 
     public static VariantData VariantFromString(this string value, VariantDataType targettype)
@@ -220,19 +221,19 @@ namespace TallaNex
 
     public static string Unit(this DataProperty prop, bool si) => prop.Value.Unit(si);
 
-    private static Dictionary<Units, string> _NWUnitsMap = new Dictionary<Units, string>()
+    private static Dictionary<NWUnits, string> _NWUnitsMap = new Dictionary<NWUnits, string>()
     {
-      { Units.Centimeters, "cm" },
-      { Units.Feet, "ft" },
-      { Units.Inches, "in" },
-      { Units.Kilometers, "km" },
-      { Units.Meters, "m" },
-      { Units.Microinches, "µin" },
-      { Units.Micrometers, "µm" },
-      { Units.Miles, "mi" },
-      { Units.Millimeters, "mm" },
-      { Units.Mils, "mil" },
-      { Units.Yards, "yd" }
+      { NWUnits.Centimeters, "cm" },
+      { NWUnits.Feet, "ft" },
+      { NWUnits.Inches, "in" },
+      { NWUnits.Kilometers, "km" },
+      { NWUnits.Meters, "m" },
+      { NWUnits.Microinches, "µin" },
+      { NWUnits.Micrometers, "µm" },
+      { NWUnits.Miles, "mi" },
+      { NWUnits.Millimeters, "mm" },
+      { NWUnits.Mils, "mil" },
+      { NWUnits.Yards, "yd" }
     };
 
     public static string Unit(this VariantData value, bool si)
@@ -259,7 +260,7 @@ namespace TallaNex
       // The bounding box is computed from the items and then scaled per axis by the
       // document-to-metre factor.
       var bounds = Items.BoundingBox(true);
-      double scale = UnitConversion.ScaleFactor(Autodesk.Navisworks.Api.Application.ActiveDocument.Units, Units.Meters);
+      double scale = UnitConversion.ScaleFactor(Autodesk.Navisworks.Api.Application.ActiveDocument.Units, NWUnits.Meters);
       return new BoundingBox3D(
           new Point3D(bounds.Min.X * scale, bounds.Min.Y * scale, bounds.Min.Z * scale),
           new Point3D(bounds.Max.X * scale, bounds.Max.Y * scale, bounds.Max.Z * scale));

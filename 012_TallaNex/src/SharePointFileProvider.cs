@@ -1,8 +1,8 @@
 using Microsoft.SharePoint.Client;
-using OfficeDevPnP.Core;
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Net;
 using System.Text;
 
 namespace TallaNex
@@ -25,7 +25,7 @@ namespace TallaNex
       this._TimeLastModified = _spFile.TimeLastModified.TruncatedDate();
       this._FileSize = _spFile.Length;
       this._Author = _spFile.Author.UserPrincipalName;
-      this._Version = _spFile.UIVersionLabel;
+      this._SystemVersion = _spFile.UIVersionLabel;
     }
 
     /// <summary>
@@ -297,6 +297,100 @@ namespace TallaNex
       }
     }
   }
+  /// <summary>
+  /// Resolves the files of a SharePoint document library folder and its sub folders, signed in with
+  /// the user's network credentials. With IndexHistory, the earlier versions of each file are
+  /// listed too; their patterns are read from the file's own URL.
+  /// </summary>
+  public class SharePointFileProvider : ITallaNexFileProvider
+  {
+    private readonly Dictionary<string, TallaNexFile> _Files = new Dictionary<string, TallaNexFile>(StringComparer.InvariantCultureIgnoreCase);
+
+    /// <summary>
+    /// Any http(s) address, also once the normalisation has reduced its "//" to "/".
+    /// </summary>
+    public static bool IsSharepointPath(string path)
+      => path != null && (path.StartsWith("http:", StringComparison.InvariantCultureIgnoreCase) || path.StartsWith("https:", StringComparison.InvariantCultureIgnoreCase));
+
+    /// <summary>
+    /// Turns a SharePoint address as copied from the browser into the folder's plain URL: a
+    /// library view such as ".../Forms/AllItems.aspx?id=/sites/p/Docs/A" gives
+    /// "https://host/sites/p/Docs/A". The address is unescaped and its "//" restored; other paths
+    /// are returned as they are.
+    /// </summary>
+    public static string cleanSharePointUrl(string url)
+    {
+      if (!IsSharepointPath(url)) return url;
+      var m = System.Text.RegularExpressions.Regex.Match(Uri.UnescapeDataString(url), @"^(https?):/+([^/?]+)([^?]*)(?:\?(.*))?$", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+      if (!m.Success) return url;
+      string path = m.Groups[3].Value;
+      var folder = System.Text.RegularExpressions.Regex.Match(m.Groups[4].Value, @"(?:^|&)(?:id|RootFolder)=([^&]+)", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+      if (folder.Success) path = folder.Groups[1].Value;
+      return m.Groups[1].Value.ToLowerInvariant() + "://" + m.Groups[2].Value + path.TrimEnd('/');
+    }
+
+    /// <summary>
+    /// The site of a folder URL: the first two levels under /sites/ or /teams/, else the host.
+    /// </summary>
+    private static string GetSiteUrl(Uri folder)
+    {
+      string[] levels = folder.AbsolutePath.Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries);
+      bool isSite = levels.Length > 1 && (levels[0].Equals("sites", StringComparison.InvariantCultureIgnoreCase) || levels[0].Equals("teams", StringComparison.InvariantCultureIgnoreCase));
+      return folder.GetLeftPart(UriPartial.Authority) + (isSite ? "/" + levels[0] + "/" + levels[1] : "");
+    }
+
+    /// <summary>
+    /// Returns null when cancelled, like the Explorer provider.
+    /// </summary>
+    public IEnumerable<TallaNexFile> ResolveFiles(Indexer indexer, IReportProgress p)
+    {
+      _Files.Clear();
+      foreach (string dir in indexer.Dirs.Select(d => cleanSharePointUrl(d)).Where(d => !indexer.Options.Exclude(d, true)))
+      {
+        var folderUri = new Uri(dir);
+        // The context stays open: the files download through it when they are indexed.
+        var ctx = new ClientContext(GetSiteUrl(folderUri)) { Credentials = CredentialCache.DefaultNetworkCredentials };
+        if (!AddFolderFiles(ctx, ctx.Web.GetFolderByServerRelativeUrl(Uri.UnescapeDataString(folderUri.AbsolutePath)), indexer, p))
+          return null;
+      }
+      return _Files.Values.ToList();
+    }
+
+    private bool AddFolderFiles(ClientContext ctx, Folder folder, Indexer indexer, IReportProgress p)
+    {
+      if (p.IsCanceled) return false;
+      ctx.Load(folder.Files);
+      ctx.Load(folder.Folders);
+      ctx.ExecuteQuery();
+      string host = new Uri(ctx.Url).GetLeftPart(UriPartial.Authority);
+      foreach (File file in folder.Files)
+      {
+        string fileUrl = host + file.ServerRelativeUrl;
+        if (indexer.Options.Exclude(fileUrl)) continue;
+        ctx.Load(file.Author);
+        ctx.Load(file.Versions);
+        ctx.ExecuteQuery();
+        _Files[fileUrl] = new SharePointFile(file, fileUrl);
+        if (!indexer.Options.IndexHistory) continue;
+        foreach (FileVersion version in file.Versions)
+        {
+          string versionUrl = ctx.Url.TrimEnd('/') + "/" + version.Url;
+          _Files[versionUrl] = new SharePointVersionFile(version, versionUrl, fileUrl);
+        }
+      }
+      foreach (Folder sub in folder.Folders)
+        if (!indexer.Options.Exclude(host + sub.ServerRelativeUrl, true) && !AddFolderFiles(ctx, sub, indexer, p))
+          return false;
+      return true;
+    }
+
+    /// <summary>
+    /// Downloads the resolved file at that address into the local SharePoint cache.
+    /// </summary>
+    public string GetSystemFile(string FileName) => _Files[FileName].GetLocalFilePath();
+    public string GetVirtualRoot(string BaseRoot) => cleanSharePointUrl(BaseRoot);
+  }
+
   public class ExplorerFileProvider : ITallaNexFileProvider
   {
     /// <summary>
@@ -356,7 +450,8 @@ namespace TallaNex
 
       System.Text.StringBuilder sb = new System.Text.StringBuilder(500);
       int size = 500;
-      WNetGetConnection(drive, sb, ref size);
+      // Without mpr.dll (off Windows) no drive is mapped, as when WNetGetConnection fails.
+      try { WNetGetConnection(drive, sb, ref size); } catch (DllNotFoundException) { }
 
       string unc = sb.ToString();
       if (String.IsNullOrEmpty(unc))

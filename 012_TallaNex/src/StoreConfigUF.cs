@@ -131,12 +131,12 @@ namespace TallaNex
             switch (res)
             {
                 case DialogResult.Yes:
-                    fileNames.ForEach(f => _Dumpsters.LoadFile(f, append: true));
+                    fileNames.ForEach(f => _Dumpsters.LoadFile(f, merge: true));
                     break;
                 case DialogResult.No:
                     // Replacing the list uses only the last selected file; any other files are
                     // ignored. Cancel leaves the list unchanged.
-                    _Dumpsters.LoadFile(fileNames.Last(), append: false);
+                    _Dumpsters.LoadFile(fileNames.Last(), merge: false);
 
                     if (MessageBox.Show("Do you want to link the imported file as a Shared Configuration?\r\n\r\n(Multiple users with the same 'TALLANEX_STORES_FILEPATH' env variable share their Dumpsters configuration)", 
                         "TallaNex - Shared Configuration", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.Yes)
@@ -282,7 +282,7 @@ namespace TallaNex
                 VersionLbl.Text = String.Format("v {0}", _dumpsterVersion.SchemaVersion);
 
                 string compatibilityMsg = null;
-                var compatibility = store.GetVersionCompatibility(out compatibilityMsg);
+                var compatibility = store.GetVersionCompatibility(ref compatibilityMsg);
                 switch (compatibility)
                 {
                     case VersionCompatibility.MandatoryApp:

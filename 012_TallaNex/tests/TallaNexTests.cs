@@ -1,0 +1,107 @@
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Threading;
+using Xunit;
+
+namespace TallaNex.Tests
+{
+    public class TallaNexTests
+    {
+        class NoCancel : IReportProgress { public bool IsCanceled => false; }
+
+        [Fact]
+        public void IndexerFindsRepositoryFilesAndTheirPathAttributes()
+        {
+            string root = Path.Combine(Path.GetTempPath(), "TallaNexTests", Path.GetRandomFileName(), "Models");
+            foreach (var f in new[] { @"TowerA/ARC/TA-ARC-L01_P01.nwc", @"TowerB/MEP/TB-MEP-L02_C01.nwd", @"TowerB/MEP/notes.txt", @"Old/TA-ARC-L01_P00.nwc" })
+            {
+                Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(root, f)));
+                File.WriteAllText(Path.Combine(root, f), f);
+            }
+            var indexer = new Indexer();
+            indexer.ParseParameters(new[] { "--connection=Server=127.0.0.1", "--project=1", "--root=" + root, "--filter=*.nwc,*.nwd", "--folderexlcusion=Old",
+                "--area=1", "--discipline=2", "--revision=f[_]l", "--retainDays=90", "--maxexponent=5", "--maxmixed=25", "--logfile=" + Path.Combine(root, "..", "log.txt"), root });
+
+            // What Indexer.__Index does past its licence check.
+            var files = indexer.FileProvider.ResolveFiles(indexer, new NoCancel()).ToList();
+            files.ForEach(f => f.ParsePatterns(indexer.Options, indexer.FileProvider.GetVirtualRoot(indexer.Options.NormalisedFolderRoot)));
+
+            Assert.Equal(new[] { "TA-ARC-L01_# TowerA ARC P01", "TB-MEP-L02_# TowerB MEP C01" },
+                files.Select(f => $"{f.ModelKey} {f.Area} {f.Discipline} {f.Revision}").OrderBy(s => s));
+        }
+
+        [Fact]
+        public void IndexerFindsSharePointFilesWithTheirVersions()
+        {
+            string data = Path.Combine(Path.GetTempPath(), "TallaNexTests", Path.GetRandomFileName());
+            string arc = Path.Combine(data, "sites", "p", "Shared Documents", "TowerA", "ARC");
+            Directory.CreateDirectory(Path.Combine(arc, "_versions", "1.0"));
+            File.WriteAllText(Path.Combine(arc, "TA-ARC-L01_P02.nwc"), "current");
+            File.WriteAllText(Path.Combine(arc, "_versions", "1.0", "TA-ARC-L01_P02.nwc"), "first");
+            File.WriteAllText(Path.Combine(arc, "readme.txt"), "not a model");
+            var free = new TcpListener(IPAddress.Loopback, 0);
+            free.Start();
+            string url = $"http://127.0.0.1:{((IPEndPoint)free.LocalEndpoint).Port}/";
+            free.Stop();
+            new Thread(() => SharePointServer.Program.Main(new[] { url, data })) { IsBackground = true }.Start();
+            Thread.Sleep(1000);
+
+            var indexer = new Indexer();
+            indexer.ParseParameters(new[] { "--connection=Server=127.0.0.1", "--project=1", "--root=" + url + "sites/p/Shared%20Documents", "--filter=*.nwc", "--history",
+                "--area=1", "--discipline=2", "--revision=f[_]l", "--retainDays=90", "--maxexponent=5", "--maxmixed=25", "--logfile=" + Path.Combine(data, "log.txt") });
+            // As TallaNexIndexingAddin.Execute does when no path is given.
+            indexer.Dirs.Add(indexer.Options.NormalisedFolderRoot);
+            var files = indexer.FileProvider.ResolveFiles(indexer, new NoCancel()).ToList();
+            files.ForEach(f => f.ParsePatterns(indexer.Options, indexer.FileProvider.GetVirtualRoot(indexer.Options.NormalisedFolderRoot)));
+
+            Assert.Equal(new[] { "TowerA ARC P02 2.0 current", "TowerA ARC P02 1.0 first" },
+                files.Select(f => $"{f.Area} {f.Discipline} {f.Revision} {f.Version} {File.ReadAllText(indexer.FileProvider.GetSystemFile(f.ResourceAddress))}"));
+        }
+
+        [Fact]
+        public void PatternsPickLevelsAndFileNameParts()
+        {
+            const string root = @"C:\Proj\Models";
+            const string file = @"C:\Proj\Models\TowerA\ARC\TA-ARC-L01_P01.nwc";
+            Assert.Equal("Models", PatternHelpers.TryGetPathAttributes(root, file, "0"));
+            Assert.Equal("Proj", PatternHelpers.TryGetPathAttributes(root, file, "-1"));
+            Assert.Equal("ARC", PatternHelpers.TryGetPathAttributes(root, file, "l"));
+            Assert.Equal("L01", PatternHelpers.TryGetPathAttributes(root, file, "f[-_]l-1"));
+            Assert.Equal(@"TowerA\TA-ARC-L01_P01", PatternHelpers.TryGetPathAttributes(root, file, @"1\f[.]1"));
+            Assert.Equal("A", PatternHelpers.TryGetPathAttributes("https://host/sites/p/Docs", "https://host/sites/p/Docs/A/x_1.nwc", "1"));
+            Assert.True(PatternHelpers.UseFileParts(@"1\f[_]2"));
+            Assert.False(PatternHelpers.UseFileParts(@"1\l"));
+        }
+
+        [Fact]
+        public void PatternsThatDoNotFitThePathGiveNothing()
+        {
+            const string file = @"C:\Proj\Models\TowerA\TA-ARC.nwc";
+            Assert.Equal("", PatternHelpers.TryGetPathAttributes(@"C:\Proj\Models", file, "2"));
+            Assert.Equal("", PatternHelpers.TryGetPathAttributes(@"C:\Proj\Models", file, "f[-]3"));
+            Assert.Equal("", PatternHelpers.TryGetPathAttributes(@"C:\Proj\Models", file, "x"));
+            Assert.Equal("", PatternHelpers.TryGetPathAttributes(@"C:\Other", file, "1"));
+        }
+
+        [Fact]
+        public void StoresExportToXmlAndImportBack()
+        {
+            var stores = new DumpsterList
+            {
+                new SQLDumpster("Server=db1;Database=Models", "dss") { StoreName = "Main", TimeoutSeconds = 60 },
+                new SQLDumpster("Server=db2", "dbo") { StoreName = "Backup" }
+            };
+            string file = Path.GetTempFileName();
+            stores.SaveAs(file);
+
+            var imported = new DumpsterList();
+            imported.LoadFile(file);
+            Assert.Equal(new[] { "Main|Server=db1;Database=Models|dss|60", "Backup|Server=db2|dbo|300" },
+                imported.Select(d => $"{d.StoreName}|{d.ConnectionString}|{d.Schema}|{d.TimeoutSeconds}"));
+            imported.LoadFile(file, merge: true);
+            Assert.Equal(new[] { "Main", "Backup", "Main", "Backup" }, imported.Select(d => d.StoreName));
+        }
+    }
+}
