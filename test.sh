@@ -8,7 +8,10 @@ export MONO_IOMAP=all
 dotnet build DalbeTra.slnx -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0; failed=0
-for dll in */tests/bin/Debug/net48/*[.-]Tests.dll; do
+for proj in */tests/*.Tests.*proj; do
+  name=$(grep -oP '(?<=<AssemblyName>)[^<]+' "$proj" || basename "${proj%.*}")
+  dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
+  grep -q "$proj" <(sed 's#\\#/#g' DalbeTra.slnx) || continue
   out=$(cd "$(dirname "$dll")" && timeout 1200 mono "$runner" "$(basename "$dll")" -noshadow 2>&1)
   echo "$out" | grep -vE "^\s+at |^\s*$" | tail -40
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)

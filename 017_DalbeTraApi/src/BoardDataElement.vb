@@ -325,6 +325,7 @@ Public Module BoardDataElementExtensions
         Return DirectCast(Element, BoardDataElement)
     End Function
 
+    <Runtime.CompilerServices.Extension>
     Public Function IsDataElement(Type As Type) As Boolean
         Return Type.IsSubclassOf(GetType(BoardDataElement))
     End Function

@@ -332,13 +332,14 @@ Namespace DalbeTra.Api
 
         ''' <summary>
         ''' Makes every value of the data an explicit value; values already listed keep their
-        ''' appearance.
+        ''' appearance. With colorize, every explicit value then gets a colour (AutoColorize).
         ''' </summary>
-        Public Sub UseAllValues()
+        Public Sub UseAllValues(Optional colorize As Boolean = False)
             Dim known As New HashSet(Of String)(ColoredValues.Select(Function(v) v.StringValue))
             For Each v In DataValues().OrderBy(Function(s) s, New SmartStringComparer)
                 If known.Add(v) Then ColoredValues.Add(New ColorValue(v))
             Next
+            If colorize Then AutoColorize(False)
         End Sub
 
         ''' <summary>

@@ -137,6 +137,8 @@ Namespace DalbeTra.Api
             If Not String.IsNullOrWhiteSpace(FilePath) AndAlso File.Exists(FilePath) Then Return FilePath
             Dim input As New TransferInput(INPUT_FILE, GetType(String), FilePath, ".csv", "Text files|*.csv;*.txt") With {.Flag = TransferInputFlags.OpenFile}
             OnInputsNeeded(New TransferInputsNeededEventArgs(input))
+            ' The file dialog gives the chosen files as an array.
+            If TypeOf input.Value Is String() Then Return DirectCast(input.Value, String()).FirstOrDefault()
             Return CStr(input.Value)
         End Function
 

@@ -378,6 +378,7 @@ Namespace DalbeTra.Api
         ''' These are the directions whose target view is edited and needs a refresh after
         ''' OnExecute. Every other direction returns False.
         ''' </summary>
+        <Runtime.CompilerServices.Extension>
         Public Function CanEditView(d As TransferDirection) As Boolean
             Select Case d
                 Case TransferDirection.ViewerToView, TransferDirection.ViewToView, TransferDirection.ViewImport

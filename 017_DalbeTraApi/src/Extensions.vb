@@ -17,6 +17,24 @@ Namespace DalbeTra.Api
             Return source Is Nothing OrElse Not source.Any()
         End Function
 
+        ''' <summary>
+        ''' True for Nothing, for no item, or when every item is blank (Nothing, empty or white).
+        ''' </summary>
+        <Extension>
+        Public Function IsNullOrEmptyOrHollow(source As IEnumerable(Of String)) As Boolean
+            Return source Is Nothing OrElse source.All(AddressOf String.IsNullOrWhiteSpace)
+        End Function
+
+        ''' <summary>
+        ''' Moves the item at oldIndex to newIndex; the items between shift by one.
+        ''' </summary>
+        <Extension>
+        Public Sub Move(Of T)(list As IList(Of T), oldIndex As Integer, newIndex As Integer)
+            Dim item As T = list(oldIndex)
+            list.RemoveAt(oldIndex)
+            list.Insert(newIndex, item)
+        End Sub
+
         <Extension>
         Public Function IndexOf(Of T)(array As T(), value As T) As Integer
             Return System.Array.IndexOf(array, value)

@@ -184,9 +184,9 @@ Public Class RowFilterBuilder
     ''' <summary>
     ''' Replaces the column's values. An empty or Nothing array leaves the column unfiltered.
     ''' </summary>
-    Public Sub SetColumnValuesFilter(ColumnName As String, FilteredValues As String(), included As Boolean)
+    Public Sub SetColumnValuesFilter(ColumnName As String, FilteredValues As String(), included As Boolean, Optional merge As Boolean = False)
         Dim cvf = GetColumnValuesFilter(ColumnName, True)
-        cvf.SetValues(FilteredValues, included, False)
+        cvf.SetValues(FilteredValues, included, merge)
         CalculateColumnsValuesRowFilter()
     End Sub
 
@@ -319,6 +319,10 @@ Public Class RowFilterBuilder
         End Get
     End Property
     Private _CompleteRowFilter As String
+
+    Public Function HasFilter() As Boolean
+        Return Not String.IsNullOrEmpty(_CompleteRowFilter)
+    End Function
 
     ''' <summary>
     ''' Each non-empty part is wrapped in parentheses so OR inside a part cannot bind across the

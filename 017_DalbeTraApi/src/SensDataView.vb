@@ -870,12 +870,12 @@ Public MustInherit Class SensDataView
         Return DistinctValues(FilteredRecords, columnName).ToList
     End Function
 
-    Public Function ColumnDistinctStringValues(columnName As String) As String()
-        Return DistinctValues(AllRecords, columnName).Select(Function(v) ConvertUtils.ToStringNullBlank(v, True)).Distinct.ToArray
+    Public Function ColumnDistinctStringValues(columnName As String) As List(Of String)
+        Return DistinctValues(AllRecords, columnName).Select(Function(v) ConvertUtils.ToStringNullBlank(v, True)).Distinct.ToList
     End Function
 
-    Public Function ColumnDistinctActiveStringValues(columnName As String) As String()
-        Return ColumnDistinctActiveValues(columnName).Select(Function(v) ConvertUtils.ToStringNullBlank(v, True)).Distinct.ToArray
+    Public Function ColumnDistinctActiveStringValues(columnName As String) As List(Of String)
+        Return ColumnDistinctActiveValues(columnName).Select(Function(v) ConvertUtils.ToStringNullBlank(v, True)).Distinct.ToList
     End Function
 #End Region
 

@@ -65,6 +65,19 @@ Namespace DalbeTra.Api
         End Function
 
         ''' <summary>
+        ''' The words of text, of at least minLength characters, that other holds too (any case),
+        ''' in text's order: "Start Date" and "End Date" give {"Date"}.
+        ''' </summary>
+        <Extension>
+        Public Function CommonWords(text As String, other As String, minLength As Integer) As String()
+            Dim separators As Char() = {" "c, "_"c, "-"c, "."c, ControlChars.Cr, ControlChars.Lf, ControlChars.Tab}
+            Dim otherWords As New HashSet(Of String)(If(other, "").Split(separators, StringSplitOptions.RemoveEmptyEntries), StringComparer.OrdinalIgnoreCase)
+            Return If(text, "").Split(separators, StringSplitOptions.RemoveEmptyEntries).
+                Where(Function(w) w.Length >= minLength AndAlso otherWords.Contains(w)).
+                Distinct(StringComparer.OrdinalIgnoreCase).ToArray()
+        End Function
+
+        ''' <summary>
         ''' Reverse of JoinQualify.
         ''' </summary>
         <Extension>

@@ -1,7 +1,8 @@
 Namespace DalbeTra.Api
 
     ''' <summary>
-    ''' GetViewTransfers sorts on these values descending, so ViewImport comes first.
+    ''' GetViewTransfers sorts on these values descending, so ViewImport comes first. The model
+    ''' (viewer) imports from a view and exports into one; the aliases share the values.
     ''' </summary>
     Public Enum TransferDirection
         ViewToViewer = 0
@@ -9,6 +10,9 @@ Namespace DalbeTra.Api
         ViewToView = 2
         ViewExport = 3
         ViewImport = 4
+        ModelImport = ViewToViewer
+        ModelExport = ViewerToView
+        CrossViewTransfer = ViewToView
     End Enum
 
 End Namespace

@@ -40,16 +40,16 @@ Public Class BoardAppearanceEditor
 
         If _Board IsNot Nothing Then
             BackColorBtn.Color = _Board.BackColor
-            Bind(BackColorBtn, "Color", _Board, "BackColor")
+            GuiUtils.Bind(BackColorBtn, "Color", _Board, "BackColor")
             ElementsSpacingNud.NumericUpDownControl.Value = _Board.ElementsSpacing
-            Bind(ElementsSpacingNud.NumericUpDownControl, "Value", _Board, "ElementsSpacing")
+            GuiUtils.Bind(ElementsSpacingNud.NumericUpDownControl, "Value", _Board, "ElementsSpacing")
 
             BindEdgeStyle(_Board.Header, HeaderCbx, HeaderExtentNud)
             BindEdgeStyle(_Board.SideBarLeft, LeftSideBarCBx, LeftSideBarExtentNud)
             BindEdgeStyle(_Board.SideBarRight, RightSideBarCBx, RightSideBarExtentNud)
             BindEdgeStyle(_Board.Footer, FooterCBx, FooterExtentNud)
             IgnoreIdMatchWarningsCBX.Checked = _Board.IgnoreIdMatchWarnings
-            Bind(IgnoreIdMatchWarningsCBX, "Checked", _Board, "IgnoreIdMatchWarnings")
+            GuiUtils.Bind(IgnoreIdMatchWarningsCBX, "Checked", _Board, "IgnoreIdMatchWarnings")
 
             AddHandler _Board.PropertyChanged, AddressOf Board_PropertyChanged
         End If
@@ -65,9 +65,9 @@ Public Class BoardAppearanceEditor
         ' Setting Checked raises CheckedChanged when the value changes, which shows or hides the
         ' extent box.
         Cbx.Checked = Style.Absolute
-        Bind(Cbx, "Checked", Style, "Absolute", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(Cbx, "Checked", Style, "Absolute", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         Nud.Value = Style.Extent
-        Bind(Nud, "Value", Style, "Extent", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(Nud, "Value", Style, "Extent", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
     End Sub
 
     Private Sub Board_PropertyChanged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs)

@@ -19,7 +19,7 @@ Public Class BookmarkConfigurationUF
 
         ' Each box carries exactly one location flag, which is read back in
         ' SetLocationCBxCheckState and UpdateBookmarkLocations.
-        Me.ToolbarMenuCBx.Tag = BookmarkLocations.ToolbarMenu
+        Me.ToolbarMenuCBx.Tag = BookmarkLocations.ToolbarMenus
         Me.ToolbarStandaloneCBx.Tag = BookmarkLocations.ToolbarStandalone
 
         'Make the Buttons Columns empty, but set the right height for the datagridview rows

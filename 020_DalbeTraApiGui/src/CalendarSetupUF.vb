@@ -36,12 +36,12 @@ Public Class CalendarSetupUF
         AddHandler CType(_Calendar, XmlSerializable).PropertyChanged, AddressOf Calendar_PropertyChanged
 
         ' Set form style
-        Style.ApplyDalbeTraStyle(Me.WeekDaysDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(Me.WeekDaysDG)
         ' Only the designer columns are shown, bound by their DataPropertyName.
         Me.WeekDaysDG.AutoGenerateColumns = False
         Me.WeekDaysDG.DataSource = Me._Calendar.WorkWeek
 
-        Style.ApplyDalbeTraStyle(Me.HolidaysDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(Me.HolidaysDG)
         Me.HolidaysDG.AutoGenerateColumns = False
         Me.HolidaysDG.DataSource = Me._Calendar.Holidays
     End Sub

@@ -965,7 +965,7 @@ Public Class Canvas : Inherits UserControl
             Else
 
                 ' Paste(Giving proper priority to paste over new element addition)
-                Dim element As BoardElement = Utils.GetUserBoardElement(True, False)
+                Dim element As BoardElement = GuiUtilities.GetUserBoardElement(True, False)
 
                 ' With no board element in the clipboard the dragged element itself is added;
                 ' otherwise the clipboard element wins and takes the dragged one's configuration.

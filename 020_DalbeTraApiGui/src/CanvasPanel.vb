@@ -279,7 +279,7 @@ Public Class CanvasPanel
 
     Private _CrossFilterEventsSuspended As Boolean = False
 
-    Public Property CrossfilterEventsSuspended As Boolean
+    Public Property CrossfilterEventsSuspended As Boolean Implements ICrossFilteringControl.CrossfilterEventsSuspended
         Get
             Return _CrossFilterEventsSuspended
         End Get

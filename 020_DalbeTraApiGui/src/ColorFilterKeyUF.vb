@@ -18,7 +18,7 @@ Public Class ColorFilterKeyUF
         ' The combo needs a binding context before its DataSource is set, or the list stays empty
         ' and the SelectedItem set in BindFilter has nothing to match.
         KeyLayoutMI.ComboBox.BindingContext = Me.BindingContext
-        KeyLayoutMI.ComboBox.DataSource = System.Enum.GetValues(GetType(DalbeTra.Api.Gui.ColorFilterKeyLayout))
+        KeyLayoutMI.ComboBox.DataSource = System.Enum.GetValues(GetType(ColorFilterKeyLayout))
 
         ' Keeps the pin check in step with the TopMost value set by the designer.
         PinBtn.Checked = TopMost

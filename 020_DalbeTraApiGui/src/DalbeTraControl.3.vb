@@ -8,7 +8,6 @@ Partial Public Class DalbeTraControl
 
     Dim _hideBrandingFlag As Boolean = False
     Dim _hideBrandingCount As Integer = 0
-    Dim _CachedFilterBuilders As New RowFilterBuilderList
     Private _SearchDebouncer As New Debouncer(AddressOf __SetSearchValue, 250)
 
     ''' <summary>

@@ -358,7 +358,7 @@ Partial Public Class DalbeTraControl
         Try
             ' A valid server licence opens the level menu with the current level ticked. Any other
             ' state opens the licence dialog.
-            If LicenceHolder.Holder.HasValidLicence(False) AndAlso LicenceHolder.Holder.Mode = LicenceMode.Server Then
+            If LicenceHolder.Holder.HasValidLicence(False) AndAlso LicenceHolder.Holder.Mode = LicenceMode.Floating Then
                 LicViewerMI.Checked = LicenceHolder.Holder.LicenceLevel = LicenceLevel.Viewer
                 LicContributorMI.Checked = LicenceHolder.Holder.LicenceLevel = LicenceLevel.Contributor
                 LicDeveloperMI.Checked = LicenceHolder.Holder.LicenceLevel = LicenceLevel.Developer
@@ -394,7 +394,7 @@ Partial Public Class DalbeTraControl
     ''' </summary>
     Private Sub TrySetServerLicenceType(Type As IxleRel.Api.LicenceType)
         Try
-            If LicenceHolder.Holder.Mode = LicenceMode.Server Then
+            If LicenceHolder.Holder.Mode = LicenceMode.Floating Then
                 LicenceHolder.Holder.GetLicenceFromServer(LicenceHolder.Holder.ServerAddress, Type)
 
             End If
@@ -426,7 +426,7 @@ Partial Public Class DalbeTraControl
 
     Private Sub AddSourceMI_Click(sender As Object, e As EventArgs) Handles AddDataSourceBtn.Click
         Try
-            Dim sourceSens = Utils.PickNewSourceAndConfigure(SensDataSourcesProvider.Provider)
+            Dim sourceSens = GuiUtilities.PickNewSourceAndConfigure(SensDataSourcesProvider.Provider)
             _Controller.AddSource(sourceSens, True, Nothing)
         Catch warn As System.ComponentModel.WarningException
             ' A WarningException is treated as a cancelled pick. It is reported only when

@@ -224,7 +224,7 @@ Partial Public Class DalbeTraControl
     End Sub
 
 
-    Private WithEvents _CachedFilterBuilders As RowFilterBuilderList
+    Private WithEvents _CachedFilterBuilders As New RowFilterBuilderList
 
     ''' <summary>
     ''' An empty cache counts as unbound. When the controller has no builders, every read of this
@@ -386,7 +386,7 @@ Partial Public Class DalbeTraControl
         ' does not change the next result. Repeated Layout and LayoutCompleted events then settle.
         ' Example: toolbar 800, other items 300, box 200 gives remaining 800-300-50-200 = 250, so
         ' left margin 150 and right margin 25.
-        Dim itemsWidth As Integer = (From i As ToolStripItem In MainTS.Items.Cast(Of Object)
+        Dim itemsWidth As Integer = (From i As ToolStripItem In MainTS.Items.Cast(Of ToolStripItem)
                                      Where i.Visible AndAlso i IsNot QuickSearchTB
                                      Select i.Width + i.Margin.Horizontal).Sum
 
@@ -446,7 +446,7 @@ Partial Public Class DalbeTraControl
     Private Shared Sub BookmarkView(View As SensDataView)
         Dim bm As New RowFilterBookmark With {
             .RowFilter = View.BaseView.RowFilter,
-            .Locations = BookmarkLocations.Panel
+            .Locations = BookmarkLocations.ToolbarMenus
         }
         ' The bookmark is added to the view before the dialog opens, and the dialog edits that
         ' same instance.
@@ -486,7 +486,7 @@ Partial Public Class DalbeTraControl
                 View = _Controller.ActiveBoard.GetViews(True).FirstOrDefault
             ' DirectCast throws if the viewer is not a DalbeTraMatchViewer. That error is shown by
             ' the handler below.
-            Utils.ConfigureIdMatch(DirectCast(_Controller.Viewer, DalbeTraMatchViewer), Views, View, Tab)
+            GuiUtilities.ConfigureIdMatch(DirectCast(_Controller.Viewer, DalbeTraMatchViewer), Views, View, Tab)
             ' Re-evaluated because the configuration may have changed the match state.
             ShowEmptyMatchWarning
         Catch ex As Exception

@@ -437,7 +437,14 @@ Partial Public Class DalbeTraControl
 
 #Region " version status "
 
-    Private WithEvents _VersionInfo As VersionInfo
+    Private WithEvents _VersionInfo As New VersionInfo
+
+    ''' <summary>
+    ''' True when the user asked to ignore the latest version.
+    ''' </summary>
+    Private Function IsUserIgnored(info As VersionInfo) As Boolean
+        Return info.LatestVersion IsNot Nothing AndAlso My.Settings.AUTO_UPDATE_IGNORE_VERSION = info.LatestVersion.ToString
+    End Function
 
     Private Sub Me_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -474,7 +481,7 @@ Partial Public Class DalbeTraControl
         _PendingInstall = False
         CheckUpdateBtn.Text = BTN_TXT_CHECK_VERSION
 
-        If _VersionInfo.UserVersionStatus = DalbeTra.VersionStatus.Equal Then
+        If _VersionInfo.UserVersionStatus = VersionStatus.Uptodate Then
             SetUpdateStateUpToDate()
         Else
             ' Download starts automatically only when enabled and the version is not ignored.
@@ -542,7 +549,7 @@ Partial Public Class DalbeTraControl
 
     Private Sub Download_Completed(ByVal sender As Object, ByVal e As DownloadEventArgs) Handles _VersionInfo.DownloadCompleted
         ' An install is offered only when the latest version is greater than the user's.
-        If _VersionInfo.UserVersionStatus = DalbeTra.VersionStatus.Greater Then
+        If _VersionInfo.UserVersionStatus = VersionStatus.CompatibleUpdate Then
             If My.Settings.AUTO_UPDATE_INSTALL Then
                 SetUpdateStateAutoInstallPending()
             Else

@@ -341,7 +341,7 @@ Namespace DalbeTra.Api.Gui
                 ' Clear dispatchers in case the licence is change and require file relinking or view hide
                 ' On entering or exiting online mode
                 ' Or changing online server
-                If e.OldMode = LicenceMode.Online OrElse e.NewMode = LicenceMode.Online Then _
+                If e.OldMode = LicenceMode.Floating OrElse e.NewMode = LicenceMode.Floating Then _
                     Dispatchers.Clear()
 
             End If
@@ -1216,7 +1216,7 @@ Namespace DalbeTra.Api.Gui
             If Not Dispatchers.Contains(parent) Then
                 ' must also have a file name because it may be saved later on
                 If String.IsNullOrEmpty(parent.SerializedFilePath) OrElse Not IO.File.Exists(parent.SerializedFilePath) Then _
-                    Utils.SaveSafeNew(parent)
+                    GuiUtilities.SaveSafeNew(parent)
                 Dispatchers.Add(parent)
             End If
 

@@ -9,7 +9,7 @@ Partial Public Class DalbeTraDataControl
 
 #Region "Layouts"
 
-    Private Sub MainDGV_ColumnsFreezeChange(ByVal sender As Object, ByVal e As DataGridViewColumnStateChangedEventArgs)
+    Private Sub MainDGV_ColumnsFreezeChange(ByVal sender As Object, ByVal e As DataGridViewColumnStateChangedEventArgs) Handles MainDGV.ColumnStateChanged
         Try
             If (e.StateChanged And DataGridViewElementStates.Frozen) <> DataGridViewElementStates.Frozen Then Return
             ' Freeze changes raised while layout handling is suspended are not written back to the
@@ -96,7 +96,7 @@ Partial Public Class DalbeTraDataControl
     ''' <summary>
     ''' Selects the 3D selection matches (based on the ID Match) for the selected rows.
     ''' </summary>
-    Private Sub Select3D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Select3D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Select3DBtn.Click
         Try
             Dim dataRows = GetSelectedDataRows()
             Select3DMatches(dataRows)
@@ -131,7 +131,7 @@ Partial Public Class DalbeTraDataControl
 
 #Region "Color Filter"
 
-    Private Sub ColorFilterBtn_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ColorFilterBtn_Click(sender As System.Object, e As System.EventArgs) Handles ColorFilterBtn.Click
         Try
             ' For a viewer that is not an appearances viewer, the cast throws and the error ends
             ' in the message box below.
@@ -143,7 +143,7 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub NewColorFilterHeaderMI_Click(sender As Object, e As EventArgs)
+    Private Sub NewColorFilterHeaderMI_Click(sender As Object, e As EventArgs) Handles NewColorFilterHeaderMI.Click
 
         Try
             ' The wait cursor is set before the viewer check; the Finally restores it on the early
@@ -153,7 +153,7 @@ Partial Public Class DalbeTraDataControl
             Dim propertyName = MainDGV.ClickedColumn.DataPropertyName
 
             'Verify if color filter already existing with this property, otherwise create one
-            Dim filter = DataView.ColorFilters.FirstOrDefault(Function(c) c.PropertyName = propertyName)
+            Dim filter = DataView.ColorFilters.FirstOrDefault(Function(c) c.FilteredProperty = propertyName)
             ' The first filter on the same property is reused, so repeated clicks do not add more
             ' filters for one column.
             If filter Is Nothing Then
@@ -175,7 +175,7 @@ Partial Public Class DalbeTraDataControl
                 If MessageBox.Show(Me, "Apply colors to the Grid too?", "DalbeTra", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     'Connect the column to the ColorFilter
                     LayoutColumn.ColorFilterName = filter.Name
-                    LayoutColumn.ColorLayout = CellColorLayout.TextRange
+                    LayoutColumn.ColorLayout = CellColorLayout.Text
                     If IsNewLayout Then DataView.Layouts.Add(AppliedLayout)
                     ApplyLayout(AppliedLayout)
                 End If
@@ -187,7 +187,7 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub ColorByValueMI_Click(sender As Object, e As EventArgs)
+    Private Sub ColorByValueMI_Click(sender As Object, e As EventArgs) Handles ColorByValueMI.Click
         Try
             'Check pustomer and Demo period
             If Not LicenceHolder.Holder.IsValidAdmin(True, True) Then Return
@@ -211,7 +211,7 @@ Partial Public Class DalbeTraDataControl
             ' The column refers to the filter by name, so this must match the Name given to
             ' newFilter.
             LayoutColumn.ColorFilterName = FilterName
-            LayoutColumn.ColorLayout = CellColorLayout.TextRange
+            LayoutColumn.ColorLayout = CellColorLayout.Text
 
             'Add filter to the view
             DataView.ColorFilters.Add(newFilter)
@@ -230,7 +230,7 @@ Partial Public Class DalbeTraDataControl
 
     Private Sub TransferBtn_Click(
             sender As System.Object,
-            e As System.EventArgs)
+            e As System.EventArgs) Handles TransferBtn.Click
         Try
             Using ufTransfer As New TransferPickerUF(Me._Viewer, Me.DataView)
                 ufTransfer.ShowDialog()
@@ -240,11 +240,11 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub ExportMI_Click(sender As Object, e As EventArgs)
+    Private Sub ExportMI_Click(sender As Object, e As EventArgs) Handles ExportMI.Click
         Try
             Using ufTransfer As New TransferPickerUF(Me._Viewer, Me.DataView)
                 ' This opens the same dialog as TransferBtn_Click, but in the output direction.
-                ufTransfer.ShowDialog(TransferDirection.Output)
+                ufTransfer.ShowDialog(TransferDirection.ViewExport)
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -282,7 +282,7 @@ Partial Public Class DalbeTraDataControl
     End Sub
 
 
-    Private Sub QuickSearchTB_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub QuickSearchTB_TextChanged(sender As System.Object, e As System.EventArgs) Handles QuickSearchTB.TextChanged
         Try
             ' Assigning the cleaned text raises TextChanged again only if cleaning altered it.
             Me.QuickSearchTB.Text = RowFilterBuilder.CleanSearchText(QuickSearchTB.Text, True)
@@ -296,7 +296,7 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub QuickSearchBtn_ButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub QuickSearchBtn_ButtonClick(sender As Object, e As System.EventArgs) Handles QuickSearchBtn.Click
         Try
             ' The button toggles: a hidden box is shown and focused, a visible empty box is
             ' hidden, and a visible box with text starts the search.
@@ -319,7 +319,7 @@ Partial Public Class DalbeTraDataControl
 
 #Region "Grouping and Merging"
 
-    Private Sub GroupByMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub GroupByMI_Click(sender As System.Object, e As System.EventArgs) Handles GroupByMI.Click
 
         Try
             'Check pustomer and Demo period
@@ -361,11 +361,11 @@ Partial Public Class DalbeTraDataControl
 
 #Region "Column Headers and styles"
 
-    Private Sub HideColumnMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub HideColumnMI_Click(sender As System.Object, e As System.EventArgs) Handles HideColumnMI.Click
         TrySetLayoutColumnStyle(Sub(l) l.Show = False, "Hidden Columns")
     End Sub
 
-    Private Sub MergeHeadersMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MergeHeadersMI_Click(sender As System.Object, e As System.EventArgs) Handles MergeHeadersMI.Click
         Try
 
             'Check pustomer and Demo period
@@ -423,7 +423,7 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub AddFillerBtn_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub AddFillerBtn_Click(sender As System.Object, e As System.EventArgs) Handles AddFillerBtn.Click
         Try
             'Check pustomer and Demo period
             If Not LicenceHolder.Holder.IsValidAdmin(True, True) Then Return
@@ -434,7 +434,7 @@ Partial Public Class DalbeTraDataControl
 
             'Create calc column
             If calcColumn Is Nothing Then
-                calcColumn = New CalculatedColumn(" ", "''", DalbeTraDataType.String)
+                calcColumn = New CalculatedColumn(" ", "''", DalbeTraDataType.Text)
                 DataView.CalculatedColumns.Add(calcColumn)
                 calcColumn.AddToTable(DataView.BaseView.Table, Nothing, False)
                 ' The view is rebound after the column is added to the table, so the new column
@@ -470,27 +470,27 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
-    Private Sub FormatAsNumberMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatAsNumberMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatAsNumberMI.Click
         ' In an English culture, 1234.5 shows as 1,234.50.
         TrySetLayoutColumnStyle(Sub(l) l.StringFormat = "#,##0.00")
     End Sub
 
 
-    Private Sub FormatAsDateMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatAsDateMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatAsDateMI.Click
         TrySetLayoutColumnStyle(Sub(l) l.StringFormat = "dd-MMM-yy")
     End Sub
 
-    Private Sub FormatAsTimeMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatAsTimeMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatAsTimeMI.Click
         TrySetLayoutColumnStyle(Sub(l) l.StringFormat = "yyyy-MM-dd HH:mm")
     End Sub
 
-    Private Sub FormatAsPercentageMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatAsPercentageMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatAsPercentageMI.Click
         ' 0.256 shows as 26 percent, with the sign placed by the current culture.
         TrySetLayoutColumnStyle(Sub(l) l.StringFormat = "P0")
     End Sub
 
 
-    Private Sub FormatWrapTextMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatWrapTextMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatWrapTextMI.Click
         TrySetLayoutColumnStyle(
             Sub(lyt, l)
                 l.WrapText = Not l.WrapText
@@ -501,7 +501,7 @@ Partial Public Class DalbeTraDataControl
         )
     End Sub
 
-    Private Sub FormatAsUrlMI_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FormatAsUrlMI_Click(sender As System.Object, e As System.EventArgs) Handles FormatAsUrlMI.Click
         TrySetLayoutColumnStyle(Sub(l) l.IsHyperlink = Not l.IsHyperlink)
     End Sub
 
@@ -541,7 +541,7 @@ Partial Public Class DalbeTraDataControl
 
 #End Region
 
-    Private Sub MainDGV_CellMouseMove(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub MainDGV_CellMouseMove(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles MainDGV.CellMouseMove
         Try
             ' Indexes outside the column range, such as -1 over row headers, throw and are
             ' swallowed below, leaving the cursor as it was.
@@ -567,7 +567,7 @@ Partial Public Class DalbeTraDataControl
         Return False
     End Function
 
-    Private Sub MainDGV_OpenLinkOnContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub MainDGV_OpenLinkOnContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MainDGV.CellContentClick
         Try
             If e.RowIndex = -1 Then Return
             If TypeOf Me.MainDGV.ClickedColumn Is DataGridViewActionsColumn Then Return
@@ -587,7 +587,7 @@ Partial Public Class DalbeTraDataControl
     End Sub
 
     Private Sub OpenLinks(ByVal linksString As String, ByVal namesString As String)
-        Dim urls = Utils.ParseNamedUrls(linksString, namesString)
+        Dim urls = GuiUtilities.ParseNamedUrls(linksString, namesString)
 
         ' Alt is read when the link is opened. For the menu path it is read again when an item is
         ' clicked.

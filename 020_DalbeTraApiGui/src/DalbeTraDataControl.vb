@@ -204,7 +204,7 @@ Partial Public Class DalbeTraDataControl
     ''' <summary>
     ''' The dataview to be bound to the grid.
     ''' </summary>
-    Private _DataView As SensDataView
+    Private WithEvents _DataView As SensDataView
 
     ''' <summary>
     ''' Holds the last data view bound to the grid.
@@ -352,6 +352,413 @@ Partial Public Class DalbeTraDataControl
     Public Event StatusBarStyleChanged As StatusBarStyleChangedEventHandler
 
 #End Region
+#End Region
+
+#Region "Construction"
+
+    ''' <summary>
+    ''' The toolbar starts with the colour filters, transfers and actions, without refresh and
+    ''' search, which the main panel has in its own toolbar.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        _ShowColorFilters = True
+        _ShowTransfers = True
+        _ShowActions = True
+        _SearchDebouncer = New Debouncer(AddressOf ApplySearch)
+        AddHandler FilterListMI.FilterControl.SelectionValidated, AddressOf FilterListMI_SelectionValidated
+        ClearViewerBinding()
+        SyncToolbarVisibility()
+    End Sub
+
+    ''' <summary>
+    ''' A control on the view, bound once it is created, with the viewer's tools.
+    ''' </summary>
+    Public Sub New(view As SensDataView, viewer As DalbeTraViewer)
+        Me.New()
+        BindViewer(viewer)
+        DataView = view
+    End Sub
+
+    Private Sub DalbeTraDataControl_Load(sender As Object, e As EventArgs) Handles Me.Load
+        If _PendingViewBinding IsNot Nothing Then BindView(_PendingViewBinding, If(_AppliedLayout, _PendingViewBinding.ActiveLayout))
+    End Sub
+
+    ''' <summary>
+    ''' The view and the viewer are let go, so that their events no longer reach the control.
+    ''' </summary>
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            _DataView = Nothing
+            _PendingViewBinding = Nothing
+            _Viewer = Nothing
+            _SearchDebouncer?.Dispose()
+            components?.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+#End Region
+
+#Region "View and layout"
+
+    ''' <summary>
+    ''' The view shown in the grid; set before the control is created, it is bound when it is.
+    ''' </summary>
+    Public Property DataView As SensDataView
+        Get
+            Return If(_DataView, _PendingViewBinding)
+        End Get
+        Set(value As SensDataView)
+            If Created Then
+                BindView(value, value?.ActiveLayout)
+            Else
+                _PendingViewBinding = value
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The layout applied to the grid; Nothing shows the view's columns as they come.
+    ''' </summary>
+    Public ReadOnly Property AppliedLayout As SensLayout
+        Get
+            Return _AppliedLayout
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shows the view in the grid with the layout.
+    ''' </summary>
+    Public Sub BindView(view As SensDataView, layout As SensLayout)
+        SuspendControlLayout()
+        Try
+            _PendingViewBinding = Nothing
+            _DataView = view
+            _AppliedLayout = layout
+            MainDGV.DataSource = Nothing
+            MainDGV.Pivot = view?.Pivot
+            If view IsNot Nothing Then MainDGV.DataSource = view.View
+            ApplyLayoutToGrid(layout)
+            ApplyRowFilterAppearances()
+        Finally
+            ResumeControlLayout(True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Applies the layout to the grid and tells it with LayoutApplied.
+    ''' </summary>
+    Public Sub ApplyLayout(layout As SensLayout)
+        _AppliedLayout = layout
+        If _DataView Is Nothing Then Return
+        ApplyLayoutToGrid(layout)
+        RaiseEvent LayoutApplied(Me, New SensLayoutAppliedEventArgs(layout))
+    End Sub
+
+    ''' <summary>
+    ''' The applied layout; without one, a new layout of the view named name, with the columns as
+    ''' the grid shows them, which is not yet in the view's layouts (isNew tells).
+    ''' </summary>
+    Private Function GetActiveOrNewLayout(ByRef isNew As Boolean, name As String) As SensLayout
+        isNew = _AppliedLayout Is Nothing
+        If Not isNew Then Return _AppliedLayout
+        Dim layout = DataView.NewLayout(name)
+        layout.SynchronizeColumns()
+        For Each col As DataGridViewColumn In MainDGV.Columns
+            Dim layoutCol = layout.GetLayoutColumn(col.DataPropertyName)
+            If layoutCol Is Nothing Then Continue For
+            layoutCol.Show = col.Visible
+            layoutCol.DisplayIndex = col.DisplayIndex
+        Next
+        Return layout
+    End Function
+
+    ''' <summary>
+    ''' Sets the grid's columns from the layout: order, visibility, freezing, header, format,
+    ''' alignment, links, grouping, then the row height and the widths.
+    ''' </summary>
+    Private Sub ApplyLayoutToGrid(layout As SensLayout)
+        MainDGV.HyperlinkColumns.Clear()
+        MainDGV.GroupingColumns = Nothing
+        If MainDGV.ColumnCount = 0 Then Return
+        SuspendControlLayout()
+        Try
+            If layout IsNot Nothing Then
+                For Each layoutCol In layout.Columns.OrderBy(Function(c) c.DisplayIndex).ToList()
+                    Dim dgvcol As DataGridViewColumn = MainDGV.Columns(layoutCol.Name)
+                    If dgvcol Is Nothing Then Continue For
+                    If layoutCol.IsHyperlink Then MainDGV.HyperlinkColumns.Add(dgvcol.Name)
+                    dgvcol.HeaderText = layoutCol.DisplayName
+                    dgvcol.Visible = layoutCol.Show
+                    dgvcol.DisplayIndex = Math.Min(layoutCol.DisplayIndex, MainDGV.ColumnCount - 1)
+                    dgvcol.Frozen = layoutCol.Frozen
+                    dgvcol.DefaultCellStyle.WrapMode = If(layoutCol.WrapText, DataGridViewTriState.True, DataGridViewTriState.False)
+                    dgvcol.DefaultCellStyle.Font = If(layoutCol.BoldFont, New Font(MainDGV.Font, FontStyle.Bold), Nothing)
+                    dgvcol.DefaultCellStyle.Format = layoutCol.StringFormat
+                    dgvcol.DefaultCellStyle.Alignment = layoutCol.CellAlignment
+                    dgvcol.DefaultCellStyle.BackColor = layoutCol.BackColor
+                Next
+                MainDGV.GroupingColumns = layout.GroupingColumns
+            End If
+            MainDGV.SetSharedRowHeight(If(layout IsNot Nothing AndAlso layout.PreferredRowHeight > 0, layout.PreferredRowHeight, GRID_ROWS_DEFAULT_HEIGHT))
+            ApplyLayoutColumnSizes(layout)
+        Finally
+            ResumeControlLayout(True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Gives the columns that are not autosized their preferred or measured width, then makes the
+    ''' last visible column fill the rest.
+    ''' </summary>
+    Private Sub ApplyLayoutColumnSizes(layout As SensLayout)
+        Const maxAutosizeWidth As Integer = 2048
+        For Each dgvcol As DataGridViewColumn In MainDGV.Columns
+            Dim layoutCol = layout?.GetLayoutColumn(dgvcol.Name)
+            dgvcol.MinimumWidth = 20
+            dgvcol.AutoSizeMode = If(layoutCol Is Nothing, DataGridViewAutoSizeColumnMode.None, layoutCol.AutoSizeMode)
+            If dgvcol.AutoSizeMode = DataGridViewAutoSizeColumnMode.None OrElse dgvcol.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet Then
+                If layoutCol IsNot Nothing AndAlso layoutCol.PreferredWidth > 0 Then
+                    dgvcol.Width = layoutCol.PreferredWidth
+                Else
+                    dgvcol.Width = Math.Max(20, Math.Min(maxAutosizeWidth, dgvcol.GetPreferredWidth(DataGridViewAutoSizeColumnMode.DisplayedCells, True)))
+                End If
+            End If
+        Next
+        Dim fillcol = MainDGV.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+        If fillcol IsNot Nothing AndAlso Not fillcol.Frozen Then
+            fillcol.MinimumWidth = Math.Max(20, Math.Min(maxAutosizeWidth, fillcol.GetPreferredWidth(DataGridViewAutoSizeColumnMode.DisplayedCells, True)))
+            fillcol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A refresh gives the view a new table, which the grid shows with the same layout.
+    ''' </summary>
+    Private Sub DataView_ViewRefreshed(sender As Object, e As SensDataViewRefreshEventArgs) Handles _DataView.ViewRefreshed
+        If InvokeRequired Then
+            Invoke(Sub() DataView_ViewRefreshed(sender, e))
+        Else
+            BindView(_DataView, _AppliedLayout)
+        End If
+    End Sub
+
+    Private Sub DataView_RowFilterChanged(sender As Object, e As RowFilterChangeEventArgs) Handles _DataView.RowFilterChanged
+        If InvokeRequired Then
+            Invoke(Sub() DataView_RowFilterChanged(sender, e))
+        ElseIf Not CrossfilterEventsSuspended Then
+            ApplyRowFilterAppearances()
+        End If
+    End Sub
+
+    Private Sub RefreshDataBtn_Click(sender As Object, e As EventArgs) Handles RefreshDataBtn.Click, RefreshLlbl.LinkClicked
+        Try
+            Cursor = Cursors.WaitCursor
+            DataView?.Refresh(RefreshReason.User)
+        Catch ex As Exception
+            SetErrorMessage("The view cannot be refreshed: " & ex.Message)
+        Finally
+            Cursor = Cursors.Default
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Toolbar"
+
+    Public Property Toolbarvisibility As DataControlToolbarVisibility
+        Get
+            Return _Toolbarvisibility
+        End Get
+        Set(value As DataControlToolbarVisibility)
+            _Toolbarvisibility = value
+            SyncToolbarVisibility()
+        End Set
+    End Property
+
+    Public Property ShowRefresh As Boolean
+        Get
+            Return _ShowRefresh
+        End Get
+        Set(value As Boolean)
+            _ShowRefresh = value
+            SyncToolbarVisibility()
+        End Set
+    End Property
+
+    Public Property ShowSearch As Boolean
+        Get
+            Return _ShowSearch
+        End Get
+        Set(value As Boolean)
+            _ShowSearch = value
+            SyncToolbarVisibility()
+        End Set
+    End Property
+
+    Public Property ShowColorFilters As Boolean
+        Get
+            Return _ShowColorFilters
+        End Get
+        Set(value As Boolean)
+            _ShowColorFilters = value
+            SyncToolbarVisibility()
+        End Set
+    End Property
+
+    Public Property ShowTransfers As Boolean
+        Get
+            Return _ShowTransfers
+        End Get
+        Set(value As Boolean)
+            _ShowTransfers = value
+            SyncToolbarVisibility()
+        End Set
+    End Property
+
+    Public Property ShowActions As Boolean
+        Get
+            Return _ShowActions
+        End Get
+        Set(value As Boolean)
+            _ShowActions = value
+        End Set
+    End Property
+
+    Private Sub SyncToolbarVisibility()
+        RefreshDataBtn.Visible = _ShowRefresh
+        RefreshSeparator.Visible = _ShowRefresh
+        QuickSearchBtn.Visible = _ShowSearch
+        If Not _ShowSearch Then QuickSearchTB.Visible = False
+        ShowColorFilterButton()
+        ShowTransferButton()
+    End Sub
+
+    ''' <summary>
+    ''' The colour filters button shows for a viewer that takes appearances.
+    ''' </summary>
+    Private Sub ShowColorFilterButton()
+        ColorFilterBtn.Visible = _ShowColorFilters AndAlso _Viewer IsNot Nothing AndAlso _Viewer.IsAppearancesViewer
+        SyncToolbar()
+    End Sub
+
+    Private Sub ShowTransferButton()
+        TransferBtn.Visible = _ShowTransfers
+        SyncToolbar()
+    End Sub
+
+    ''' <summary>
+    ''' Never hides the toolbar, Always shows it, AsNeeded shows it when it holds a shown item.
+    ''' </summary>
+    Private Sub SyncToolbar()
+        Select Case _Toolbarvisibility
+            Case DataControlToolbarVisibility.Never : MainTS.Visible = False
+            Case DataControlToolbarVisibility.Always : MainTS.Visible = True
+            Case Else : MainTS.Visible = MainTS.Items.Cast(Of ToolStripItem).Any(Function(i) i.Available)
+        End Select
+    End Sub
+
+#End Region
+
+#Region "Grid"
+
+    Public Property CrossfilterEventsSuspended As Boolean Implements ICrossFilteringControl.CrossfilterEventsSuspended
+
+    ''' <summary>
+    ''' The data rows of the grid's selected rows.
+    ''' </summary>
+    Private Function GetSelectedDataRows() As DataRow()
+        Return MainDGV.SelectedRows.Cast(Of DataGridViewRow).
+            Where(Function(r) TypeOf r.DataBoundItem Is DataRowView).
+            Select(Function(r) DirectCast(r.DataBoundItem, DataRowView).Row).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' True over a cell of a column that the layout edits with a switch or a toggle, in a view
+    ''' that can be edited.
+    ''' </summary>
+    Private Function IsActiveSwitchHover(e As DataGridViewCellMouseEventArgs) As Boolean
+        If e.RowIndex < 0 OrElse _AppliedLayout Is Nothing OrElse Not TypeOf DataView Is SensEditDataView Then Return False
+        Dim layoutCol = _AppliedLayout.GetLayoutColumn(MainDGV.Columns(e.ColumnIndex).DataPropertyName)
+        Return layoutCol IsNot Nothing AndAlso (layoutCol.UseSwitchEditor OrElse layoutCol.UseToggleEditor)
+    End Function
+
+    Private Sub SetErrorMessage(message As String)
+        ErrorMessageLbl.Text = message
+        ErrorMessagePnl.Visible = True
+    End Sub
+
+    Private Sub ErrorMessageCloseBtn_Click(sender As Object, e As EventArgs) Handles ErrorMessageCloseBtn.Click
+        ErrorMessagePnl.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' A right click on a column header opens the header menu on that column, with its values.
+    ''' </summary>
+    Private Sub MainDGV_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles MainDGV.ColumnHeaderMouseClick
+        If e.Button <> MouseButtons.Right OrElse DataView Is Nothing Then Return
+        _HeaderMenuLastOpenedColumn = MainDGV.Columns(e.ColumnIndex).DataPropertyName
+        FilterListMI.FilterControl.LoadValuesPreview(DataView, _HeaderMenuLastOpenedColumn, 350)
+        HeaderCM.Show(MousePosition)
+    End Sub
+
+    ''' <summary>
+    ''' A right click on a cell opens the grid menu.
+    ''' </summary>
+    Private Sub MainDGV_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles MainDGV.CellMouseClick
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then GridCM.Show(MousePosition)
+    End Sub
+
+    Private Sub FilterListMI_SelectionValidated(sender As Object, e As EventArgs)
+        Try
+            FilterListMI.FilterControl.ApplyViewFilter()
+        Catch ex As Exception
+            MessageBox.Show("Filter cannot be applied." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub FreezeMI_Click(sender As Object, e As EventArgs) Handles FreezeMI.Click
+        TrySetLayoutColumnStyle(Sub(l) l.Frozen = Not l.Frozen, "Frozen Columns")
+    End Sub
+
+    ''' <summary>
+    ''' The search runs once the typing has paused: an empty box clears it.
+    ''' </summary>
+    Private Sub ApplySearch()
+        DataView?.FilterBuilder.SetSearchValue(QuickSearchTB.Text)
+    End Sub
+
+#End Region
+
+#Region "Control Layout Suspension"
+
+    Public ReadOnly Property LayoutSuspensionLevel As Integer Implements IDelayControlLayout.LayoutSuspensionLevel
+        Get
+            Return _LayoutSuspensionLevel
+        End Get
+    End Property
+
+    Public Sub SuspendControlLayout() Implements IDelayControlLayout.SuspendControlLayout
+        _LayoutSuspensionLevel += 1
+        If _LayoutSuspensionLevel = 1 Then
+            SuspendLayout()
+            DGVMultiLevelHeaders.SuspendHeadersLayout()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The last resume lays the grid and its headers out again, at once when Apply is set.
+    ''' </summary>
+    Public Sub ResumeControlLayout(Apply As Boolean) Implements IDelayControlLayout.ResumeControlLayout
+        If _LayoutSuspensionLevel = 0 Then Return
+        _LayoutSuspensionLevel -= 1
+        If _LayoutSuspensionLevel = 0 Then
+            DGVMultiLevelHeaders.ResumeHeadersLayout(Apply)
+            ResumeLayout(Apply)
+        End If
+    End Sub
+
 #End Region
 
 End Class

@@ -68,7 +68,7 @@ Public Class DalbeTraTree
                 Me.Nodes.Add(pnode)
                 MonitorNodeListChanged(pnode)
                 For Each _datasource In _dispatcher.DataNode.DataSources
-                    Dim dsPath As String = _datasource.VirtualSite
+                    Dim dsPath As String = VirtualiseStructure.VirtualSite(_datasource)
                     ' Skipping a source also skips all its views and layouts.
                     If Not ShowPath(_dispatcher.DataNode, dsPath) Then Continue For
 
@@ -83,7 +83,7 @@ Public Class DalbeTraTree
                     For Each _dataview In _datasource.DataViews
                         ' Child paths extend the parent path, so visibility is checked on the
                         ' combined path at each level.
-                        Dim dVPath As String = dsPath & _dataview.VirtualSite
+                        Dim dVPath As String = dsPath & VirtualiseStructure.VirtualSite(_dataview)
                         If Not ShowPath(_dispatcher.DataNode, dVPath) Then Continue For
                         Dim vnode As New DalbeTraTreeNode(_dispatcher, _datasource, _dataview, Nothing)
                         searchNode = snode.Child(_dataview.VirtualPath)
@@ -92,7 +92,7 @@ Public Class DalbeTraTree
 
                         'Add layouts
                         For Each _layout In _dataview.Layouts
-                            Dim lPath As String = dVPath & _layout.VirtualSite
+                            Dim lPath As String = dVPath & VirtualiseStructure.VirtualSite(_layout)
                             If Not ShowPath(_dispatcher.DataNode, lPath) Then Continue For
                             Dim lnode As New DalbeTraTreeNode(_dispatcher, _datasource, _dataview, _layout)
                             searchNode = vnode.Child(_layout.VirtualPath)
@@ -104,7 +104,7 @@ Public Class DalbeTraTree
 
                 'Add board nodes
                 For Each _board In _dispatcher.DataNode.Boards
-                    Dim bsPath As String = _board.VirtualSite
+                    Dim bsPath As String = VirtualiseStructure.VirtualSite(_board)
                     If Not ShowPath(_dispatcher.DataNode, bsPath) Then Continue For
                     Dim bnode As New DalbeTraTreeNode(_dispatcher, _board)
                     Dim searchNode As DalbeTraTreeNode = pnode.Child(_board.VirtualPath)
@@ -461,8 +461,8 @@ Public Class DalbeTraTree
     ''' </summary>
     Private Sub InitializeAppearances()
         ' The control font is forced to bold and used for active nodes. Inactive nodes get a
-        ' regular copy.
-        Me.Font = New Font(Me.Font, FontStyle.Bold)
+        ' regular copy. Mono raises FontChanged for an equal new font, so a bold font is kept.
+        If Not Me.Font.Bold Then Me.Font = New Font(Me.Font, FontStyle.Bold)
         _ActiveFont = Me.Font
         _InactiveFont = New Font(Me.Font, FontStyle.Regular)
     End Sub

@@ -70,7 +70,7 @@ Public Class DataGridViewHeaderGroup
     End Property
 
 
-    Public Sub ParseHeaders()
+    Public Overridable Sub ParseHeaders()
         Try
             ' A Return inside this Try still runs Finally, so the flag is always reset.
             Me._IsParsingHeaders = True

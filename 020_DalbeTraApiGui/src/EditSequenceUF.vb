@@ -5,7 +5,7 @@ Public Class EditSequenceUF
     Sub New(Seq As SequenceEditor)
         LicenceHolder.Holder.IsValidAuthor(True, True)
         InitializeComponent()
-        Style.ApplyDalbeTraStyle(SequenceDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(SequenceDG)
 
         ' Add any initialization after the InitializeComponent() call.
         NumberingCb.DataSource = [Enum].GetValues(GetType(NumberingScheme))
@@ -30,25 +30,25 @@ Public Class EditSequenceUF
         MainSC.Panel2Collapsed = True
         ValueTb.DataBindings.Clear()
         ValueTb.Text = _Sequence.BaseValue
-        Bind(ValueTb, "Text", _Sequence, "BaseValue", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ValueTb, "Text", _Sequence, "BaseValue", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         PropertyHeaderLbl.Text = _Sequence.TargetProperty
         NumberingCb.DataBindings.Clear()
         NumberingCb.SelectedItem = _Sequence.Scheme
         AddHandler NumberingCb.SelectedIndexChanged, AddressOf NumberingCb_SelectedIndexChanged
         DigitsNud.DataBindings.Clear()
         DigitsNud.Value = _Sequence.Digits
-        Bind(DigitsNud, "Value", _Sequence, "Digits", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DigitsNud, "Value", _Sequence, "Digits", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ' Digits only applies to the Count scheme.
-        DigitsNud.Enabled = NumberingCb.SelectedItem = NumberingScheme.Count
+        DigitsNud.Enabled = NumberingCb.SelectedItem = NumberingScheme.Numeric
         StartNud.DataBindings.Clear()
         StartNud.Value = _Sequence.StartIndex
-        Bind(StartNud, "Value", _Sequence, "StartIndex", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(StartNud, "Value", _Sequence, "StartIndex", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         PositionCb.DataBindings.Clear()
         PositionCb.SelectedItem = _Sequence.Position
         AddHandler PositionCb.SelectedIndexChanged, AddressOf PositionCb_SelectedIndexChanged
         SeparatorTb.DataBindings.Clear()
         SeparatorTb.Text = _Sequence.Separator
-        Bind(SeparatorTb, "Text", _Sequence, "Separator", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SeparatorTb, "Text", _Sequence, "Separator", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         RefPropertyCb.DataBindings.Clear()
         ' The "<None>" entry is always at index 0. SetControlStates and
         ' RefPropertyCb_SelectedIndexChanged compare against this exact string.
@@ -91,7 +91,7 @@ Public Class EditSequenceUF
 
     Private Sub NumberingCb_SelectedIndexChanged(sender As Object, e As EventArgs)
         _Sequence.Scheme = NumberingCb.SelectedItem
-        DigitsNud.Enabled = NumberingCb.SelectedItem = NumberingScheme.Count
+        DigitsNud.Enabled = NumberingCb.SelectedItem = NumberingScheme.Numeric
     End Sub
     Private Sub PositionCb_SelectedIndexChanged(sender As Object, e As EventArgs)
         _Sequence.Position = PositionCb.SelectedItem

@@ -17,7 +17,7 @@ Namespace DalbeTra.Api.Gui
         ''' <returns></returns>
         ''' <remarks></remarks>
         <Extension> _
-        Public Function IsElementConfigurable(ByVal Element As Core.BoardElement) As Boolean
+        Public Function IsElementConfigurable(ByVal Element As BoardElement) As Boolean
             ' TypeOf returns False for Nothing, so a null element reports as not configurable
             ' rather than throwing.
             Return (TypeOf Element Is Gui.IElementConfigurable)
@@ -34,7 +34,7 @@ Namespace DalbeTra.Api.Gui
         ''' <returns></returns>
         ''' <remarks></remarks>
         <Extension> _
-        Public Function AsElementConfigurable(ByVal Element As Core.BoardElement) As Gui.IElementConfigurable
+        Public Function AsElementConfigurable(ByVal Element As BoardElement) As Gui.IElementConfigurable
             ' Returns Nothing for a null or non-configurable element instead of throwing a cast
             ' error, so callers must check the result.
             If (IsElementConfigurable(Element) = False) Then

@@ -1,9 +1,8 @@
-Imports DalbeTra.Core
 Imports System.Windows.Forms
 
 Namespace DalbeTra.Api.Gui
 Public Class ElementInteractionsEditor
-        Private _Element As Core.BoardElement
+        Private _Element As BoardElement
 
 #Region "Help support"
         Private Sub HelpCBx_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpCBx.CheckedChanged
@@ -15,7 +14,7 @@ Public Class ElementInteractionsEditor
 
 #Region "BindElement"
 
-        Public Sub BindElement(ByVal Element As Core.BoardElement)
+        Public Sub BindElement(ByVal Element As BoardElement)
 
             _Element = Element
 
@@ -28,13 +27,13 @@ Public Class ElementInteractionsEditor
             If (_Element IsNot Nothing) Then
 
                 MaximizeCBx.Checked = _Element.AllowMaximize
-                Gui.GuiUtils.Bind(MaximizeCBx, "Checked", _Element, "AllowMaximize", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+                GuiUtils.Bind(MaximizeCBx, "Checked", _Element, "AllowMaximize", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
                 DataModeCBx.Checked = _Element.AllowDataMode
-                Gui.GuiUtils.Bind(DataModeCBx, "Checked", _Element, "AllowDataMode", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+                GuiUtils.Bind(DataModeCBx, "Checked", _Element, "AllowDataMode", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
                 HelpCBx.Checked = _Element.AllowHelp
-                Gui.GuiUtils.Bind(HelpCBx, "Checked", _Element, "AllowHelp", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+                GuiUtils.Bind(HelpCBx, "Checked", _Element, "AllowHelp", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
             Else
                 ' With no element, every box is unchecked, and unchecking HelpCBx also hides the

@@ -38,7 +38,7 @@ Public Module FieldEditingControlExtensions
                 Dim UseSwitchEdit As boolean = not colSTyle is Nothing AndAlso colSTyle.UseSwitchEditor
                 Return new Gui.BooleanEditingControl(Field,UseSwitchEdit)
             Case GetType(byte())
-                Return new Gui.RawDataEditingControl(Field)
+                Return new Gui.ImageEditingControl(Field)
             Case Else
                 Return New Gui.TextEditingControl(Field)
         End Select

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports System.Drawing
 
 Namespace DalbeTra.Api.Gui
-Public Module GuiExtensions
+Partial Public Module GuiExtensions
     <Extension()>
     Function ToPoint(x As Double, y As Double) As Point
         ' The doubles are converted to Integer by rounding half to even, so 2.5 gives 2 and 3.5
@@ -29,18 +29,6 @@ Public Module GuiExtensions
             node.Checked = False
         Next
         Return i
-    End Function
-
-    <Extension()>
-    Iterator Function Descendants(ByVal treeNodeCollection As TreeNodeCollection, Optional ByVal onlyChecked As Boolean = False) As IEnumerable(Of TreeNode)
-        For Each node As TreeNode In treeNodeCollection
-            If Not onlyChecked OrElse node.Checked Then
-                Yield node
-            End If
-            For Each child In node.Nodes.Descendants(onlyChecked)
-                Yield child
-            Next
-        Next
     End Function
 
     <Extension()>

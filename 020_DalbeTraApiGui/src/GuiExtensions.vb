@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 Imports System.Windows.Forms.VisualStyles
 
 Namespace DalbeTra.Api.Gui
-Public Module GuiExtensions
+Partial Public Module GuiExtensions
 
     Private Const TAB_CONTROL_PAGE_BORDERS As Integer = 3
 
@@ -316,11 +316,9 @@ Public Module GuiExtensions
         If (Control.Parent Is Nothing) Then
             Return False
         Else
-            ' The parent's type is compared by name with WinFormsAdapter, which is found in the
-            ' WindowsFormsHost assembly.
-            Dim asm = GetType(System.Windows.Forms.Integration.WindowsFormsHost).Assembly
-            Dim adapterType = asm.GetType("System.Windows.Forms.Integration.WinFormsAdapter")
-            Return (Control.Parent.GetType() Is adapterType)
+            ' The parent's type is compared by name with WinFormsAdapter, the WindowsFormsHost
+            ' assembly's control, which need not be loadable here.
+            Return Control.Parent.GetType().FullName = "System.Windows.Forms.Integration.WinFormsAdapter"
         End If
     End Function
 
@@ -539,11 +537,11 @@ Public Module GuiExtensions
                 value = ""
             ElseIf Not String.IsNullOrEmpty(format) Then
                 Select Case (columnLayout.Type)
-                    Case DalbeTraDataType.Float
+                    Case DalbeTraDataType.Number
                         value = CType(sourceObject, Double).ToString(format)
-                    Case DalbeTraDataType.DateTime
+                    Case DalbeTraDataType.Date
                         value = CType(sourceObject, Date).ToString(format)
-                    Case DalbeTraDataType.Duration
+                    Case DalbeTraDataType.Time
                         value = CType(sourceObject, TimeSpan).ToString(format)
                     Case Else
                         value = sourceObject.ToString()
@@ -565,7 +563,7 @@ Public Module GuiExtensions
                         displayText = row(DirectCast(columnLayout, ColumnStyle).LinkDisplayText)?.ToString()
                     End If
                 End If
-                Dim urls As List(Of NamedUrl) = Utils.ParseNamedUrls(value, displayText)
+                Dim urls As List(Of NamedUrl) = GuiUtilities.ParseNamedUrls(value, displayText)
 
                 Dim insertion As String = ""
                 ' When no URL is parsed, the placeholder stays in the output as it is.
@@ -590,7 +588,7 @@ Public Module GuiExtensions
                 If Not template.Contains(String.Format("{{{0}.BackgroundColor}}", columnName), StringComparison.InvariantCultureIgnoreCase) Then
                     Continue For
                 End If
-                Dim colorValue As ColorValue = columnColorFilter.GetColorValue({row}, columnColorFilter.GetColorValues(ColorQueryOptions.FlagHardLeaf Or ColorQueryOptions.FlagCurrent), Nothing)
+                Dim colorValue As ColorValue = columnColorFilter.GetColorValue({row}, columnColorFilter.GetColorValues(ColorQueryOptions.AllValues), Nothing)
                 ' Saut si la couleur n'est pas attribuée
                 If colorValue Is Nothing Then Continue For
                 result = result.Replace(String.Format("{{{0}.BackgroundColor}}", columnName), String.Format("rgb({0},{1},{2})", colorValue.Color.R, colorValue.Color.G, colorValue.Color.B))
@@ -625,6 +623,16 @@ Public Module GuiExtensions
                 Yield child
             Next
         Next
+    End Function
+
+    ''' <summary>True when ancestor is the node itself or one of the nodes above it.</summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Function IsAncestorOrSelf(node As TreeNode, ancestor As TreeNode) As Boolean
+        While node IsNot Nothing
+            If node Is ancestor Then Return True
+            node = node.Parent
+        End While
+        Return False
     End Function
 
 End Module

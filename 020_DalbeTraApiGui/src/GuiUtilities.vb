@@ -54,9 +54,88 @@ Public Module GuiUtilities
         e.Value = Not e.Value
     End Sub
 
-    Public Sub ConfigureIdMatch(ByVal Viewer As DalbeTraMatchViewer, ByVal View As SensDataView)
-        Dim Project As List(Of SensDataView) = View.Parent.Parent.GetViews()
+    ''' <summary>
+    ''' Makes a Boolean binding show and write back the opposite value.
+    ''' </summary>
+    Public Function Negate(ByVal Binding As Binding) As Binding
+        AddHandler Binding.Format, AddressOf NegateBinding
+        AddHandler Binding.Parse, AddressOf NegateBinding
+        Return Binding
+    End Function
+
+    ''' <summary>
+    ''' Saves a project that has no file yet to a new file named after it in the directory of new
+    ''' projects, so that it can be saved again later.
+    ''' </summary>
+    Public Sub SaveSafeNew(ByVal Project As SensDispatcher)
+        Dim FilePath = MakeSafeFileName(Path.Combine(SensDispatcher.GetProjecDefaultAutoSaveDirectory(), Project.Name & ".bsxp"))
+        Project.SerializeAs(FilePath)
+    End Sub
+
+    ''' <summary>
+    ''' Pairs the comma separated links with the comma separated names at the same place; a link
+    ''' without a name is named after itself, and blank links are left out.
+    ''' </summary>
+    Public Function ParseNamedUrls(ByVal Links As String, ByVal Names As String) As List(Of NamedUrl)
+        Dim Result As New List(Of NamedUrl)
+        Dim NamesList = If(Names, "").Split(","c)
+        Dim LinksList = If(Links, "").Split(","c)
+        For i = 0 To LinksList.Length - 1
+            Dim Url = LinksList(i).Trim()
+            If Url = "" Then Continue For
+            Dim Name = If(i < NamesList.Length, NamesList(i).Trim(), "")
+            Result.Add(New NamedUrl(Url, If(Name = "", Url, Name)))
+        Next
+        Return Result
+    End Function
+
+    ''' <summary>
+    ''' Shows the changes a transfer is about to make, id columns first and without the hidden
+    ''' columns, and returns True when the user accepts them.
+    ''' </summary>
+    Public Function ReviewChanges(ByVal Changes As DataTable, ByVal IdColumns As String(), ByVal HiddenColumns As String(), ByVal Owner As IWin32Window) As Boolean
+        Dim Shown = Changes.Copy()
+        For Each Name In If(HiddenColumns, {})
+            If Shown.Columns.Contains(Name) Then Shown.Columns.Remove(Name)
+        Next
+        Dim Ordinal = 0
+        For Each Name In If(IdColumns, {})
+            If Shown.Columns.Contains(Name) Then Shown.Columns(Name).SetOrdinal(Ordinal) : Ordinal += 1
+        Next
+        Using Review As New SampleDataUF(Shown) With {.Text = "Review the changes"}
+            Review.ShowDialog(Owner)
+        End Using
+        Return MessageBox.Show(Owner, String.Format("Apply the {0} change(s)?", Changes.Rows.Count), "DalbeTra", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
+    End Function
+
+    ''' <summary>
+    ''' The board element to add: with FromClipboard, the one whose XML the clipboard holds; else,
+    ''' with AskUser, a new element of the kind the user picks. Nothing when there is none.
+    ''' </summary>
+    Public Function GetUserBoardElement(ByVal FromClipboard As Boolean, ByVal AskUser As Boolean) As BoardElement
+        If FromClipboard AndAlso Clipboard.ContainsText() Then
+            Try
+                Dim Doc As New Xml.XmlDocument()
+                Doc.LoadXml(Clipboard.GetText())
+                If Doc.DocumentElement.Name = BoardElement.XML_BE_ROOT Then Return BoardElement.FromXmlElement(Doc.DocumentElement)
+            Catch ex As Xml.XmlException
+                ' Text that is no XML holds no element.
+            End Try
+        End If
+        If Not AskUser Then Return Nothing
+        Dim Picked = ItemPickerUF.Pick(BoardElementProvider.Provider.Instantiators, "Select the element to add", "DisplayName")
+        Return Picked?.CreateInstance()
+    End Function
+
+    ''' <summary>
+    ''' Opens the id match set-up of the viewer on the given views, View first, at the tab page
+    ''' named Tab when given.
+    ''' </summary>
+    Public Sub ConfigureIdMatch(ByVal Viewer As DalbeTraMatchViewer, ByVal Views As IEnumerable(Of SensDataView), ByVal View As SensDataView, Optional ByVal Tab As String = Nothing)
+        Dim Project As List(Of SensDataView) = Views.ToList()
         Using Wizard As New IDMatchUF(Viewer, View, Project)
+            Dim Page = If(String.IsNullOrEmpty(Tab), Nothing, Wizard.Controls.Find(Tab, True).OfType(Of TabPage).FirstOrDefault)
+            If Page IsNot Nothing Then DirectCast(Page.Parent, TabControl).SelectedTab = Page
             Wizard.ShowDialog()
         End Using
     End Sub
@@ -171,11 +250,11 @@ Public Module GuiUtilities
     ''' remaining inputs, while values already chosen stay set.
     ''' </summary>
     Public Sub FillMissingTransferInputs(ByVal e As TransferInputsNeededEventArgs)
-        For Each input In e.MissingInputs
+        For Each input As TransferInput In e.MissingInputs
             Select Case input.Flag
-                Case TransferInputFlags.SelectFile, TransferInputFlags.SelectMultiFiles
+                Case TransferInputFlags.OpenFile, TransferInputFlags.OpenFileSet
                     Using fd As New OpenFileDialog() With {.Title = input.Name, _
-                                .Multiselect = (input.Flag = TransferInputFlags.SelectMultiFiles)}
+                                .Multiselect = (input.Flag = TransferInputFlags.OpenFileSet)}
                         ' A previous value is preselected only if it names an existing file.
                         If input.Value IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(input.Value.ToString()) _
                                 AndAlso File.Exists(input.Value) Then
@@ -190,7 +269,7 @@ Public Module GuiUtilities
                             Return
                         End If
                     End Using
-                Case TransferInputFlags.SelectSavePath
+                Case TransferInputFlags.SaveFile
                     Using fd As New SaveFileDialog() With {.Title = input.Name}
                         If input.Value IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(input.Value.ToString()) _
                                     AndAlso File.Exists(input.Value) Then
@@ -203,7 +282,7 @@ Public Module GuiUtilities
                             Return
                         End If
                     End Using
-                Case TransferInputFlags.SelectDirectory
+                Case TransferInputFlags.OpenFolder
                     Using bd As New FolderBrowserDialog()
                         If input.Value IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(input.Value.ToString()) _
                                     AndAlso Directory.Exists(input.Value) Then

@@ -9,5 +9,10 @@ Public Interface ICrossFilteringControl
     '''    rows and columns of data.
     ''' </summary>
     Sub ApplyRowFilterAppearances()
+
+    ''' <summary>
+    ''' While True, the control does not raise or apply cross filters.
+    ''' </summary>
+    Property CrossfilterEventsSuspended As Boolean
 End Interface
 End Namespace

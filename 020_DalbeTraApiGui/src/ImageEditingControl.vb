@@ -38,30 +38,39 @@ Public Class ImageEditingControl
             ' control.
             ImagePB.DataBindings.Add("Image", _Field, "Value", True) 'wire the field values with the gui directly 
         Catch ex As Exception
-            OnValueAssignmentFailed(New IxleRel.Api.Forms.AssignementFailedEventArgs(Value, ex))
+            OnValueAssignmentFailed(New AssignementFailedEventArgs(Value, ex))
         End Try
     End Sub
 
 #End Region
 #Region "IControl Implementation"
-    Public ReadOnly Property Control() As System.Windows.Forms.Control Implements IxleRel.Api.IFieldEditingControl.Control
+    Public ReadOnly Property Control() As System.Windows.Forms.Control Implements IFieldEditingControl.Control
         Get
             Return Me
         End Get
     End Property
 
-    Public ReadOnly Property ControlValue() As Object Implements IxleRel.Api.IFieldEditingControl.ControlValue
+    Public ReadOnly Property ControlValue() As Object Implements IFieldEditingControl.ControlValue
         Get
             Return ImagePB.Image
         End Get
     End Property
 
-    Public Sub FocusValue() Implements IxleRel.Api.IFieldEditingControl.FocusValue
+    Public Sub FocusValue() Implements IFieldEditingControl.FocusValue
         ' The picture box has TabStop off, so focus goes to the Browse link.
         BrowseLlbl.Focus()
     End Sub
 
-    Public Event ControlValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Implements IxleRel.Api.IFieldEditingControl.ControlValueChanged
+    ''' <summary>
+    ''' The image has no label of its own: the form shows the field's name beside it.
+    ''' </summary>
+    Public ReadOnly Property IsSelfLabeled As Boolean Implements IFieldEditingControl.IsSelfLabeled
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public Event ControlValueChanged(ByVal sender As Object, ByVal e As EditingControlValueChangedEventArgs) Implements IFieldEditingControl.ControlValueChanged
 
     Public Property Value() As System.Drawing.Image
         Get
@@ -73,18 +82,18 @@ Public Class ImageEditingControl
         End Set
     End Property
 
-    Public Event ValueAssignmentFailed(ByVal sender As Object, ByVal e As IxleRel.Api.Forms.AssignementFailedEventArgs) Implements IxleRel.Api.IFieldEditingControl.ValueAssignmentFailed
-    Protected Sub OnValueAssignmentFailed(ByVal e As IxleRel.Api.Forms.AssignementFailedEventArgs)
+    Public Event ValueAssignmentFailed(ByVal sender As Object, ByVal e As AssignementFailedEventArgs)
+    Protected Sub OnValueAssignmentFailed(ByVal e As AssignementFailedEventArgs)
         ' ValueAssignmentError reflects the last outcome: set here on failure, cleared in
         ' OnValueAssigned on success.
         _ValueAssignmentError = e.Exception
         RaiseEvent ValueAssignmentFailed(Me, e)
     End Sub
-    Private Sub FieldValueAssignementFailed(ByVal sender As Object, ByVal e As IxleRel.Api.Forms.AssignementFailedEventArgs)
+    Private Sub FieldValueAssignementFailed(ByVal sender As Object, ByVal e As AssignementFailedEventArgs)
         OnValueAssignmentFailed([e])
     End Sub
 
-    Public Event ValueAssigned(ByVal sender As Object, ByVal e As System.EventArgs) Implements IxleRel.Api.IFieldEditingControl.ValueAssigned
+    Public Event ValueAssigned(ByVal sender As Object, ByVal e As System.EventArgs)
     Protected Sub OnValueAssigned(ByVal e As System.EventArgs)
         _ValueAssignmentError = Nothing
         RaiseEvent ValueAssigned(Me, e)
@@ -97,7 +106,7 @@ Public Class ImageEditingControl
     End Sub
 
     Private _ValueAssignmentError As Exception
-    Public ReadOnly Property ValueAssignmentError() As System.Exception Implements IxleRel.Api.IFieldEditingControl.ValueAssignmentError
+    Public ReadOnly Property ValueAssignmentError() As System.Exception
         Get
             Return _ValueAssignmentError
         End Get

@@ -126,7 +126,7 @@ Partial Public Class LayoutConfigurationUF
         ' The type name is compared with the enum member's name. Hyperlink appears only for Text
         ' columns and image only for Image columns.
         IsHyperlinkCbx.Visible = (TypeTB.Text = DalbeTraDataType.Text.ToString)
-        IsImageCBx.Visible = (TypeTB.Text = DalbeTraDataType.Image.ToString)
+        IsImageCBx.Visible = (TypeTB.Text = DalbeTraDataType.RawData.ToString)
     End Sub
 
     Private Sub DefineFilterBtn_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles DefineFilterBtn.LinkClicked

@@ -726,7 +726,7 @@ Partial Class LicenceInfoUF
         "d for professional stuff and is not compatible with files created for Pro Edition" & _
         "s"
         Me.PersonalBtn.Dock = System.Windows.Forms.DockStyle.Top
-        Me.PersonalBtn.LicenceMode = LicenceMode.Perso
+        Me.PersonalBtn.LicenceMode = LicenceMode.Personal
         Me.PersonalBtn.Location = New System.Drawing.Point(83, 201)
         Me.PersonalBtn.Name = "PersonalBtn"
         Me.PersonalBtn.Padding = New System.Windows.Forms.Padding(4)
@@ -744,7 +744,7 @@ Partial Class LicenceInfoUF
         Me.ServerBtn.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.ServerBtn.Description = "Connect to a server to obtain a licence from a pool"
         Me.ServerBtn.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ServerBtn.LicenceMode = LicenceMode.Server
+        Me.ServerBtn.LicenceMode = LicenceMode.Floating
         Me.ServerBtn.Location = New System.Drawing.Point(83, 139)
         Me.ServerBtn.Name = "ServerBtn"
         Me.ServerBtn.Padding = New System.Windows.Forms.Padding(4)

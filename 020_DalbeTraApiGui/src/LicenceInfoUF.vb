@@ -57,10 +57,10 @@ Public Class LicenceInfoUF
             Case LicenceMode.Nodelock
                 BindNodelock()
                 NodeLockPanel.Visible = True
-            Case LicenceMode.Server
+            Case LicenceMode.Floating
                 BindFloating()
                 ServerPanel.Visible = True
-            Case LicenceMode.Perso
+            Case LicenceMode.Personal
                 PersoPanel.Visible = True
                 UpdatePersonalModeState()
         End Select
@@ -245,14 +245,14 @@ Public Class LicenceInfoUF
         ServerUrlTB.ReadOnly = h.IsServerAddressLocked
         ServerUrlWarningPnl.Visible = h.IsServerAddressLocked
 
-        If h.HasValidLicence(False) AndAlso h.Mode = LicenceMode.Server Then
+        If h.HasValidLicence(False) AndAlso h.Mode = LicenceMode.Floating Then
             ServerLicenceTypeTB.Text = h.Token.Type.DisplayName().ToString
             Select Case h.Token.Type
-                Case LicenceType.Author
+                Case LicenceType.Viewer
                     LicenceTypePB.Image = My.Resources.Author
-                Case LicenceType.Editor
+                Case LicenceType.Contributor
                     LicenceTypePB.Image = My.Resources.Edit
-                Case LicenceType.Admin
+                Case LicenceType.Developer
                     LicenceTypePB.Image = My.Resources.Admin
                 Case Else
                     LicenceTypePB.Image = Nothing
@@ -336,8 +336,7 @@ Public Class LicenceInfoUF
     End Sub
 
     ''' <summary>
-    ''' All three boxes are cleared first, so a type without a mapping leaves none checked. Viewer
-    ''' maps to Author, Contributor to Editor and Developer to Admin.
+    ''' All three boxes are cleared first, so a type without a mapping leaves none checked.
     ''' </summary>
     Private Sub SetSelectedLicenceType(t As LicenceType)
         ViewerRBtn.Checked = False
@@ -345,22 +344,22 @@ Public Class LicenceInfoUF
         DeveloperRBtn.Checked = False
 
         Select Case t
-            Case LicenceType.Author
+            Case LicenceType.Viewer
                 ViewerRBtn.Checked = True
-            Case LicenceType.Editor
+            Case LicenceType.Contributor
                 ContributorRBtn.Checked = True
-            Case LicenceType.Admin
+            Case LicenceType.Developer
                 DeveloperRBtn.Checked = True
         End Select
     End Sub
 
     Private Function GetSelectedLicenceType() As LicenceType
         If ViewerRBtn.Checked Then
-            Return LicenceType.Author
+            Return LicenceType.Viewer
         ElseIf ContributorRBtn.Checked Then
-            Return LicenceType.Editor
+            Return LicenceType.Contributor
         ElseIf DeveloperRBtn.Checked Then
-            Return LicenceType.Admin
+            Return LicenceType.Developer
         Else
             ' Nothing here gives the enum's default zero value, not a null.
             Return Nothing
@@ -542,10 +541,10 @@ Public Class LicenceInfoUF
         Try
             Cursor = Cursors.WaitCursor
             If Not _Shown Then Return
-            If LicenceHolder.Holder.Mode = LicenceMode.Server Then
-                SetLicenceState(LicenceMode.Server)
+            If LicenceHolder.Holder.Mode = LicenceMode.Floating Then
+                SetLicenceState(LicenceMode.Floating)
             Else
-                LicenceHolder.Holder.Mode = LicenceMode.Server
+                LicenceHolder.Holder.Mode = LicenceMode.Floating
             End If
 
         Catch ex As Exception
@@ -563,10 +562,10 @@ Public Class LicenceInfoUF
         Try
             Cursor = Cursors.WaitCursor
             If Not _Shown Then Return
-            If LicenceHolder.Holder.Mode = LicenceMode.Perso Then
-                SetLicenceState(LicenceMode.Perso)
+            If LicenceHolder.Holder.Mode = LicenceMode.Personal Then
+                SetLicenceState(LicenceMode.Personal)
             Else
-                LicenceHolder.Holder.Mode = LicenceMode.Perso
+                LicenceHolder.Holder.Mode = LicenceMode.Personal
             End If
 
         Catch ex As Exception

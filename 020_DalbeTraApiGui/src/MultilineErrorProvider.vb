@@ -27,7 +27,7 @@ Namespace DalbeTra.Api.Gui
             Dim tline = ""
             Dim terrortext = ""
 
-            For index = 0 To tWords.Length - 1
+            For index As Integer = 0 To tWords.Length - 1
                 'if the new words doestn't left the limit, add him to the line
                 If (tline & tWords(index) & " ").Length < LineLength Then
                     tline = tline & tWords(index) & " "

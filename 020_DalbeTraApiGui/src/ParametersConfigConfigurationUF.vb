@@ -25,7 +25,7 @@ Public Class ParametersConfigConfigurationUF
         ConfigurationsDG.AutoGenerateColumns = False
         ParametersDG.AutoGenerateColumns = False
 
-        Style.ApplyDalbeTraStyle(ParametersDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ParametersDG)
 
         ' Set Delete / Move placeholder for Component
         Dim EmptyIcon As New Bitmap(1, 1)

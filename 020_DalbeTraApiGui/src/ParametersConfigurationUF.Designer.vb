@@ -29,7 +29,7 @@ Partial Class ParametersConfigurationUF
         Me.ParametersDG = New System.Windows.Forms.DataGridView()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
-        Me.StoresTvw = New DalbeTra.Api.Gui.TreeViewStyled()
+        Me.StoresTvw = New DalbeTra.Api.TreeViewStyled()
         Me.ExpressionTipPnl = New System.Windows.Forms.TableLayoutPanel()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.Label7 = New System.Windows.Forms.Label()

@@ -36,7 +36,7 @@ Partial Class ParametersStoreConfigurationUF
         Me.ExpressionDGC = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ValueDGC = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
-        Me.StoresTvw = New DalbeTra.Api.Gui.TreeViewStyled()
+        Me.StoresTvw = New DalbeTra.Api.TreeViewStyled()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.ConfigurationSectionPnl = New System.Windows.Forms.TableLayoutPanel()

@@ -15,8 +15,8 @@ Public Class ParametersStoreConfigurationUF
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Style.ApplyDalbeTraStyle(ParametersDG)
-        Style.ApplyDalbeTraStyle(StoresTvw, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ParametersDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(StoresTvw, False)
 
         IsSystemDGC.DefaultCellStyle.Padding = New Padding(0)
         ParametersDG.AutoGenerateColumns = False

@@ -22,11 +22,11 @@ Public Class RelationEditorUF
         ' cancelled as one edit on close.
         _Relation.BeginEditObject()
         DirectionCB.SelectedValue = Relation.Direction
-        Bind(DirectionCB, "SelectedValue", _Relation, "Direction", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DirectionCB, "SelectedValue", _Relation, "Direction", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         CascadeView1RefreshCBx.Checked = Relation.CascadeView1Refresh
-        Bind(CascadeView1RefreshCBx, "Checked", _Relation, "CascadeView1Refresh", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(CascadeView1RefreshCBx, "Checked", _Relation, "CascadeView1Refresh", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         CascadeView2RefreshCBx.Checked = Relation.CascadeView2Refresh
-        Bind(CascadeView2RefreshCBx, "Checked", _Relation, "CascadeView2Refresh", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(CascadeView2RefreshCBx, "Checked", _Relation, "CascadeView2Refresh", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         BindRef(_Relation.ViewReference1, View1CB, Column1CB)
         BindRef(_Relation.ViewReference2, View2CB, Column2CB)

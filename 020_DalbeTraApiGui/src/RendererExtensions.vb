@@ -1,6 +1,7 @@
 Namespace DalbeTra.Api.Gui
 Public Module RendererExtensions
 
+    <Runtime.CompilerServices.Extension()>
     Public Sub ApplyDalbeTraStyle(strip As ToolStrip)
         ' RenderMode is set before Renderer, because setting RenderMode afterwards would replace
         ' the custom renderer.

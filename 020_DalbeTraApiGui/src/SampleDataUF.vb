@@ -42,7 +42,7 @@ Partial Public Class SampleDataUF
   Private Sub Init()
     Me.SampleDataDG.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.EnableResizing
     Me.SampleDataDG.ColumnHeadersHeight = 35
-    Style.ApplyDalbeTraStyle(Me.SampleDataDG)
+    DalbeTra.Api.Style.ApplyDalbeTraStyle(Me.SampleDataDG)
   End Sub
 
   Private Sub SetWarningMode()

@@ -57,7 +57,7 @@ Public Class SharingResultUF
 
       ' %0D%0A is an encoded line break, so the address sits on its own line below "Take a look:".
       mailto = "mailto:" + String.Format("?Subject={0} Shared a Report on BIMWatcher",
-                                         Global.LicenceHolder.Holder.LicensedUser) +
+                                         LicenceHolder.Holder.LicensedUser) +
                String.Format("&Body=Take a look:%0D%0A{0}", UrlTB.Text)
       Process.Start(mailto)
       If My.Settings.SHARING_CLOSE_AFTER_ACTION Then

@@ -37,7 +37,7 @@ Public Class SourceCreatorPickerUF
                     .UseVisualStyleBackColor = True
                     .Name = "Button" & n.ToString
                     ' Passes the button height less 20 pixels, so a 65-pixel button gives 45.
-                    .Image = sdsc.Icon.Fit(.DisplayRectangle.Height - 20)
+                    .Image = sdsc.Icon.Fit(.DisplayRectangle.Height - 20, True)
                     .Text = "   " & sdsc.DisplayName
                     .TabIndex = n
                     ' Button_Click reads the creator back from Tag.

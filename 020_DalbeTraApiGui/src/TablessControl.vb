@@ -7,6 +7,16 @@ Namespace DalbeTra.Api.Gui
     ''' </summary>
     Public Class TablessControl
         Inherits Windows.Forms.TabControl
+        Implements ISupportInitialize
+
+        ''' <summary>
+        ''' Forms' designers bracket the set-up of the pages with these; nothing waits for it.
+        ''' </summary>
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         ''' <summary>
         ''' Set True as first time for loading pages at beginning (adding invisible tabs).

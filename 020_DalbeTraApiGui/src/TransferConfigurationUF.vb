@@ -140,13 +140,13 @@ Public Class TransferConfigurationUF
                 _Transfer.DeserializeFile(filename)
                 ' change view if different
                 Select Case _Transfer.Direction
-                    Case TransferDirection.SensToDoc, TransferDirection.SensToViewer
+                    Case TransferDirection.ViewerToView, TransferDirection.ViewImport
                         _Transfer.TargetViewId = _ActiveView.ViewId
                         MessageBox.Show("The target View of the imported transfer was automatically changed to the current View.", "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Case TransferDirection.DocToDoc, TransferDirection.ViewerToSens
+                    Case TransferDirection.ViewToViewer, TransferDirection.ViewExport
                         _Transfer.SourceViewId = _ActiveView.ViewId
                         MessageBox.Show("The source View of the imported transfer was automatically changed to the current View.", "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Case TransferDirection.ViewerToDoc
+                    Case TransferDirection.ViewToView
                         If Not _Transfer.UsesView(_ActiveView) Then
                             MessageBox.Show("The imported transfer does not use the current View. If this is not intended change either the source or target view.", "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         End If

@@ -18,7 +18,7 @@ Public Class TransferPickerUF
     Private _ModelTransferTab As GridViewTab
     Private _SelectedTab As GridViewTab
 
-    Private ReadOnly Tabs As New ComponentModel.BindingList(Of GridViewTab)
+    Private ReadOnly Tabs As New BindingList(Of GridViewTab)
 
     Private _Viewer As DalbeTraViewer
     Private _Dispatcher As SensDispatcher
@@ -702,11 +702,11 @@ Public Class TransferPickerUF
     End Function
 
     Private Sub Transfer_NeedInput(sender As Object, e As TransferInputsNeededEventArgs)
-        Utils.FillMissingTransferInputs(e)
+        GuiUtilities.FillMissingTransferInputs(e)
     End Sub
 
     Private Sub Transfer_Preview(sender As Object, e As TransferPreviewEventArgs)
-        Dim response As Boolean = Utils.ReviewChanges(e.ChangesTable, e.IdColumns, {"#ITRNLCLMN_VIEWER_SHOW"}, Me)
+        Dim response As Boolean = GuiUtilities.ReviewChanges(e.ChangesTable, e.IdColumns, {"#ITRNLCLMN_VIEWER_SHOW"}, Me)
         ' A rejected review sets Cancel on the preview event.
         e.Cancel = Not response
     End Sub
@@ -722,7 +722,7 @@ Public Class TransferPickerUF
                 Return
             End If
 
-            Dim res = GuiUtils.SaveTextToFileWithPrompt(t.GetTemplate().ReadToEnd(), "Save Template As...", $"{t.TransferName} - Import Template{t.TemplateFileExtension}", "", False, "", True)
+            Dim res = GuiUtils.SaveTextToFileWithPrompt(New IO.StreamReader(t.GetTemplate()).ReadToEnd(), "Save Template As...", $"{t.TransferName} - Import Template{t.TemplateFileExtension}", "", False, "", True)
 
 
         Catch ex As Exception

@@ -51,8 +51,8 @@ Public Class TransparentColorControl
     Public Sub New() 
         Me.InitializeComponent() 
         ' Must run after InitializeComponent, because the bound controls exist only from then on.
-        Gui.GuiUtils.Bind(ColorBtn,"ColorTransparency",TransparencyTbr,"Value", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-        Gui.GuiUtils.Bind(TextBox1,"Text",TransparencyTbr,"Value", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ColorBtn,"ColorTransparency",TransparencyTbr,"Value", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(TextBox1,"Text",TransparencyTbr,"Value", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
     End Sub
 
     ''' <summary>

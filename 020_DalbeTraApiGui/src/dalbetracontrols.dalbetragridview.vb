@@ -9,7 +9,7 @@ Namespace DalbeTra.Api.Gui
 #Region "Constructor"
 		Public Sub New()
 			MyBase.New
-			Style.ApplyDalbeTraStyle(Me)
+			DalbeTra.Api.Style.ApplyDalbeTraStyle(Me)
 			DoubleBuffered = True
 		End Sub
 #End Region
@@ -459,7 +459,7 @@ Namespace DalbeTra.Api.Gui
 				Try
 					_IsRestoringUserState = True
 					ClearSelection()
-					For Each index In _SavedState.SelectedIndexes
+					For Each index As Integer In _SavedState.SelectedIndexes
 						If index >= 0 AndAlso index < RowCount Then Rows.Item(index).Selected = True
 					Next
 				Catch ex As Exception

@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports DalbeTra.Api
+Imports DalbeTra.Api.Tests
+Imports Xunit
+
+''' <summary>
+''' The panel and its forms built for real in a window (run under Xvfb). There is no licence here,
+''' so what a licence opens is only seen to stay shut.
+''' </summary>
+Public Class GuiTests
+
+    ''' <summary>A viewer with no model, as the standalone program has.</summary>
+    Private Class TestViewer
+        Inherits DalbeTraViewer
+        Public Overrides ReadOnly Property Name As String
+            Get
+                Return "Test"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Shows the control in a window, runs the check and closes the window.</summary>
+    Private Shared Sub InWindow(control As Control, check As Action)
+        Using form As New Form With {.Width = 900, .Height = 600}
+            control.Dock = DockStyle.Fill
+            form.Controls.Add(control)
+            form.Show()
+            Application.DoEvents()
+            check()
+        End Using
+    End Sub
+
+    ''' <summary>Lets the window work until the condition holds or two seconds have passed.</summary>
+    Private Shared Function Pump(condition As Func(Of Boolean)) As Boolean
+        Dim until = Now.AddSeconds(2)
+        While Not condition() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    Private Shared Function Find(Of T As Control)(parent As Control) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T Then Return DirectCast(c, T)
+            Dim inner = Find(Of T)(c)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub PanelLoadsTheSampleProject()
+        Dim controller As New DalbeTraController(New TestViewer)
+        Dim panel As New DalbeTraControl(controller)
+        InWindow(panel,
+            Sub()
+                controller.AddProjectFromFile(Path.GetFullPath(Path.Combine("samples", "Sample.bsxp")))
+                Assert.Equal("Sample", controller.Dispatchers.Single().Name)
+                Dim tree = Find(Of DalbeTraTree)(panel)
+                Assert.True(Pump(Function() tree.Nodes.Count = 1))
+                Assert.Equal("Sample", tree.Nodes(0).Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuickSearchFiltersTheViewShown()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim file As String = Path.Combine(dir, "people.csv")
+        IO.File.WriteAllLines(file, {"Name,City", "Ann,Paris", "Bob,Lyon", "Cid,Rome", "Dan,Paris"})
+        Dim source As New CsvTestSource()
+        source.LoadSourceFile(file)
+        Dim view = source.DataViews(0)
+        view.Refresh(RefreshReason.User)
+
+        Dim control As New DalbeTraDataControl(view, New TestViewer) With {.ShowSearch = True}
+        InWindow(control,
+            Sub()
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                Assert.Equal(4, grid.Rows.Count)
+                Dim toolbar = Find(Of ToolStripQuickAccess)(control)
+                Dim searchBtn = toolbar.Items("QuickSearchBtn")
+                Dim searchBox = toolbar.Items("QuickSearchTB")
+                searchBtn.PerformClick()
+                Assert.True(searchBox.Visible)
+                searchBox.Text = "paris"
+                searchBtn.PerformClick()
+                Assert.True(Pump(Function() grid.Rows.Count = 2))
+                Assert.Equal({"Ann", "Dan"}, view.GetFilteredRows().Select(Function(r) CStr(r("Name"))).ToArray())
+                Assert.Equal("paris", grid.SearchValue)
+                searchBox.Text = ""
+                searchBtn.PerformClick()
+                Assert.True(Pump(Function() grid.Rows.Count = 4))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutEditorNeedsALicence()
+        Dim source As New CsvTestSource()
+        Dim view As New CsvTestView(source)
+        Assert.Throws(Of DalbeTraLicenseException)(Function() New LayoutConfigurationUF(view.NewLayout("Sample")))
+    End Sub
+
+End Class
