@@ -28,7 +28,7 @@ namespace DalbeTraODataSource
             get { return "OData Source"; }
         }
 
-        public override Type ViewType
+        public Type ViewType
         {
             get { return typeof(ODataDataView); }
         }
@@ -289,7 +289,7 @@ namespace DalbeTraODataSource
             XmlDocument xDoc = new XmlDocument();
             // No resolver means external DTDs and entities in the response are not fetched.
             xDoc.XmlResolver = null;
-            HttpWebRequest req = url.CreateProxyRequest();
+            HttpWebRequest req = WebUtils.CreateProxyRequest(url);
             WebUtils.AllowAllSecurityProcotols();
             // Adds a header only for modes that require a password; anonymous requests go out
             // unchanged.

@@ -20,6 +20,7 @@ Public Class SiteSenseDataSource
 
   Public Sub New()
     SetEntropy()
+    EnabledAuthenticationModes.Add(SupportedAuthenticationModes()(0))
   End Sub
 
   Private Sub SetEntropy()
@@ -39,8 +40,11 @@ Public Class SiteSenseDataSource
 
   Public Property AuthenticateByKey As Boolean
     Set(value As Boolean)
-      If SetProperty(_AuthenticateByKey, value, XML_CFG_AUTHENTICATE_BY_KEY) _
-        Then OnPropertyChanged(CStr(AuthenticationMode))
+      If SetProperty(_AuthenticateByKey, value, XML_CFG_AUTHENTICATE_BY_KEY) Then
+        EnabledAuthenticationModes.Clear()
+        EnabledAuthenticationModes.Add(SupportedAuthenticationModes()(If(value, 0, 1)))
+        OnPropertyChanged(NameOf(AuthenticationMode))
+      End If
     End Set
     Get
       Return _AuthenticateByKey
@@ -101,21 +105,13 @@ Public Class SiteSenseDataSource
     End Get
   End Property
 
-  Public Overrides ReadOnly Property AuthenticationMode As AuthenticationType
-    Get
-      If AuthenticateByKey Then
-        Return AuthenticationType.Secure
-      Else
-        Return AuthenticationType.Basic
-      End If
-    End Get
-  End Property
-
-  Public Overrides ReadOnly Property SupportsWindowsAuthentication As Boolean
-    Get
-      Return False
-    End Get
-  End Property
+  ''' <summary>
+  ''' The key alone, or a login and its password; AuthenticateByKey enables the one in use.
+  ''' </summary>
+  Public Overrides Function SupportedAuthenticationModes() As AuthenticationMode()
+    Return {New AuthenticationMode(1, "Key", UserAuthenticationType.KeyOrPassword, "Login", "Key"),
+            New AuthenticationMode(2, "Login", UserAuthenticationType.LoginAndPassword)}
+  End Function
 
   Public Function GetConfigurationControl() As Windows.Forms.UserControl Implements Gui.IUserConfigurable.GetConfigurationControl
     Return New SiteSenseSourceControl(Me)

@@ -21,14 +21,14 @@ Public Class SiteSenseSourceControl
         _Source = Source
 
         SiteSenseUrlCB.SelectedItem = _Source.Url
-        Gui.GuiUtilities.Bind(SiteSenseUrlCB, "SelectedItem", _Source, "Url", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SiteSenseUrlCB, "SelectedItem", _Source, "Url", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ByKeyRBtn.Checked = _Source.AuthenticateByKey
         LoginPasswordRBtn.Checked = Not _Source.AuthenticateByKey
-        Gui.GuiUtilities.Bind(ByKeyRBtn, "Checked", _Source, "AuthenticateByKey", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ByKeyRBtn, "Checked", _Source, "AuthenticateByKey", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         LoginTB.Text = _Source.Login
-        Gui.GuiUtilities.Bind(LoginTB, "Text", _Source, "Login", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(LoginTB, "Text", _Source, "Login", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         PasswordTB.Text = NOT_YOUR_BUSINESS
         ' Handler is attached after the placeholder is set, so filling the box does not raise a

@@ -21,20 +21,20 @@ Public Class SiteSenseViewControl
         ' Set explicitly because clearing DefaultRBtn does not check this button. Only DefaultRBtn
         ' is bound, so this one follows it through the radio group.
         ProjectIdRBtn.Checked = Not _View.UseDefaultProject
-        GuiUtilities.Bind(DefaultRBtn, "Checked", _View, "UseDefaultProject", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DefaultRBtn, "Checked", _View, "UseDefaultProject", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ' The project name box can be edited only while "Project Name" is chosen.
-        GuiUtilities.Bind(ProjectIDTB, "Enabled", ProjectIdRBtn, "Checked", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ProjectIDTB, "Enabled", ProjectIdRBtn, "Checked", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ProjectIDTB.Text = _View.ProjectId
-        GuiUtilities.Bind(ProjectIDTB, "Text", _View, "ProjectId", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ProjectIDTB, "Text", _View, "ProjectId", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ' The drop-down list holds only "GetResourceProgress", so any other saved query leaves
         ' nothing selected.
         DataQueryCB.SelectedItem = _View.DataQuery
-        GuiUtilities.Bind(DataQueryCB, "SelectedItem", _View, "DataQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DataQueryCB, "SelectedItem", _View, "DataQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         SchemaIdTB.Text = _View.SchemaId
-        GuiUtilities.Bind(SchemaIdTB, "Text", _View, "SchemaId", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SchemaIdTB, "Text", _View, "SchemaId", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
     End Sub
 

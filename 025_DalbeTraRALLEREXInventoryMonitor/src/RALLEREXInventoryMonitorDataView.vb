@@ -61,7 +61,7 @@ Public Class RALLEREXInventoryMonitorDataView
             Return _DownloadFile
         End Get
         Set(value As Boolean)
-            ' Delimiter, InputFormat and DownloadFile are not written by ToXmlNamedElement, so
+            ' Delimiter, InputFormat and DownloadFile are not written by GetXmlNamedElement, so
             ' they return to their defaults after a reload.
             SetProperty(_DownloadFile, value)
         End Set
@@ -121,7 +121,7 @@ Public Class RALLEREXInventoryMonitorDataView
         End Get
     End Property
 
-    Protected Overrides Sub LoadData(table As DataTable)
+    Protected Overrides Sub RefreshData(table As DataTable)
         Dim dataCsv = Me.BuildUrl()
         Dim myWebRequest As WebRequest
         myWebRequest = WebRequest.Create(dataCsv)
@@ -135,7 +135,7 @@ Public Class RALLEREXInventoryMonitorDataView
             ' shifts every later field.
             header = line.Split(New Char() {Delimiter})
             For Each head In header
-                Extensions.AddUnique(table.Columns, head)
+                TableUtils.AddUnique(table.Columns, head)
             Next
             line = reader.ReadLine()
             ' Reading stops at the first blank line. Any rows after it are ignored.
@@ -233,8 +233,8 @@ Public Class RALLEREXInventoryMonitorDataView
         End Get
     End Property
 
-    Public Overrides Function ToXmlNamedElement(xmlDoc As XmlDocumentEx, rootName As String) As XmlElement
-        Dim elt As XmlElement = MyBase.ToXmlNamedElement(xmlDoc, rootName)
+    Protected Overrides Function GetXmlNamedElement(xmlDoc As XmlDocumentEx, rootName As String) As XmlElement
+        Dim elt As XmlElement = MyBase.GetXmlNamedElement(xmlDoc, rootName)
         elt.SetAttribute(XML_IMVW_ACTIONS_AS_COLUMNS, Me.ActionAsColumns.ToString)
         elt.SetAttribute(XML_IMVW_INCLUDE_ATTRIBUTES, Me.IncludeAttributes.ToString)
         elt.SetAttribute(XML_IMVW_FILTER_BY_DATE, Me.FilterByDate.ToString())
@@ -259,12 +259,12 @@ Public Class RALLEREXInventoryMonitorDataView
         Return elt
     End Function
 
-    Public Overrides Sub LoadXmlElement(Elt As XmlElement)
+    Protected Overrides Sub LoadXmlElementData(Elt As XmlElement)
         ' The lists are cleared first so that repeated loads replace the ids instead of adding to
         ' them.
         Types.Clear()
         Projects.Clear()
-        MyBase.LoadXmlElement(Elt)
+        MyBase.LoadXmlElementData(Elt)
         For Each setupElt As XmlElement In Elt.ChildNodes
             Select Case setupElt.Name
                 Case XML_IMVW_TYPES
