@@ -42,11 +42,11 @@ namespace DalbeTraAIMSDataSource
             // modelElementID and name must always be supplied. The other arguments are optional or
             // fall back to their named defaults.
             AIMSActionable a = new AIMSActionable(this, "Create Asset", true, ActionableType.Object, "", ActionLocations.ContextMenu | ActionLocations.Button);
-            a.Arguments.Add(new ActionArgument("parentUaid", typeof(string), ActionArgumentEditMode.Optional, ActionArgumentDefaultMode.OptionalWithDefault, "parentUaid", "Parent Uaid"));
-            a.Arguments.Add(new ActionArgument("modelElementID", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.Mandatory, null, "Model Element Id"));
-            a.Arguments.Add(new ActionArgument("class", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.OptionalWithDefault, "class", "Class"));
-            a.Arguments.Add(new ActionArgument("name", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.Mandatory, null, "Name"));
-            a.Arguments.Add(new ActionArgument("route", typeof(string), ActionArgumentEditMode.Optional, ActionArgumentDefaultMode.OptionalWithDefault, "route", "Route"));
+            a.Arguments.Add(new ActionArgument("parentUaid", typeof(string), ActionArgumentEditMode.Optional, ActionArgumentDefaultMode.RowValue, "parentUaid", "Parent Uaid"));
+            a.Arguments.Add(new ActionArgument("modelElementID", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.Null, null, "Model Element Id"));
+            a.Arguments.Add(new ActionArgument("class", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.RowValue, "class", "Class"));
+            a.Arguments.Add(new ActionArgument("name", typeof(string), ActionArgumentEditMode.Mandatory, ActionArgumentDefaultMode.Null, null, "Name"));
+            a.Arguments.Add(new ActionArgument("route", typeof(string), ActionArgumentEditMode.Optional, ActionArgumentDefaultMode.RowValue, "route", "Route"));
             _Actionables.Add(a);
         }
 

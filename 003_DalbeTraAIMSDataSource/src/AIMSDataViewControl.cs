@@ -62,7 +62,7 @@ namespace DalbeTraAIMSDataSource
       MaxLevelNUD.DataBindings.Clear();
       MaxLevelNUD.Bind("Value", _View, "MaxLevel", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
 
-      Style.ApplyDalbeTraStyle(ParametersDGV);
+      DalbeTra.Api.Style.ApplyDalbeTraStyle(ParametersDGV);
       // Only the designer's Name and Value columns are shown, filled through their
       // DataPropertyName.
       ParametersDGV.AutoGenerateColumns = false;

@@ -27,7 +27,7 @@ Public Class AsiteDataSourceControl
     End Sub
 
     Private Sub SqlDataSourceControl_HelpRequested(sender As Object, hlpevent As HelpEventArgs) Handles MyBase.HelpRequested
-        HelpMap.HelpMe(Me, "AsiteWebAPI.html")
+        DalbeTra.Api.Gui.HelpMap.HelpMe(Me, HelpMap.HLP_CONFIG_SOURCE_ASITE)
     End Sub
 
 End Class

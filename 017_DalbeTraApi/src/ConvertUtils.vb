@@ -37,6 +37,13 @@ Namespace DalbeTra.Api
         End Function
 
         ''' <summary>
+        ''' True for Nothing and DBNull.
+        ''' </summary>
+        Public Function IsNullOrDBNull(value As Object) As Boolean
+            Return value Is Nothing OrElse IsDBNull(value)
+        End Function
+
+        ''' <summary>
         ''' The value converted to T, or defaultValue when it is Nothing, DBNull or not convertible.
         ''' </summary>
         Public Function ValueOrDefault(Of T)(value As Object, defaultValue As T) As T

@@ -231,7 +231,7 @@ Namespace DalbeTra.Api
             If Not Me.IsAllowedValue(value) Then
                 Dim msg As String
                 Dim txt As String = ConvertUtils.ToStringNullBlank(value, False)
-                If value.IsNullOrDBNUll Then
+                If IsNullOrDBNull(value) Then
                     msg = $"Field cannot be empty (null)."
                 ElseIf txt = "(Blank)" Then
                     msg = $"Field cannot be blank."

@@ -298,7 +298,7 @@ Public MustInherit Class SensEditDataView
                 End If
             End If
 
-            Dim nout = objectids.Where(Function(i) i.IsNullOrDBNUll).Count
+            Dim nout = objectids.Where(Function(i) IsNullOrDBNull(i)).Count
             If nout > 0 Then
                 'If we have only one member we can create it
                 If Not hasCreator OrElse nout <> nbids Then

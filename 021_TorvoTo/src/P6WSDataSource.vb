@@ -435,7 +435,7 @@ Public Class P6WSDataSource
     ''' Gets a boolean indicating if the data source is configured
     ''' To override by derived class
     ''' </summary>
-    Public Overrides ReadOnly Property IsConfigured() As Boolean
+    Public Overrides ReadOnly Property IsConfigured() As Boolean Implements DalbeTra.Api.Gui.IUserConfigurable.IsConfigured
         Get
             Return _IsConfigured
         End Get
@@ -491,9 +491,9 @@ Public Class P6WSDataSource
             ' login; This will set the cookies on the client used to maintain the user credentials for subsequent calls. 
             AuthenticationService().Login(credentials)
             ' IsConfigured becomes True only after Login returns without throwing.
-            SetProperty(_IsConfigured, True, "IsConfigured")
+            SetUnlockedProperty(_IsConfigured, True, "IsConfigured")
         Catch ex As Exception
-            SetProperty(_IsConfigured, False, "IsConfigured")
+            SetUnlockedProperty(_IsConfigured, False, "IsConfigured")
             Throw
         End Try
 

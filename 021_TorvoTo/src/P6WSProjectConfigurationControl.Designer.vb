@@ -402,6 +402,7 @@ Partial Class P6WSProjectConfigurationControl
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents AvailableFieldsTree As System.Windows.Forms.TreeView
     Friend WithEvents SelectedFieldsListbox As System.Windows.Forms.ListBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents ProjectTb As System.Windows.Forms.TextBox

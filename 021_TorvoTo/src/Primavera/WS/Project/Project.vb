@@ -1494,4 +1494,28 @@ Namespace Primavera.WS.Project
         End Property
     End Class
 
+    ''' <summary>
+    ''' One project as the Project service reads it; the server fills in only the fields named in
+    ''' the request.
+    ''' </summary>
+    <System.SerializableAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://xmlns.oracle.com/Primavera/P6/WS/Project/V2")>  _
+    Public Class Project
+        Public Property ObjectId As Integer
+        Public Property Id As String
+        Public Property Name As String
+        Public Property ParentEPSObjectId As Integer?
+        Public Property Status As ProjectStatus?
+    End Class
+
+    Public Delegate Sub CopyBaselineCompletedEventHandler(ByVal sender As Object, ByVal e As CopyBaselineCompletedEventArgs)
+    Public Delegate Sub CopyProjectCompletedEventHandler(ByVal sender As Object, ByVal e As CopyProjectCompletedEventArgs)
+    Public Delegate Sub CopyProjectAsBaselineCompletedEventHandler(ByVal sender As Object, ByVal e As CopyProjectAsBaselineCompletedEventArgs)
+    Public Delegate Sub CopyProjectAsReflectionCompletedEventHandler(ByVal sender As Object, ByVal e As CopyProjectAsReflectionCompletedEventArgs)
+    Public Delegate Sub ConvertProjectToBaselineCompletedEventHandler(ByVal sender As Object, ByVal e As ConvertProjectToBaselineCompletedEventArgs)
+    Public Delegate Sub CalculateProjectScoreCompletedEventHandler(ByVal sender As Object, ByVal e As CalculateProjectScoreCompletedEventArgs)
+    Public Delegate Sub CreateCopyAsTemplateCompletedEventHandler(ByVal sender As Object, ByVal e As CreateCopyAsTemplateCompletedEventArgs)
+    Public Delegate Sub CopyWBSFromTemplateCompletedEventHandler(ByVal sender As Object, ByVal e As CopyWBSFromTemplateCompletedEventArgs)
+
 End Namespace

@@ -15,7 +15,10 @@ Namespace Primavera.WS.UDFType
      System.SerializableAttribute(),  _
      System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, Namespace:="http://xmlns.oracle.com/Primavera/P6/WS/UDFType/V1")>  _
     Public Enum UDFTypeDataType
-        
+
+        ''' <summary>No storage type: a field that is not a user-defined field.</summary>
+        None
+
         '''<remarks/>
         Text
         
