@@ -6,6 +6,7 @@ using DalbeTra.Api.Gui;
 using System.Xml;
 using System.Windows.Forms;
 using System.Data.OleDb;
+using ColumnStyle = System.Windows.Forms.ColumnStyle;
 
 namespace DalbeTraOleDBSource {
 	[SensDataSource("OLE DB", ToolTip = "Data connections using OLEDB drivers.", 

@@ -97,16 +97,6 @@ Public Class OleDBExcelDataSource
       Return "File: " + Me.WorkbookPath
     End Get
   End Property
-  Public Overrides ReadOnly Property AuthenticationMode As AuthenticationType
-    Get
-      Return AuthenticationType.None
-    End Get
-  End Property
-  Public Overrides ReadOnly Property SupportsWindowsAuthentication As Boolean
-    Get
-      Return False
-    End Get
-  End Property
 #End Region
 
 #Region "Methods (overriding SensDataSource)"

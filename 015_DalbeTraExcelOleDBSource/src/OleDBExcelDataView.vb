@@ -137,6 +137,16 @@ Public Class OleDBExcelDataView
                          Me.HDR, Me.IMEX)
   End Function
 
+  ''' <summary>
+  ''' Reads the sheet or the query through the OLE DB driver, as the OLE DB source's views do.
+  ''' </summary>
+  Protected Overrides Sub RefreshData(table As DataTable)
+    Using conn As New OleDb.OleDbConnection(ConnectionString()),
+          adapter As New OleDb.OleDbDataAdapter(SelectQuery, conn)
+      adapter.Fill(table)
+    End Using
+  End Sub
+
   Public ReadOnly Property ParentSource As OleDBExcelDataSource
     Get
       ParentSource = DirectCast(Me.Parent, OleDBExcelDataSource)

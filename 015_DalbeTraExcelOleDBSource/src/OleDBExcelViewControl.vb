@@ -14,17 +14,17 @@ Public Class OleDBExcelViewControl
 
     ' Add any initialization after the InitializeComponent() call.
     _View = View
-    GuiUtilities.Bind(WorksheetTb, "Text", _View, "WorksheetName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(WorksheetTb, "Text", _View, "WorksheetName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
     ' Only CustomQueryRBtn is bound, so both buttons are set from the view first. Otherwise the
     ' designer default on UseSheetRBtn would stand.
     UseSheetRBtn.Checked = Not _View.IsUserQuery
     CustomQueryRBtn.Checked = _View.IsUserQuery
-    GuiUtilities.Bind(CustomQueryRBtn, "Checked", _View, "IsUserQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(CustomQueryRBtn, "Checked", _View, "IsUserQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
     ' The query box is editable only in custom-query mode.
-    GuiUtilities.Bind(SelectQueryTB, "Enabled", _View, "IsUserQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-    GuiUtilities.Bind(SelectQueryTB, "Text", _View, "UserSelectQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-    GuiUtilities.Bind(HDRCbx, "Checked", _View, "HasHeaders", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-    GuiUtilities.Bind(IMEXCbx, "Checked", _View, "MixedDataTypes", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(SelectQueryTB, "Enabled", _View, "IsUserQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(SelectQueryTB, "Text", _View, "UserSelectQuery", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(HDRCbx, "Checked", _View, "HasHeaders", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+    GuiUtils.Bind(IMEXCbx, "Checked", _View, "MixedDataTypes", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
   End Sub
 

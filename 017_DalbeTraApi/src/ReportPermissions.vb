@@ -9,6 +9,9 @@ Namespace DalbeTra.Api
         ''' All is 7, the union of View, Edit and Delete.
         ''' </summary>
         All = 7
+        Share = 8
+        Schedule = 16
+        CreateVariation = 32
     End Enum
 
 End Namespace

@@ -13,7 +13,7 @@ Imports Microsoft.VisualBasic.FileIO
 
 Public Class TextDataView
     Inherits SensEditDataView
-    Implements IUserConfigurable, IConfigurable, IActionables
+    Implements IUserConfigurable, IActionables
 #Region "TextDataView Declarations"
 
 
@@ -372,7 +372,7 @@ Public Class TextDataView
         Return New TextViewControl(Me)
     End Function
 
-    Public ReadOnly Property IsConfigured() As Boolean Implements IConfigurable.IsConfigured
+    Public ReadOnly Property IsConfigured() As Boolean Implements IUserConfigurable.IsConfigured
         Get
             Return True
         End Get
@@ -465,8 +465,12 @@ Public Class TextDataView
         Return value
     End Function
 
-    Public Overrides Function GetAllowedValues(ColumnName As String) As List(Of FieldAllowedValue)
+    Public Overrides Function GetAllowedValues(ColumnName As String, Context As EditingContext) As List(Of FieldAllowedValue)
         Return Nothing 'Liste libre
+    End Function
+
+    Public Overrides Function HasValueRestrictions(ColumnName As String) As Boolean
+        Return False
     End Function
 
     Public Overrides Function AllowNull(ColumnName As String) As Boolean
@@ -477,7 +481,7 @@ Public Class TextDataView
         Return True
     End Function
 
-    Protected Overrides Function CanEditData(baseColumnName As String, ByRef message As String) As Boolean
+    Protected Overrides Function CanEditColumnBase(baseColumnName As String, ByRef message As String) As Boolean
         Return True
     End Function
 

@@ -82,7 +82,7 @@ Public Class ExcelNPOIActionable : Inherits Actionable
     Dim view As ExcelNPOIDataView = DirectCast(MyBase.Parent, ExcelNPOIDataView)
     ' The sheet row is the base row id plus the first data row. For example, id 2 with data
     ' starting at row 3 deletes sheet row 5.
-    Dim idx As Integer = view.GetBaseRowId(_LoadedRow) + view.FirstDataRowIndex
+    Dim idx As Integer = view.GetBaseRowId(_LoadedRow, Nothing) + view.FirstDataRowIndex
     view.Sheet.DeleteRow(idx)
   End Sub
 

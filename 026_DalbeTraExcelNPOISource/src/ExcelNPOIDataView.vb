@@ -183,7 +183,7 @@ Public Class ExcelNPOIDataView
         Catch ex As Exception
             ' The error names the address of the last cell that was read, to help locate bad data.
             If lastCell IsNot Nothing Then
-                Throw New ArgumentException(ex.Message & " cell: " & lastCell.Address)
+                Throw New ArgumentException(ex.Message & " cell: " & lastCell.Address.FormatAsString)
             Else
                 Throw ex
             End If
@@ -412,7 +412,7 @@ Public Class ExcelNPOIDataView
         End Get
     End Property
 
-    Protected Overrides Function CanEditData(baseColumnName As String, ByRef message As String) As Boolean
+    Protected Overrides Function CanEditColumnBase(baseColumnName As String, ByRef message As String) As Boolean
         ' Edits are refused unless formulas can be recalculated, because otherwise dependent cells
         ' would go stale.
         If Not ParentSource.EvaluateFormulas Then
@@ -447,7 +447,7 @@ Public Class ExcelNPOIDataView
         ' aborts without touching the workbook.
         For Each field In form.Fields
             Dim reason As String = Nothing
-            If Not CanEdit(field.Name, reason) Then Throw New ArgumentException(String.Format("Column '{0}' is not editable: {1}", field.Name, reason))
+            If Not CanEditColumn(field.Name, reason) Then Throw New ArgumentException(String.Format("Column '{0}' is not editable: {1}", field.Name, reason))
         Next field
         If ParentSource.NeedBackUp Then ParentSource.CreateBackupFile()
 
@@ -497,16 +497,20 @@ Public Class ExcelNPOIDataView
 
 #End Region
 
-    Public Overrides Function GetAllowedValues(ColumnName As String) As List(Of FieldAllowedValue)
-        Return ColumnMapping(ColumnName).GetAllowedValues(Me)
+    Public Overrides Function GetAllowedValues(ColumnName As String, Context As EditingContext) As List(Of FieldAllowedValue)
+        Return ColumnMapping(ColumnName).GetAllowedValues(Me, Context)
+    End Function
+
+    Public Overrides Function HasValueRestrictions(ColumnName As String) As Boolean
+        Return ColumnMapping(ColumnName).HasValueRestrictions
     End Function
 
     Public Overrides Function AllowNull(ColumnName As String) As Boolean
-        Return ColumnMapping(ColumnName).AllowNull
+        Return ColumnName Is Nothing OrElse ColumnMapping(ColumnName).AllowNull
     End Function
 
     Public Overrides Function AllowOtherValues(ColumnName As String) As Boolean
-        Return ColumnMapping(ColumnName).AllowOtherValues
+        Return ColumnName Is Nothing OrElse ColumnMapping(ColumnName).AllowOtherValues
     End Function
 
     Public Function GetConfigurationControl() As UserControl Implements IUserConfigurable.GetConfigurationControl
