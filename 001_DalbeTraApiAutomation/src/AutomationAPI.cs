@@ -15,9 +15,9 @@ namespace DalbeTra.Api.Automation
 {
   public enum ArgMode { None, Cmd, Arg }
 
-  public enum LogSeverity { Error = -1, Info = 0, Success = 1, Warning = 2 }
+  public enum LogSeverity { Critical = -2, Error = -1, Info = 0, Success = 1, Warning = 2, Verbose = 3 }
 
-  public enum CommandValueValidation { NotSupported = -1, Supported = 0, Required = 1 }
+  public enum CommandValueValidation { NotSupported = -1, None = NotSupported, Supported = 0, Required = 1 }
 
   public enum CommandOutputFormat { CommandLine, Url }
 

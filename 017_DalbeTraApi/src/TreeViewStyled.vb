@@ -113,8 +113,12 @@ Public Class TreeViewStyled
         MyBase.CreateHandle()
         ' The theme is applied only when the handle is created; changing UseExplorerTheme later
         ' takes effect on the next handle creation.
+        ' uxtheme.dll is Windows' own: without it (under Mono) the tree keeps its plain look.
         If _UseExplorerTheme Then
-            SetWindowTheme(Me.Handle, "Explorer", Nothing)
+            Try
+                SetWindowTheme(Me.Handle, "Explorer", Nothing)
+            Catch ex As DllNotFoundException
+            End Try
         End If
     End Sub
 

@@ -361,9 +361,9 @@ Partial Public Class DalbeTraControl
     Private Sub __SetSearchValue()
         If QuickSearchTB.Text = "" Then
             FilterBuilders.ClearSearchValue
-            _Controller.ActiveDispatcher.DataNode.Relations.Activate
+            _Controller.ActiveDispatcher?.DataNode.Relations.Activate
         Else
-            _Controller.ActiveDispatcher.DataNode.Relations.Deactivate
+            _Controller.ActiveDispatcher?.DataNode.Relations.Deactivate
             FilterBuilders.SetSearchValue(QuickSearchTB.Text)
         End If
     End Sub

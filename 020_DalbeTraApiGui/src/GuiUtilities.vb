@@ -60,6 +60,8 @@ Public Module GuiUtilities
     Public Function Negate(ByVal Binding As Binding) As Binding
         AddHandler Binding.Format, AddressOf NegateBinding
         AddHandler Binding.Parse, AddressOf NegateBinding
+        ' The value was read before the handlers were attached: read it again, negated.
+        Binding.ReadValue()
         Return Binding
     End Function
 

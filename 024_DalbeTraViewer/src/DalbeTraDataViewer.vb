@@ -17,7 +17,12 @@ Public Class DalbeTraDataViewer
         ' The form is shown modally, so this call returns only after the window closes, and Using
         ' then disposes it.
         Using MainUF As New MainUF
-            MainUF.ShowDialog()
+            Try
+                MainUF.ShowDialog()
+            Catch ex As ObjectDisposedException When MainUF.IsDisposed
+                ' Under Mono, Application.Exit (command -x) closes and disposes the dialog before
+                ' ShowDialog returns, which then throws.
+            End Try
         End Using
 
     End Sub
