@@ -101,6 +101,11 @@ Namespace DalbeTra.Api
             End Set
         End Property
 
+        ''' <summary>
+        ''' Where the transfer is listed in the viewer's transfers menu (edited by MenuLocationUC).
+        ''' </summary>
+        Public ReadOnly Property MenuLocation As New MenuLocation
+
 #End Region
 
 #Region " Logging "

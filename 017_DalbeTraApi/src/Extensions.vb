@@ -98,6 +98,32 @@ Namespace DalbeTra.Api
             End Select
         End Function
 
+        ''' <summary>
+        ''' The candidate that best fits a column or argument name, the keys being property full names
+        ''' ("Category.Property"): the key itself, else the first key whose property part is the name once
+        ''' spaces, "_" and "-" are dropped, case ignored. Nothing (the default) when none fits.
+        ''' </summary>
+        <Extension>
+        Public Function FuzzyMatch(Of T)(candidates As Dictionary(Of String, T), name As String) As T
+            If candidates Is Nothing OrElse String.IsNullOrEmpty(name) Then Return Nothing
+            Dim plain As Func(Of String, String) = Function(s) New String(s.Where(Function(c) Not " _-".Contains(c)).ToArray()).ToLowerInvariant()
+            Dim key = If(candidates.Keys.FirstOrDefault(Function(k) String.Equals(k, name, StringComparison.OrdinalIgnoreCase)),
+                         candidates.Keys.FirstOrDefault(Function(k) plain(k.Substring(k.LastIndexOf(PropertyWrapper.SPLITTER) + 1)) = plain(name)))
+            Return If(key Is Nothing, Nothing, candidates(key))
+        End Function
+
+        ''' <summary>
+        ''' A short list for display: the first maxCount items, quoted when asked, then how many more there are, e.g.
+        ''' 'A', 'B', 'C' (+2).
+        ''' </summary>
+        <Extension>
+        Public Function ToDescriptionString(Of T)(items As IEnumerable(Of T), Optional maxCount As Integer = 3, Optional quoted As Boolean = True) As String
+            If items Is Nothing Then Return ""
+            Dim texts = items.Select(Function(i) If(quoted, "'" & Convert.ToString(i) & "'", Convert.ToString(i))).ToList()
+            Dim shown = String.Join(", ", texts.Take(maxCount))
+            Return If(texts.Count > maxCount, $"{shown} (+{texts.Count - maxCount})", shown)
+        End Function
+
     End Module
 
 End Namespace

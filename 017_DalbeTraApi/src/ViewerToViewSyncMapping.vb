@@ -118,6 +118,7 @@ Public Class ViewerToViewSyncMapping
 End Class
 
 Public Module ViewerToViewSyncMappingExtension
+	<Runtime.CompilerServices.Extension>
 	Public Function OfTarget(mappings As IEnumerable(Of ViewerToViewSyncMapping), targetName As String) As List(Of ViewerToViewSyncMapping)
 		' Matching is culture-invariant and ignores case. The result is a new list, and it is
 		' empty when nothing matches.

@@ -26,7 +26,7 @@ Namespace DalbeTra.Api
 
 #Region " Property Setters "
 
-        Protected Function SetProperty(Of T)(ByRef storage As T, value As T, <CallerMemberName()> Optional PropertyName As String = Nothing) As Boolean
+        Protected Function SetProperty(Of T)(ByRef storage As T, value As T, <CallerMemberName()> Optional propertyName As String = Nothing) As Boolean
 
             If Equals(storage, value) Then
                 Return False

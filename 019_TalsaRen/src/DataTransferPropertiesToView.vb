@@ -115,7 +115,7 @@ Public Class DataTransferPropertiesToView
                 Log(String.Format("Column '{0}' is referenced more than once in mappings and/or id match.", mapping.TargetName), LogMessageLevel.Warning)
             End If
         Next
-        Log(String.Format("Transfer SelectionOnly={0}, Inherit={1}", SelectionOnly.ToString, Inherit.ToString), LogMessageLevel.Info)
+        Log(String.Format("Transfer SelectionOnly={0}, Inherit={1}", SelectionOnly.ToString, Inherit.ToString), LogMessageLevel.Information)
         ' This check runs before any record is created, so an empty selection changes nothing.
         If SelectionOnly AndAlso Autodesk.Navisworks.Api.Application.ActiveDocument.CurrentSelection.IsEmpty Then
             LogFatalError(New Exception("The transfer is set to run on selection only, but nothing is selected."))
@@ -129,10 +129,10 @@ Public Class DataTransferPropertiesToView
         Dim isTransferred As Boolean
         Dim skippedProperties As List(Of String)
         Dim mappingGroups As IEnumerable(Of IGrouping(Of String, ViewerToViewSyncMapping))
-        Log("CREATING NEW ITEMS", LogMessageLevel.Info)
+        Log("CREATING NEW ITEMS", LogMessageLevel.Information)
         selection = nvViewer.GetIndexedItems(idMatch, SelectionOnly) 'items eligible for transfer
         count = selection.Paths.Count
-        Log(String.Format("{0} item(s) found", count), LogMessageLevel.Info)
+        Log(String.Format("{0} item(s) found", count), LogMessageLevel.Information)
         hasError = False
         ' Nothing here means record creation is not required or not allowed, and the whole
         ' creation phase is skipped.
@@ -149,13 +149,13 @@ Public Class DataTransferPropertiesToView
                 ' viewer's inheritance and descendance settings.
                 Dim matchingRows() As DataRow = nvViewer.GetRows(idMatch, CurrentPath, CType(nvViewer, DalbeTraMatchViewer).MatchInheritance, CType(nvViewer, DalbeTraMatchViewer).MatchDescendance).ToArray 'view records associated to the item
                 If Not matchingRows.IsNullOrEmpty Then
-                    Log(String.Format("{0}/{1} item already has match(es)", pathIndex, count), LogMessageLevel.Info)
+                    Log(String.Format("{0}/{1} item already has match(es)", pathIndex, count), LogMessageLevel.Information)
                 Else
                     Try
                         LoadActionArguments(action, ComApiBridge.ToModelItem(CurrentPath), nvViewer, ActionMappings, skippedProperties)
                         action.ExecuteAction() 'create maps and add values - committing
                         isTransferred = True
-                        Log(String.Format("{0}/{1} item created", pathIndex, count), LogMessageLevel.Info)
+                        Log(String.Format("{0}/{1} item created", pathIndex, count), LogMessageLevel.Information)
                     Catch ex As Exception
                         LogFatalError(New Exception(String.Format("New record cannot be created for model item at path '{0}': {1}", Utilities.TreePath(CurrentPath), ex.Message), ex))
                     End Try
@@ -164,13 +164,13 @@ Public Class DataTransferPropertiesToView
         End If
         'update items
 
-        Log("UPDATING ITEMS", LogMessageLevel.Info)
+        Log("UPDATING ITEMS", LogMessageLevel.Information)
         ' The view and the index must be rebuilt after records are added. Otherwise the update
         ' pass would not see the records just created.
         If isTransferred Then
-            Log("Refreshing view...", LogMessageLevel.Info)
+            Log("Refreshing view...", LogMessageLevel.Information)
             TargetView.Refresh(RefreshReason.RecordsAdded)
-            Log("Rebuilding index...", LogMessageLevel.Info)
+            Log("Rebuilding index...", LogMessageLevel.Information)
             selection = nvViewer.GetIndexedItems(idMatch, SelectionOnly) 'items eligible for transfer
         End If
         pathIndex = 0
@@ -184,7 +184,7 @@ Public Class DataTransferPropertiesToView
                 ' Items without any record are left alone in the update pass.
                 If matchingRows.IsNullOrEmpty Then Continue For
                 Dim item As ModelItem = ComApiBridge.ToModelItem(CurrentPath)
-                Log(String.Format("{0}/{1} updating {2} matching row(s) for item", pathIndex, count, matchingRows.Count), LogMessageLevel.Info)
+                Log(String.Format("{0}/{1} updating {2} matching row(s) for item", pathIndex, count, matchingRows.Count), LogMessageLevel.Information)
                 ' In a pivoted view, each target column maps onto base rows, so the value is
                 ' converted to the base column's type.
                 If TargetView.IsPivoted Then
@@ -436,7 +436,7 @@ Public Class DataTransferPropertiesToView
             ' The order of these checks sets the precedence: a fatal missing property first, then
             ' Ask, Confirm, AllowNull and Skip, and only then the found values. Returning Nothing
             ' leaves the target unchanged, while DBNull.Value writes an empty value.
-            Dim CurrentMissingError As MappingValidation = invalidMappings.FirstOrDefault(Function(v) ExitOnMissingProperty OrElse v.Mapping.MissingResolution = MissingMappingAction.Exception) 'exit on the first mapping property not found
+            Dim CurrentMissingError As MappingValidation = invalidMappings.FirstOrDefault(Function(v) ExitOnMissingProperty OrElse v.Mapping.MissingResolution = MissingMappingAction.Terminate) 'exit on the first mapping property not found
             If CurrentMissingError IsNot Nothing Then Throw New ArgumentException(String.Format("The property '{0}' mapped to '{1}' ", CurrentMissingError.Mapping.SourceProperty.FullName, TargetName) _
                         & String.Format("cannot be found on the model item {0} (Path:{1}). ", item.DisplayName, Utilities.TreePath(item)) _
                         & "To ignore a missing mapping, change its 'Missing Action'.")
@@ -448,7 +448,7 @@ Public Class DataTransferPropertiesToView
             ' prompt appears once per target name per run, because SkippedMissing is shared across
             ' all items and both phases. The target stays unchanged only when every mapping is
             ' missing.
-            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.Ask) 'if property not found, ask before to stop the transfer or carry on, once only
+            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.PromptAny) 'if property not found, ask before to stop the transfer or carry on, once only
             If CurrentMissingError IsNot Nothing Then
                 If Not PropertyNotFoundAlreadyWarned Then
                     If MessageBox.Show(String.Format("The property '{0}' mapped to '{1}' ", CurrentMissingError.Mapping.SourceProperty.FullName, TargetName) _
@@ -463,7 +463,7 @@ Public Class DataTransferPropertiesToView
             End If
             ' Confirm acts only when every mapping of the group is missing. It then always returns
             ' Nothing, whether or not the prompt was shown.
-            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.Confirm)
+            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.PromptAll)
             If CurrentMissingError IsNot Nothing AndAlso AllNotFound Then
                 If Not PropertyNotFoundAlreadyWarned Then
                     If MessageBox.Show(String.Format("The property '{0}' and all other properties mapped to '{1}' ", CurrentMissingError.Mapping.SourceProperty.FullName, TargetName) _
@@ -478,11 +478,11 @@ Public Class DataTransferPropertiesToView
             End If
             ' A single missing AllowNull mapping makes the result DBNull, even when other mappings
             ' of the same group have values.
-            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.AllowNull)
+            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.SetNull)
             If CurrentMissingError IsNot Nothing Then
                 Return DBNull.Value
             End If
-            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.Skip)
+            CurrentMissingError = invalidMappings.FirstOrDefault(Function(v) v.Mapping.MissingResolution = MissingMappingAction.Ignore)
             ' Skip acts only when all mappings are missing. Otherwise the mappings that were found
             ' supply the value.
             If CurrentMissingError IsNot Nothing AndAlso AllNotFound Then

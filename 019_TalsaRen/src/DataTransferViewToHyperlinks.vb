@@ -6,7 +6,7 @@ Imports Autodesk.Navisworks.Api.Interop.ComApi
 Imports DalbeTra.Api
 Imports DalbeTra.Api.Automation
 
-<DataTransfer(DISPLAY_NAME)>
+<DataTransfer(DataTransferViewToHyperlinks.DISPLAY_NAME)>
 Public Class DataTransferViewToHyperlinks
     Inherits DataTransferViewToViewer
 

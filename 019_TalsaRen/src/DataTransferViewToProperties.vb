@@ -9,7 +9,7 @@ Imports Autodesk.Navisworks.Api.Interop.ComApi
 ''' items. Each write is stamped with the run time, the source refresh date and a per-item match
 ''' count.
 ''' </summary>
-<DataTransfer(DISPLAY_NAME)>
+<DataTransfer(DataTransferViewToProperties.DISPLAY_NAME)>
 Public Class DataTransferViewToProperties
     Inherits DataTransferViewToViewer
 
@@ -139,7 +139,7 @@ Public Class DataTransferViewToProperties
         ' data left by an earlier run.
         Dim TransferTimeStamp = Now
         ' Converted to UTC before it is written as the Data Date property.
-        Dim DataDate As Date = sourceView.RefreshDate.ToUtc
+        Dim DataDate As Date = ConvertUtils.ToUtc(sourceView.RefreshDate, True)
         Try
             ClearCachedProperties()
             nwProgress = Application.BeginProgress($"DalbeTra: Transfering Data Source Properties")
@@ -493,7 +493,7 @@ Public Class DataTransferViewToProperties
             If DateAsText Then
                 Return CDate(value).ToString(DateTextFormat)
             Else
-                Return CDate(value).ToUtc
+                Return ConvertUtils.ToUtc(CDate(value), True)
             End If
         Else
             Return value

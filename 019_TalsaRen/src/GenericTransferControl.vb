@@ -23,19 +23,19 @@ Public Class GenericTransferControl
 
     Public Sub New(view As SensDataView, transfer As GenericTransferToTimeliner)
         InitializeComponent()
-        Api.Gui.Style.ApplyDalbeTraStyle(MainTCT, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(MainTCT, False)
         _Transfer = transfer
         _AvailableProperties = view.ColumnsNames
         ConditionalPropertyLbl.Text = _Transfer.ConditionalPropertyName
-        Utils.Bind(ConditionalPropertyLbl, "Text", _Transfer, "ConditionalPropertyName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ConditionalPropertyLbl, "Text", _Transfer, "ConditionalPropertyName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ConditionalTimelinerFieldLbl.Text = _Transfer.ConditionalFieldName
-        Utils.Bind(ConditionalTimelinerFieldLbl, "Text", _Transfer, "ConditionalFieldName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ConditionalTimelinerFieldLbl, "Text", _Transfer, "ConditionalFieldName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         NoMatchWeightQuantityLbl.Text = _Transfer.NoMatchWeight
-        Utils.Bind(NoMatchWeightQuantityLbl, "Text", _Transfer, "NoMatchWeight", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(NoMatchWeightQuantityLbl, "Text", _Transfer, "NoMatchWeight", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ViewPropertyDGC.DataSource = _AvailableProperties
         TimelinerFieldDGC.DataSource = Utilities.TimelinerFields
         TransformationDGC.DataSource = [Enum].GetValues(GetType(AggregateFunction))
-        Api.Gui.Style.ApplyDalbeTraStyle(TransferRulesDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(TransferRulesDG)
         ' This is set before the data source so only the three designer columns appear, matched
         ' through DataPropertyName.
         TransferRulesDG.AutoGenerateColumns = False

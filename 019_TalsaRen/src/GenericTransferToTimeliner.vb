@@ -5,7 +5,7 @@ Imports Autodesk.Navisworks.Api.Timeliner
 
 Imports DalbeTra.Api
 
-<DataTransferAttribute(DISPLAY_NAME)>
+<DataTransferAttribute(GenericTransferToTimeliner.DISPLAY_NAME)>
 Public Class GenericTransferToTimeliner
     Inherits DataTransferViewToTimeliner
 

@@ -33,7 +33,7 @@ Public Class NavisworksCli
 
 
     Public Shared Sub ExecuteCommands(ByVal viewerName As String, ByVal Args As String())
-        Dim AddinArguments As String = String.Format("-ExecuteAddinPlugin ""{0}""", "DalbeTraNW.DalbeTraNWAddin.STHO")
+        Dim AddinArguments As String = String.Format("-ExecuteAddinPlugin ""{0}""", DalbeTraNWAddin.PLUGIN_ID)
         ' NoGui is handled and removed first, because removing it shifts the index used for
         ' the open-file switch.
         Dim NoGuiIndex As Integer = Args.IndexOf(CMD_NOGUI)
@@ -122,7 +122,7 @@ Public Class NavisworksCli
         If String.IsNullOrEmpty(navisworksPath) Then
             Return Nothing
         Else
-            Return Path.Combine(navisworksPath, "Roamer.exe")
+            Return IO.Path.Combine(navisworksPath, "Roamer.exe")
         End If
     End Function
 

@@ -18,10 +18,10 @@ Partial Public Class NavisworksDalbeTraViewer
             Return
         End If
         Select Case FitMode
-            Case DalbeTra.Api.ReframeMode.Reframe3D
+            Case DalbeTra.Api.ReframeMode.FrontRightTop
                 ' The 3D reframe always looks from 45 degrees in both angles.
                 ReframeOnItems3D(MyItemColletion, FitRatio, PI / 4, PI / 4)
-            Case DalbeTra.Api.ReframeMode.MoveInside
+            Case DalbeTra.Api.ReframeMode.Inside
                 MoveInsideItems(MyItemColletion)
             Case Else
                 ReframeOnItemsPlane(MyItemColletion, FitMode, FitRatio)
@@ -51,11 +51,11 @@ Partial Public Class NavisworksDalbeTraViewer
         Dim fm = FitMode
         ' A box taller than its width or its depth is framed from the side. For example, size 10 x
         ' 2 x 5 has Z 5 > Y 2, so ReframeYZ is used.
-        If FitMode = DalbeTra.Api.ReframeMode.ReframeAuto Then
+        If FitMode = DalbeTra.Api.ReframeMode.BestFit Then
             If PosBox.Size.Z > PosBox.Size.X OrElse PosBox.Size.Z > PosBox.Size.Y Then
-                fm = DalbeTra.Api.ReframeMode.ReframeYZ
+                fm = DalbeTra.Api.ReframeMode.Elevation
             Else
-                fm = DalbeTra.Api.ReframeMode.ReframeXY
+                fm = DalbeTra.Api.ReframeMode.Plan
             End If
         End If
 
@@ -68,7 +68,7 @@ Partial Public Class NavisworksDalbeTraViewer
 
         Select Case fm
 
-            Case DalbeTra.Api.ReframeMode.ReframeXY
+            Case DalbeTra.Api.ReframeMode.Plan
                 ' A landscape box in a landscape view keeps X horizontal. Otherwise the up vector
                 ' is switched to X, which turns the box to match the view's orientation.
                 Dim ImgLand As Boolean = (PosBox.Size.X >= PosBox.Size.Y)
@@ -84,7 +84,7 @@ Partial Public Class NavisworksDalbeTraViewer
                 Depth = PosBox.Size.Z
                 eyeXYZ = New UnitVector3D(0, 0, 1)
 
-            Case DalbeTra.Api.ReframeMode.ReframeYZ
+            Case DalbeTra.Api.ReframeMode.Elevation
                 Height = PosBox.Size.Z
                 If PosBox.Size.X >= PosBox.Size.Y Then
                     Width = PosBox.Size.X
@@ -101,7 +101,7 @@ Partial Public Class NavisworksDalbeTraViewer
                     UpVect = New UnitVector3D(0, 0, 1)
                 End If
 
-            Case DalbeTra.Api.ReframeMode.Reframe3D
+            Case DalbeTra.Api.ReframeMode.FrontRightTop
                 ' For example, X = Y = 10 gives Width = 20 * 0.707 = 14.14.
                 Width = (PosBox.Size.X + PosBox.Size.Y) * Sqrt(2) / 2
                 Dim r As Double = Sqrt(PosBox.Size.X ^ 2 + PosBox.Size.Y ^ 2 + PosBox.Size.Z ^ 2)
@@ -746,7 +746,7 @@ Partial Public Class NavisworksDalbeTraViewer
 
     End Function
 
-    Public ReadOnly Property HasModel As Boolean
+    Public ReadOnly Property HasModel As Boolean Implements IModelExportViewer.HasModel
         Get
             Return _HasModel
         End Get
@@ -756,7 +756,7 @@ Partial Public Class NavisworksDalbeTraViewer
         SetUnlockedProperty(_HasModel, value, "HasModel")
     End Sub
 
-    Public Function GetModelSize() As Long
+    Public Function GetModelSize() As Long Implements IModelExportViewer.GetModelSize
         If Not HasModel Then
             Return 0
         End If

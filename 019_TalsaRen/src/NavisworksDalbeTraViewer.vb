@@ -70,7 +70,7 @@ Public Partial Class NavisworksDalbeTraViewer
             If Autodesk.Navisworks.Api.Application.ActiveDocument Is Nothing OrElse String.IsNullOrEmpty(Autodesk.Navisworks.Api.Application.ActiveDocument.FileName) Then
                 Return Nothing
             Else
-                Return Path.GetDirectoryName(Autodesk.Navisworks.Api.Application.ActiveDocument.FileName)
+                Return IO.Path.GetDirectoryName(Autodesk.Navisworks.Api.Application.ActiveDocument.FileName)
             End If
 
         End Get
@@ -137,6 +137,12 @@ Public Partial Class NavisworksDalbeTraViewer
     Public ReadOnly Property Transfers As BindingList(Of DataTransfer) Implements ITransferViewer.Transfers
         Get
             Return _Transfers
+        End Get
+    End Property
+
+    Public ReadOnly Property TransferTypes As TypeDefinition() Implements ITransferViewer.TransferTypes
+        Get
+            Return DalbeTra.Api.DataTransfersProvider.Provider.TransferTypes
         End Get
     End Property
 #End Region
@@ -230,14 +236,14 @@ Public Partial Class NavisworksDalbeTraViewer
 
             Me.ParametersStore.SetParameter("ModelFilePath", SafeFileName, True, True)
             Me.ParametersStore.SetParameter("ModelFilesPaths", String.Join("|", FederatedPaths), True, True)
-            Me.ParametersStore.SetParameter("ModelFileDirectory", Path.GetDirectoryName(SafeFileName), True, True)
-            Me.ParametersStore.SetParameter("ModelFilesDirectories", String.Join("|", FederatedPaths.Select(Function(p) Path.GetDirectoryName(p))), True, True)
-            Me.ParametersStore.SetParameter("ModelFileName", Path.GetFileName(SafeFileName), True, True)
-            Me.ParametersStore.SetParameter("ModelFilesNames", String.Join("|", FederatedPaths.Select(Function(p) Path.GetFileName(p))), True, True)
-            Me.ParametersStore.SetParameter("ModelFileExtension", Path.GetExtension(SafeFileName), True, True)
-            Me.ParametersStore.SetParameter("ModelFilesExtensions", String.Join("|", FederatedPaths.Select(Function(p) Path.GetExtension(p)).Distinct), True, True)
-            Me.ParametersStore.SetParameter("ModelFileNameNoExtension", Path.GetFileNameWithoutExtension(SafeFileName), True, True)
-            Me.ParametersStore.SetParameter("ModelFilesNamesNoExtension", String.Join("|", FederatedPaths.Select(Function(p) Path.GetFileNameWithoutExtension(p))), True, True)
+            Me.ParametersStore.SetParameter("ModelFileDirectory", IO.Path.GetDirectoryName(SafeFileName), True, True)
+            Me.ParametersStore.SetParameter("ModelFilesDirectories", String.Join("|", FederatedPaths.Select(Function(p) IO.Path.GetDirectoryName(p))), True, True)
+            Me.ParametersStore.SetParameter("ModelFileName", IO.Path.GetFileName(SafeFileName), True, True)
+            Me.ParametersStore.SetParameter("ModelFilesNames", String.Join("|", FederatedPaths.Select(Function(p) IO.Path.GetFileName(p))), True, True)
+            Me.ParametersStore.SetParameter("ModelFileExtension", IO.Path.GetExtension(SafeFileName), True, True)
+            Me.ParametersStore.SetParameter("ModelFilesExtensions", String.Join("|", FederatedPaths.Select(Function(p) IO.Path.GetExtension(p)).Distinct), True, True)
+            Me.ParametersStore.SetParameter("ModelFileNameNoExtension", IO.Path.GetFileNameWithoutExtension(SafeFileName), True, True)
+            Me.ParametersStore.SetParameter("ModelFilesNamesNoExtension", String.Join("|", FederatedPaths.Select(Function(p) IO.Path.GetFileNameWithoutExtension(p))), True, True)
 
 
             ' Dates are read only when the document file exists on disk. Otherwise the flag stays
@@ -283,7 +289,7 @@ Public Partial Class NavisworksDalbeTraViewer
 
         ' The extension comparison is case-sensitive. Any extension other than exactly ".nwf" is
         ' treated as a single-file document.
-        If Path.GetExtension(FilePath) = NAVIS_FEDERATED_EXTENSION Then
+        If IO.Path.GetExtension(FilePath) = NAVIS_FEDERATED_EXTENSION Then
             Return Autodesk.Navisworks.Api.Application.ActiveDocument.Models.Select(Function(m) m.FileName).ToArray()
         Else
             Return {FilePath}
@@ -839,7 +845,7 @@ Public Partial Class NavisworksDalbeTraViewer
 
     Private _cachedMesh As Pango.Geometry.Mesh
     Private _cachedMeshAddress As String = Nothing
-    Private _PolyFormat As PolygonFormatter = New PolygonFormatter() With {.CoordinateFormat = CoordinateFormat.Triangles, .PointsSeparator = ",", .CoordinateSeparator = ""}
+    Private _PolyFormat As PolygonFormatter = New PolygonFormatter() With {.CoordinateFormat = CoordinateFormat.XYZ, .PointsSeparator = ",", .CoordinateSeparator = ""}
     ''' <summary>
     ''' Only one parsed mesh is cached, keyed by tree path, so alternating between items reparses
     ''' each time. At most 10 geometry items under the item are accepted.
@@ -847,7 +853,7 @@ Public Partial Class NavisworksDalbeTraViewer
     Private Function GetMeshProperty(propName As String, item As Autodesk.Navisworks.Api.ModelItem, displayUnit As Boolean) As Object
 
         If Not DalbeTra.Api.LicenceHolder.Holder.IsValidAuthor(False, False) Then
-            Throw New Exception(String.Format("Extracting Mesh properties requires a {0} '{1}' licence or above.", "DalbeTra", LicenceLevel.Author))
+            Throw New Exception(String.Format("Extracting Mesh properties requires a {0} '{1}' licence or above.", "DalbeTra", LicenceLevel.Contributor))
         End If
 
         Dim tp As String = Utilities.TreePath(item)

@@ -26,7 +26,7 @@ Public Class ProgressTransferControl
     Public Sub New(node As DalbeTra.Api.SensDataNode, view As DalbeTra.Api.SensDataView, transfer As ProgressTransferToTimeliner)
         InitializeComponent()
 
-        DalbeTra.Api.Gui.Style.ApplyDalbeTraStyle(MainTCT, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(MainTCT, False)
 
         _FromLink = node
         _Transfer = transfer
@@ -41,49 +41,49 @@ Public Class ProgressTransferControl
         ConditionalPropertyLbl.Text = _Transfer.ConditionalPropertyName
         ' Each label is seeded with the stored value before binding, so it shows that value from
         ' the first paint.
-        DalbeTra.Api.Gui.Utils.Bind(ConditionalPropertyLbl, "Text", _Transfer, "ConditionalPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ConditionalPropertyLbl, "Text", _Transfer, "ConditionalPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ConditionalTimelinerFieldLbl.Text = _Transfer.ConditionalFieldName
-        DalbeTra.Api.Gui.Utils.Bind(ConditionalTimelinerFieldLbl, "Text", _Transfer, "ConditionalFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ConditionalTimelinerFieldLbl, "Text", _Transfer, "ConditionalFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ActualStartLbl.Text = _Transfer.StartPropertyName
-        DalbeTra.Api.Gui.Utils.Bind(ActualStartLbl, "Text", _Transfer, "StartPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ActualStartLbl, "Text", _Transfer, "StartPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ActualFinishLbl.Text = _Transfer.FinishPropertyName
-        DalbeTra.Api.Gui.Utils.Bind(ActualFinishLbl, "Text", _Transfer, "FinishPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ActualFinishLbl, "Text", _Transfer, "FinishPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         CompletePropertyLbl.Text = _Transfer.IsCompletePropertyName
-        DalbeTra.Api.Gui.Utils.Bind(CompletePropertyLbl, "Text", _Transfer, "IsCompletePropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(CompletePropertyLbl, "Text", _Transfer, "IsCompletePropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ReferenceValueLbl.Text = _Transfer.CompletedReferenceValue
-        DalbeTra.Api.Gui.Utils.Bind(ReferenceValueLbl, "Text", _Transfer, "CompletedReferenceValue", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ReferenceValueLbl, "Text", _Transfer, "CompletedReferenceValue", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ProgressPropertyLbl.Text = _Transfer.ProgressPropertyName
-        DalbeTra.Api.Gui.Utils.Bind(ProgressPropertyLbl, "Text", _Transfer, "ProgressPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ProgressPropertyLbl, "Text", _Transfer, "ProgressPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ProgressDivisorLbl.Text = _Transfer.ProgressDivisor
-        DalbeTra.Api.Gui.Utils.Bind(ProgressDivisorLbl, "Text", _Transfer, "ProgressDivisor", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(ProgressDivisorLbl, "Text", _Transfer, "ProgressDivisor", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         PropertyWeightLbl.Text = _Transfer.WeightPropertyName
-        DalbeTra.Api.Gui.Utils.Bind(PropertyWeightLbl, "Text", _Transfer, "WeightPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(PropertyWeightLbl, "Text", _Transfer, "WeightPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         NoMatchWeightLbl.Text = _Transfer.NoMatchWeight
-        DalbeTra.Api.Gui.Utils.Bind(NoMatchWeightLbl, "Text", _Transfer, "NoMatchWeight", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(NoMatchWeightLbl, "Text", _Transfer, "NoMatchWeight", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         DurationMappingLbl.Text = _Transfer.RemainingDurationFieldName
-        DalbeTra.Api.Gui.Utils.Bind(DurationMappingLbl, "Text", _Transfer, "RemainingDurationFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(DurationMappingLbl, "Text", _Transfer, "RemainingDurationFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         RefDurationLbl.Text = _Transfer.ForecastMode
-        DalbeTra.Api.Gui.Utils.Bind(RefDurationLbl, "Text", _Transfer, "ForecastMode", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(RefDurationLbl, "Text", _Transfer, "ForecastMode", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         RefDurationTLLbl.Text = _Transfer.PlannedDurationFieldName
-        DalbeTra.Api.Gui.Utils.Bind(RefDurationTLLbl, "Text", _Transfer, "PlannedDurationFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(RefDurationTLLbl, "Text", _Transfer, "PlannedDurationFieldName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         RefDurationDBLbl.Text = _Transfer.PlannedDurationPropertyName
-        DalbeTra.Api.Gui.Utils.Bind(RefDurationDBLbl, "Text", _Transfer, "PlannedDurationPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(RefDurationDBLbl, "Text", _Transfer, "PlannedDurationPropertyName", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         RoundDurationLbl.Text = _Transfer.DurationType
-        DalbeTra.Api.Gui.Utils.Bind(RoundDurationLbl, "Text", _Transfer, "DurationType", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
+        DalbeTra.Api.GuiUtils.Bind(RoundDurationLbl, "Text", _Transfer, "DurationType", DataSourceUpdateMode.OnPropertyChanged, System.Windows.Forms.ControlUpdateMode.OnPropertyChanged)
 
         ' The date is displayed as day, abbreviated month and four-digit year. The binding updates
         ' in both directions as soon as the property changes.

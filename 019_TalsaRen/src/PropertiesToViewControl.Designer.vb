@@ -43,7 +43,7 @@ Partial Class PropertiesToViewControl
         Me.ActionMappingsDG = New System.Windows.Forms.DataGridView()
         Me.ModelPropertyDGC2 = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.ActionMissingDGC = New System.Windows.Forms.DataGridViewComboBoxColumn()
-        Me.Column2 = New DalbeTra.Api.Gui.DataGridViewLabelColumn()
+        Me.Column2 = New DalbeTra.Api.DataGridViewLabelColumn()
         Me.ActionParameterDGC = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.TerminateOnMissing2CBx = New System.Windows.Forms.CheckBox()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
@@ -56,7 +56,7 @@ Partial Class PropertiesToViewControl
         Me.TransferMappingsDG = New System.Windows.Forms.DataGridView()
         Me.ModelPropertyDGC = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.MissingDGC = New System.Windows.Forms.DataGridViewComboBoxColumn()
-        Me.Column1 = New DalbeTra.Api.Gui.DataGridViewLabelColumn()
+        Me.Column1 = New DalbeTra.Api.DataGridViewLabelColumn()
         Me.ViewColumnDGC = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.ReadOnlyWarningPnl = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel5 = New System.Windows.Forms.Panel()
@@ -842,11 +842,11 @@ Partial Class PropertiesToViewControl
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents ModelPropertyDGC As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents MissingDGC As System.Windows.Forms.DataGridViewComboBoxColumn
-    Friend WithEvents Column1 As DalbeTra.Api.Gui.DataGridViewLabelColumn
+    Friend WithEvents Column1 As DalbeTra.Api.DataGridViewLabelColumn
     Friend WithEvents ViewColumnDGC As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents ModelPropertyDGC2 As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents ActionMissingDGC As System.Windows.Forms.DataGridViewComboBoxColumn
-    Friend WithEvents Column2 As DalbeTra.Api.Gui.DataGridViewLabelColumn
+    Friend WithEvents Column2 As DalbeTra.Api.DataGridViewLabelColumn
     Friend WithEvents ActionParameterDGC As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents TCController As DalbeTra.Api.Gui.TablessControlTree
     Friend WithEvents TablessControl1 As DalbeTra.Api.Gui.TablessControl

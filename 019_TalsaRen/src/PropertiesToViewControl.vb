@@ -34,7 +34,7 @@ Public Class PropertiesToViewControl
         ' The order matters. The cache must be filled by BindViewer before BindTransfer adds the
         ' mapped properties to it. The action list must be filled by BindView before BindTransfer
         ' looks up the stored action name. The final state update needs all three bound.
-        Style.ApplyDalbeTraStyle(TCController, True)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(TCController, True)
         PrepareBindings()
         CreateActionCB.FormattingEnabled = True
 
@@ -47,7 +47,7 @@ Public Class PropertiesToViewControl
     Private Sub PrepareBindings()
 
         'Data grid and configures
-        Style.ApplyDalbeTraStyle(TransferMappingsDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(TransferMappingsDG)
         TransferMappingsDG.AutoGenerateColumns = False
         'DG properties combo for (transfer mapping)
         MissingDGC.DataSource = System.Enum.GetValues(GetType(MissingMappingAction))
@@ -61,7 +61,7 @@ Public Class PropertiesToViewControl
         'View column DGC binding
         ViewColumnDGC.DataPropertyName = "TargetName"
 
-        Style.ApplyDalbeTraStyle(ActionMappingsDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ActionMappingsDG)
         ActionMappingsDG.AutoGenerateColumns = False
         ActionMissingDGC.DataSource = System.Enum.GetValues(GetType(MissingMappingAction))
 
@@ -134,52 +134,52 @@ Public Class PropertiesToViewControl
 
         _Transfer = transfer
 
-        Bind(SelectionOnlyCBx, "Checked",
+        GuiUtils.Bind(SelectionOnlyCBx, "Checked",
              _Transfer, "SelectionOnly",
              DataSourceUpdateMode.OnPropertyChanged,
              ControlUpdateMode.OnPropertyChanged)
 
-        Bind(InheritCbx, "Checked",
+        GuiUtils.Bind(InheritCbx, "Checked",
              _Transfer, "Inherit",
              DataSourceUpdateMode.OnPropertyChanged,
              ControlUpdateMode.OnPropertyChanged)
 
-        Bind(UseDisplayUnitsCBx, "Checked",
+        GuiUtils.Bind(UseDisplayUnitsCBx, "Checked",
              _Transfer, "UseDisplayUnit",
              DataSourceUpdateMode.OnPropertyChanged,
              ControlUpdateMode.OnPropertyChanged)
 
         ' This is one-way, so the panel follows UseDisplayUnit. Dismissing it only hides it until
         ' the binding pushes the value again.
-        Bind(UnitWarningPnlContainer, "Visible",
+        GuiUtils.Bind(UnitWarningPnlContainer, "Visible",
                         _Transfer, "UseDisplayUnit",
                         DataSourceUpdateMode.Never,
                         ControlUpdateMode.OnPropertyChanged)
 
         ' Both terminate checkboxes are bound to the same property, so the Create and Update tabs
         ' stay in step.
-        Bind(TerminateOnMissingCBx, "Checked",
+        GuiUtils.Bind(TerminateOnMissingCBx, "Checked",
              _Transfer, "ExitOnMissingProperty",
              DataSourceUpdateMode.OnPropertyChanged,
              ControlUpdateMode.OnPropertyChanged)
 
 
-        Bind(TerminateOnMissing2CBx, "Checked",
+        GuiUtils.Bind(TerminateOnMissing2CBx, "Checked",
              _Transfer, "ExitOnMissingProperty",
              DataSourceUpdateMode.OnPropertyChanged,
                         ControlUpdateMode.OnPropertyChanged)
 
 
-        Bind(CreateNewRecordsCBx, "Checked",
+        GuiUtils.Bind(CreateNewRecordsCBx, "Checked",
                         _Transfer, "CreateNewRecords",
                         DataSourceUpdateMode.OnPropertyChanged,
                         ControlUpdateMode.OnPropertyChanged)
 
-        Bind(CreateActionCB, "Visible",
+        GuiUtils.Bind(CreateActionCB, "Visible",
                         _Transfer, "CreateNewRecords",
                         DataSourceUpdateMode.Never,
                         ControlUpdateMode.OnPropertyChanged)
-        Bind(EditActionBtn, "Visible",
+        GuiUtils.Bind(EditActionBtn, "Visible",
                         _Transfer, "CreateNewRecords",
                         DataSourceUpdateMode.Never,
                         ControlUpdateMode.OnPropertyChanged)
@@ -202,7 +202,7 @@ Public Class PropertiesToViewControl
         ' selection does not run it. The constructor calls UpdateActionConfigurationState itself
         ' instead.
         AddHandler CreateActionCB.SelectedIndexChanged, AddressOf CreateActionCB_SelectedIndexChanged
-        Bind(CreateActionCB, "SelectedItem", _Transfer, "CreateActionName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = True
+        GuiUtils.Bind(CreateActionCB, "SelectedItem", _Transfer, "CreateActionName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = True
 
     End Sub
 

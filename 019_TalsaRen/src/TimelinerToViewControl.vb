@@ -10,7 +10,7 @@ Public Class TimelinerToViewControl
     Sub New(ByVal node As SensDataNode, ByVal view As SensDataView, ByVal transfer As DataTransferTimelinerToView)
         ' This call is required by the designer.
         InitializeComponent()
-        Style.ApplyDalbeTraStyle(Me.TCController, True)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(Me.TCController, True)
 
         ' Only an editable view can take a transfer; anything else throws before any control
         ' is filled.
@@ -28,7 +28,7 @@ Public Class TimelinerToViewControl
         "EquipmentCost", "LaborCost", "MaterialCost", "SubcontractorCost", "TotalCost", "DisplayID", "DisplayName", "Guid", "SynchronizationId"}
         Me.TimelinerFieldDGC.DataSource = TTallFields
 
-        Style.ApplyDalbeTraStyle(Me.TransferDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(Me.TransferDG)
         ' Turned off so only the two designer columns show; they bind by DataPropertyName to
         ' TimelinerField and DataSourceProperty.
         Me.TransferDG.AutoGenerateColumns = False
@@ -46,7 +46,7 @@ Public Class TimelinerToViewControl
             ' root selected; binding comes after.
             RootsCB.SelectedIndex = 0
             RootsCB.SelectedItem = transfer.TimelinerSourceName
-            Gui.Utils.Bind(RootsCB, "SelectedItem", transfer, "TimelinerSourceName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+            GuiUtils.Bind(RootsCB, "SelectedItem", transfer, "TimelinerSourceName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         Else
             ' With no roots the combo stays unbound, so the saved source name is left
             ' unchanged.

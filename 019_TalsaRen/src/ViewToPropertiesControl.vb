@@ -19,27 +19,27 @@ Public Class ViewToPropertiesControl
     Public Sub New(node As SensDataNode, Viewer As NavisworksDalbeTraViewer, Transfer As DataTransferViewToProperties, view As SensDataView)
         ' The InitializeComponent() call is required for Windows Forms designer support.
         InitializeComponent()
-        Style.ApplyDalbeTraStyle(MainTCT, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(MainTCT, False)
         _ParentViewer = Viewer
         _Transfer = Transfer
         AvailableFieldsCbx.Items.AddRange((From dc As DataColumn In view.Columns()
                                            Order By dc.ColumnName Ascending
                                            Select dc.ColumnName).ToArray())
         CategoryNameTB.Text = _Transfer.CategoryName
-        Utils.Bind(CategoryNameTB, "Text", _Transfer, "CategoryName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(CategoryNameTB, "Text", _Transfer, "CategoryName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         MergeModeCB.DataSource = [Enum].GetValues(GetType(PropertiesMergeMode))
         MergeModeCB.SelectedItem = _Transfer.MergeMode
-        Utils.Bind(MergeModeCB, "SelectedItem", _Transfer, "MergeMode", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(MergeModeCB, "SelectedItem", _Transfer, "MergeMode", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         OnlyTopLevelCbx.Checked = _Transfer.TopLevelOnly
-        Utils.Bind(OnlyTopLevelCbx, "Checked", _Transfer, "TopLevelOnly", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(OnlyTopLevelCbx, "Checked", _Transfer, "TopLevelOnly", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         TextDateTransferCBx.Checked = _Transfer.DateAsText
-        Utils.Bind(TextDateTransferCBx, "Checked", _Transfer, "DateAsText", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(TextDateTransferCBx, "Checked", _Transfer, "DateAsText", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         SampleLabel.Visible = True
         ' One-way binding: the label follows DateAsText but never writes back to it.
-        Utils.Bind(SampleLabel, "Visible", _Transfer, "DateAsText", DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SampleLabel, "Visible", _Transfer, "DateAsText", DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
         DateFormatCB.Enabled = _Transfer.DateAsText
-        Utils.Bind(DateFormatCB, "Enabled", _Transfer, "DateAsText", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DateFormatCB, "Enabled", _Transfer, "DateAsText", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         LocationML.BindLocation(_Transfer.MenuLocation)
         DateFormatCB.Items.AddRange(DateUtils.DateTextFormats)
         ' A custom saved format is added to the list; otherwise assigning SelectedItem would not
@@ -48,10 +48,10 @@ Public Class ViewToPropertiesControl
             DateFormatCB.Items.Add(_Transfer.DateTextFormat)
         End If
         DateFormatCB.SelectedItem = _Transfer.DateTextFormat
-        Utils.Bind(DateFormatCB, "Text", _Transfer, "DateTextFormat", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(DateFormatCB, "Text", _Transfer, "DateTextFormat", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ThrowExCBx.Checked = _Transfer.ThrowException
-        Utils.Bind(ThrowExCBx, "Checked", _Transfer, "ThrowException", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(ThrowExCBx, "Checked", _Transfer, "ThrowException", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ' Bind the mapped list before checking columns below. Each check raises ItemCheck, which
         ' then finds the name already listed and does not add it a second time.

@@ -10,10 +10,10 @@ Public Class ViewToSetsControl
     Private _pendingSelectionSync As Boolean = False
     Sub New(Transfer As DataTransferViewToSets, view As SensDataView)
         InitializeComponent()
-        Style.ApplyDalbeTraStyle(MainTCT, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(MainTCT, False)
         _Transfer = Transfer
 
-        Style.ApplyDalbeTraStyle(GroupingFieldsDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(GroupingFieldsDG)
         GroupingFieldsDG.CellBorderStyle = DataGridViewCellBorderStyle.None
 
         ' A blank 1x1 image is the column default, so image cells whose value is Nothing draw
@@ -22,15 +22,15 @@ Public Class ViewToSetsControl
 
         DeleteDGC.Image = imgDefault
         MoveDGC.Image = imgDefault
-        Utils.Bind(RootNameTB, "Text", _Transfer, "RootFolderName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-        Utils.Bind(PrefixTB, "Text", _Transfer, "NamePrefix", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-        Utils.Bind(SuffixTB, "Text", _Transfer, "NameSuffix", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
-        Utils.Bind(HonorFIltersCBx, "Checked", _Transfer, "HonorRowFilters", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(RootNameTB, "Text", _Transfer, "RootFolderName", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(PrefixTB, "Text", _Transfer, "NamePrefix", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SuffixTB, "Text", _Transfer, "NameSuffix", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(HonorFIltersCBx, "Checked", _Transfer, "HonorRowFilters", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         Dim cols = view.ColumnsNames()
         Array.Sort(cols)
         NamingFieldCB.DataSource = cols
-        Utils.Bind(NamingFieldCB, "SelectedItem", _Transfer, "NamingField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(NamingFieldCB, "SelectedItem", _Transfer, "NamingField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ' When no naming field is saved, this clears the first column that the combo picked up
         ' from its DataSource.
         If String.IsNullOrEmpty(_Transfer.NamingField) Then

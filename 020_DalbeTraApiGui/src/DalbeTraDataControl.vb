@@ -649,9 +649,11 @@ Partial Public Class DalbeTraDataControl
     End Sub
 
     ''' <summary>
-    ''' Never hides the toolbar, Always shows it, AsNeeded shows it when it holds a shown item.
+    ''' Never hides the toolbar, Always shows it, AsNeeded (and Bottom, below the grid) shows it when
+    ''' it holds a shown item.
     ''' </summary>
     Private Sub SyncToolbar()
+        MainTS.Dock = If(_Toolbarvisibility = DataControlToolbarVisibility.Bottom, DockStyle.Bottom, DockStyle.Top)
         Select Case _Toolbarvisibility
             Case DataControlToolbarVisibility.Never : MainTS.Visible = False
             Case DataControlToolbarVisibility.Always : MainTS.Visible = True

@@ -86,6 +86,14 @@ namespace Autodesk.Navisworks.Api
         public ModelItemCollection CreateCollectionFromRootItems() => new ModelItemCollection(RootItems);
 
         public void ResetAllHidden() { foreach (var i in RootItemDescendantsAndSelf) i.IsHidden = false; }
+        public void SetHidden(IEnumerable<ModelItem> items, bool hidden) { foreach (var i in items) i.IsHidden = hidden; }
+
+        /// <summary>Colour and transparency overrides land on the geometry's active values.</summary>
+        public void OverridePermanentColor(IEnumerable<ModelItem> items, Color color) { foreach (var g in Geometries(items)) g.ActiveColor = color; }
+        public void OverridePermanentTransparency(IEnumerable<ModelItem> items, double transparency) { foreach (var g in Geometries(items)) g.ActiveTransparency = transparency; }
+        public void ResetPermanentMaterials(IEnumerable<ModelItem> items) { foreach (var g in Geometries(items)) { g.ActiveColor = g.OriginalColor; g.ActiveTransparency = g.OriginalTransparency; } }
+        public void ResetAllPermanentMaterials() => ResetPermanentMaterials(RootItemDescendantsAndSelf);
+        static IEnumerable<ModelGeometry> Geometries(IEnumerable<ModelItem> items) => items.SelectMany(i => i.DescendantsAndSelf).Where(i => i.HasGeometry).Select(i => i.Geometry).Distinct().ToList();
 
         /// <summary>Model index, then the child index at each level down to the item.</summary>
         public int[] CreateIndexPath(ModelItem item)
@@ -109,6 +117,8 @@ namespace Autodesk.Navisworks.Api
     public enum ViewRedrawRequests { None = 0, Render = 1, OverlayRender = 2, All = 3 }
 
     public enum ViewpointProjection { Perspective, Orthographic }
+
+    public enum ViewpointRenderStyle { Wireframe, Hidden, Flat, Shaded, FullRender }
 
     public class EulerAngleResult
     {
@@ -135,6 +145,16 @@ namespace Autodesk.Navisworks.Api
         public double VerticalExtentAtFocalDistance { get; set; } = 10;
         public double AspectRatio { get; set; } = 1;
         public ViewpointProjection Projection { get; set; } = ViewpointProjection.Perspective;
+        public ViewpointRenderStyle RenderStyle { get; set; } = ViewpointRenderStyle.Shaded;
+        /// <summary>Field of view: the vertical angle in radians (perspective), the view height (orthographic).</summary>
+        public double HeightField { get; set; } = Math.PI / 3;
+        public double HorizontalExtentAtFocalDistance => VerticalExtentAtFocalDistance * AspectRatio;
+        /// <summary>Where the camera looks and its up direction (no rotation is derived from them).</summary>
+        public Vector3D Direction { get; private set; } = new UnitVector3D(0, 0, -1);
+        public Vector3D Up { get; private set; } = new UnitVector3D(0, 1, 0);
+        public void PointAt(Point3D p) => AlignDirection(new Vector3D(p.X - Position.X, p.Y - Position.Y, p.Z - Position.Z));
+        public void AlignDirection(Vector3D direction) => Direction = direction.Normalize();
+        public void AlignUp(Vector3D up) => Up = up.Normalize();
         public Viewpoint CreateCopy() => (Viewpoint)MemberwiseClone();
     }
 

@@ -10,6 +10,7 @@ namespace Autodesk.Navisworks.Api
         public double X { get; }
         public double Y { get; }
         public double Z { get; }
+        public Point3D Add(Vector3D v) => new Point3D(X + v.X, Y + v.Y, Z + v.Z);
         public override string ToString() => $"({X}, {Y}, {Z})";
     }
 
@@ -23,11 +24,16 @@ namespace Autodesk.Navisworks.Api
     public class Vector3D : Point3D
     {
         public Vector3D(double x, double y, double z) : base(x, y, z) { }
+        public double Length() => Math.Sqrt(X * X + Y * Y + Z * Z);
+        public UnitVector3D Normalize() => new UnitVector3D(this);
+        public static Vector3D operator *(double f, Vector3D v) => new Vector3D(f * v.X, f * v.Y, f * v.Z);
     }
 
     public class UnitVector3D : Vector3D
     {
         public UnitVector3D(double x, double y, double z) : base(x, y, z) { }
+        /// <summary>The vector's direction, made unit length.</summary>
+        public UnitVector3D(Vector3D v) : base(v.X / v.Length(), v.Y / v.Length(), v.Z / v.Length()) { }
     }
 
     public class BoundingBox3D

@@ -21,6 +21,9 @@ namespace Autodesk.Navisworks.Api
         public Units Units { get; }
         public string FileName { get; }
         public string SourceFileName { get; }
+        public Transform3D Transform { get; set; } = new Transform3D(new double[] { 1, 0, 0, 0, 0, 1, 0, 0, 0, 0, 1, 0, 0, 0, 0, 1 });
+        public bool HasUpVector => UpVector != null;
+        public UnitVector3D UpVector { get; set; } = new UnitVector3D(0, 0, 1);
     }
 
     [Flags]
@@ -80,10 +83,11 @@ namespace Autodesk.Navisworks.Api
     {
         public Transform3D(double[] matrix) { Matrix = matrix.ToArray(); }
         public double[] Matrix { get; }
+        public Vector3D Translation => new Vector3D(Matrix[12], Matrix[13], Matrix[14]);
         public override string ToString() => string.Join(",", Matrix);
     }
 
-    public class ModelItem
+    public class ModelItem : IDisposable
     {
         readonly List<ModelItem> _Children = new List<ModelItem>();
         ModelGeometry _Geometry;
@@ -145,6 +149,9 @@ namespace Autodesk.Navisworks.Api
         public BoundingBox3D BoundingBox(bool ignoreHidden) => BoundingBox();
 
         public override string ToString() => DisplayName;
+
+        /// <summary>Stand-in: items are the model's own, there is nothing to free.</summary>
+        public void Dispose() { }
     }
 
     public class ModelItemEnumerableCollection : IEnumerable<ModelItem>
@@ -184,9 +191,19 @@ namespace Autodesk.Navisworks.Api
         public int IndexOf(ModelItem item) => _Items.IndexOf(item);
         public bool Contains(ModelItem item) => _Items.Contains(item);
         public void CopyTo(ModelItem[] array, int index) => _Items.CopyTo(array, index);
+        public void CopyTo(ModelItemCollection target) => target.CopyFrom(_Items);
 
-        /// <summary>Replaces the content by every item of the document that is not in it.</summary>
-        public void Invert(Document document) => CopyFrom(document.Models.RootItems.SelectMany(r => r.DescendantsAndSelf).Where(i => !_Items.Contains(i)).ToList());
+        /// <summary>
+        /// Replaces the content by the rest of the document: the topmost items that neither are, hold nor
+        /// lie below an item of it.
+        /// </summary>
+        public void Invert(Document document) => CopyFrom(Rest(document, _Items));
+
+        public static List<ModelItem> Rest(Document document, IEnumerable<ModelItem> items)
+        {
+            var taken = new HashSet<ModelItem>(items.SelectMany(i => i.AncestorsAndSelf.Concat(i.Descendants)));
+            return document.Models.RootItemDescendantsAndSelf.Where(i => !taken.Contains(i) && (i.Parent == null || taken.Contains(i.Parent))).ToList();
+        }
 
         public BoundingBox3D BoundingBox() => _Items.Aggregate(BoundingBox3D.Empty, (b, i) => b.Extend(i.BoundingBox()));
         public BoundingBox3D BoundingBox(bool ignoreHidden) => BoundingBox();

@@ -75,6 +75,12 @@ namespace Autodesk.Navisworks.Api
         public override string ToString() => DataType + ":" + Convert.ToString(_Value);
     }
 
+    /// <summary>Internal names of the standard property categories.</summary>
+    public static class PropertyCategoryNames
+    {
+        public const string Item = "LcOaNode";
+    }
+
     public class DataProperty
     {
         public DataProperty(string name, string displayName, VariantData value) { Name = name; DisplayName = displayName; Value = value; }

@@ -22,11 +22,17 @@ namespace Autodesk.Navisworks.Api
         public static SearchCondition HasPropertyByDisplayName(string category, string property) => new SearchCondition(i => Prop(i, category, property, true) != null) { Category = category, Property = property, ByDisplayName = true };
         public static SearchCondition HasPropertyByName(string category, string property) => new SearchCondition(i => Prop(i, category, property, false) != null) { Category = category, Property = property };
 
-        string Category, Property;
-        bool ByDisplayName;
+        string Category, Property, _Text;
+        bool ByDisplayName, _Contains;
 
-        public SearchCondition EqualValue(VariantData value) => new SearchCondition(i => { var p = Prop(i, Category, Property, ByDisplayName); return p != null && Equals(p.Value, value); }) { Category = Category, Property = Property, ByDisplayName = ByDisplayName };
-        public SearchCondition DisplayStringContains(string value) => new SearchCondition(i => { var p = Prop(i, Category, Property, ByDisplayName); return p != null && p.Value.ToDisplayString().Contains(value); }) { Category = Category, Property = Property, ByDisplayName = ByDisplayName };
+        public SearchCondition EqualValue(VariantData value) => new SearchCondition(i => { var p = Prop(i, Category, Property, ByDisplayName); return p != null && Equals(p.Value, value); }) { Category = Category, Property = Property, ByDisplayName = ByDisplayName, _Text = value.ToDisplayString() };
+        public SearchCondition DisplayStringContains(string value) => new SearchCondition(i => { var p = Prop(i, Category, Property, ByDisplayName); return p != null && p.Value.ToDisplayString().Contains(value); }) { Category = Category, Property = Property, ByDisplayName = ByDisplayName, _Text = value, _Contains = true };
+        /// <summary>String values compare without regard to letter case (conditions on no value are unchanged).</summary>
+        public SearchCondition IgnoreStringValueCase() => _Text == null ? this : new SearchCondition(i =>
+        {
+            var v = Prop(i, Category, Property, ByDisplayName)?.Value.ToDisplayString();
+            return v != null && (_Contains ? v.IndexOf(_Text, StringComparison.OrdinalIgnoreCase) >= 0 : string.Equals(v, _Text, StringComparison.OrdinalIgnoreCase));
+        }) { Category = Category, Property = Property, ByDisplayName = ByDisplayName };
         public SearchCondition Negate() => new SearchCondition(i => !_Test(i)) { Category = Category, Property = Property, ByDisplayName = ByDisplayName };
         public bool Matches(ModelItem item) => _Test(item);
     }

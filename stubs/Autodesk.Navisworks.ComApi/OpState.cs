@@ -15,6 +15,14 @@ namespace Autodesk.Navisworks.Api.ComApi
         public void SelectAll() { SelectNone(); foreach (var i in Application.ActiveDocument.Models.RootItems) _Paths.Add(new OaPath(i)); }
         public void SelectNone() => _Paths.Clear();
         public InwOpSelection2 Copy() { var c = new OpSelection(); foreach (var p in _Paths) c._Paths.Add(p); return c; }
+        public bool IsNoneSelected() => _Paths.Count == 0;
+        public void UniteSelection(InwOpSelection other) { var have = new HashSet<ModelItem>(_Paths.Select(ComApiBridge.ToModelItem)); foreach (var p in other.Paths()) if (have.Add(ComApiBridge.ToModelItem(p))) _Paths.Add(p); }
+        public void Invert()
+        {
+            var rest = ModelItemCollection.Rest(Application.ActiveDocument, _Paths.Select(ComApiBridge.ToModelItem).ToList());
+            SelectNone();
+            foreach (var i in rest) _Paths.Add(new OaPath(i));
+        }
     }
 
     class OaProperty : InwOaProperty
@@ -45,6 +53,7 @@ namespace Autodesk.Navisworks.Api.ComApi
         public string category { get; set; } = "LcOaURLCategoryHyperlink";
         public string CategoryUserName { get; set; } = "Hyperlink";
         public InwColl<InwLPos3f> AttachmentPoints() => _Points;
+        public void SetCategory(string userName, string name) { CategoryUserName = userName; category = name; }
     }
 
     class UrlOverride : InwURLOverride

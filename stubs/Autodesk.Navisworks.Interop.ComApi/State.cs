@@ -26,6 +26,11 @@ namespace Autodesk.Navisworks.Api.Interop.ComApi
         void SelectAll();
         void SelectNone();
         InwOpSelection2 Copy();
+        bool IsNoneSelected();
+        /// <summary>Adds the other selection's paths.</summary>
+        void UniteSelection(InwOpSelection other);
+        /// <summary>Selects the rest of the document (see ModelItemCollection.Invert).</summary>
+        void Invert();
     }
 
     public interface InwOaProperty
@@ -70,6 +75,7 @@ namespace Autodesk.Navisworks.Api.Interop.ComApi
         string category { get; set; }
         string CategoryUserName { get; set; }
         InwColl<InwLPos3f> AttachmentPoints();
+        void SetCategory(string userName, string name);
     }
 
     public interface InwURLOverride

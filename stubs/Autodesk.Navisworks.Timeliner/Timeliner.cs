@@ -31,6 +31,16 @@ namespace Autodesk.Navisworks.Api.Timeliner
         public bool IsEnabled { get; set; } = true;
         public string SimulationTaskTypeName { get; set; } = "Construct";
         public string DisplayId { get; set; } = "";
+        public string User1 { get; set; }
+        public string User2 { get; set; }
+        public string User3 { get; set; }
+        public string User4 { get; set; }
+        public string User5 { get; set; }
+        public string User6 { get; set; }
+        public string User7 { get; set; }
+        public string User8 { get; set; }
+        public string User9 { get; set; }
+        public string User10 { get; set; }
 
         public override SavedItem CreateCopy()
         {

@@ -1,5 +1,5 @@
 // Example host for the Navisworks stand-in: loads the plug-ins the way Navisworks does, then runs
-// Pango's mesh tool on the cube and the glTF exporter on the whole document.
+// Pango's mesh tool on the cube, the glTF exporter on the whole document and the DalbeTra pane.
 using System;
 using System.IO;
 using System.Linq;
@@ -46,6 +46,9 @@ namespace NavisworksHostExample
             var hash = new Exporter().Export(options, null, true);
             Console.WriteLine("Exported {0} ({1} bytes) and {2} ({3} bytes), hash {4}",
                 options.FilePath, new FileInfo(options.FilePath).Length, options.BinaryPath, new FileInfo(options.BinaryPath).Length, hash);
+
+            // DalbeTra (019): the pane on a sample project, its transfers and a colour filter.
+            DalbeTraPane.Run(output);
             return 0;
         }
     }
