@@ -1030,7 +1030,7 @@ namespace DalbeTra.Api.Automation
         {
             string stamped = String.Format(parametrisedPath, DateTime.Now);
             if (store != null)
-                store.SubstituteParameters(stamped, null, false, true);
+                stamped = store.SubstituteParameters(stamped, null, false, true);
             return stamped;
         }
 

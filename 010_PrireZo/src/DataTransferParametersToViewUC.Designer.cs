@@ -1,6 +1,9 @@
 using System.Linq;
 using DalbeTra.Api;
 using DalbeTra.Api.Gui;
+using ReactiveComboBox = DalbeTra.Api.Gui.ReactiveComboBox;
+using TablessControl = DalbeTra.Api.Gui.TablessControl;
+using TablessControlTree = DalbeTra.Api.Gui.TablessControlTree;
 
 namespace PrireZo
 {

@@ -7,6 +7,9 @@ using System.Linq;
 using System.Windows.Forms;
 using DalbeTra.Api;
 using DalbeTra.Api.Gui;
+using MissingMappingAction = DalbeTra.Api.MissingMappingAction;
+using Style = DalbeTra.Api.Style;
+using Utils = DalbeTra.Api.Gui.GuiUtilities;
 
 
 namespace PrireZo
@@ -251,7 +254,7 @@ namespace PrireZo
 			{
 				// Constant arguments are skipped so a fuzzy name match cannot replace a fixed
 				// value with a model property.
-				if (arg.EditMode == ActionArgumentEditMode.constant) { continue; } //Try to avoid matching constant arguments with somewhat matching properties
+				if (arg.EditMode == ActionArgumentEditMode.ConstantValue) { continue; } //Try to avoid matching constant arguments with somewhat matching properties
 				// Matching is by target name, ignoring case under the current culture, so
 				// rerunning auto map adds only the arguments that are not mapped yet.
 				if (!HasActionMapping(_Transfer, arg))

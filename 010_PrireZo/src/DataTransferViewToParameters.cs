@@ -90,7 +90,7 @@ namespace PrireZo
 				TransferAction(rViewer, SourceView);
 			}, DISPLAY_NAME, true));
 		}
-		protected override async Task OnExecuteAsync(SensDataNode node, DalbeTraViewer viewer, SensDataView SourceView, SensEditDataView TargetView)
+		protected async Task OnExecuteAsync(SensDataNode node, DalbeTraViewer viewer, SensDataView SourceView, SensEditDataView TargetView)
 		{
 			if (!(viewer is RevitDalbeTraViewer rViewer))
 				throw new ArgumentException($"Transfer '{TypeDisplayName}' requires a Revit viewer.");

@@ -45,7 +45,7 @@ namespace PrireZo
             this.TransferMappingsDG = new System.Windows.Forms.DataGridView();
             this.AggregationDGC = new System.Windows.Forms.DataGridViewComboBoxColumn();
             this.ViewColumnDGC = new System.Windows.Forms.DataGridViewComboBoxColumn();
-            this.Column1 = new DalbeTra.Api.Gui.DataGridViewLabelColumn();
+            this.Column1 = new DalbeTra.Api.DataGridViewLabelColumn();
             this.ModelPropertyDGC = new System.Windows.Forms.DataGridViewComboBoxColumn();
             this.flowLayoutPanel3 = new System.Windows.Forms.FlowLayoutPanel();
             this.AutoMapBtn = new System.Windows.Forms.Button();
@@ -423,7 +423,7 @@ namespace PrireZo
         internal System.Windows.Forms.CheckBox IgnoreMultiple2CBx;
         private System.Windows.Forms.DataGridViewComboBoxColumn AggregationDGC;
         private System.Windows.Forms.DataGridViewComboBoxColumn ViewColumnDGC;
-        private DalbeTra.Api.Gui.DataGridViewLabelColumn Column1;
+        private DalbeTra.Api.DataGridViewLabelColumn Column1;
         private System.Windows.Forms.DataGridViewComboBoxColumn ModelPropertyDGC;
         private System.Windows.Forms.TabPage LocationTP;
         internal DalbeTra.Api.Gui.MenuLocationUC LocationML;

@@ -7,6 +7,8 @@ using System.Linq;
 using System.Windows.Forms;
 using DalbeTra.Api;
 using DalbeTra.Api.Gui;
+using Style = DalbeTra.Api.Style;
+using Utils = DalbeTra.Api.Gui.GuiUtilities;
 
 namespace PrireZo
 {

@@ -1,5 +1,4 @@
 using Autodesk.Revit.DB;
-using Autodesk.Revit.DB.Architecture;
 using Autodesk.Revit.UI;
 using Autodesk.Revit.UI.Events;
 using DalbeTra.Api;
@@ -14,6 +13,7 @@ using System.Linq;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using System.Xml;
+using Color = System.Drawing.Color;
 
 namespace PrireZo
 {
@@ -656,7 +656,7 @@ namespace PrireZo
                 "Apply Color Filter"));
         }
 
-        protected override async Task ApplyFilterAsync(ColorFilter Filter, bool SelectedOnly)
+        protected async Task ApplyFilterAsync(ColorFilter Filter, bool SelectedOnly)
         {
             // The awaited Task completes only when the external event runs the action, so callers
             // wait on Revit's idle cycle.
@@ -730,6 +730,7 @@ namespace PrireZo
 
         BindingList<DataTransfer> _Transfers = new BindingList<DataTransfer>();
         public BindingList<DataTransfer> Transfers => _Transfers;
+        public TypeDefinition[] TransferTypes => DataTransfersProvider.Provider.TransferTypes;
 
         protected override XmlElement GetXmlNamedElement(XmlDocumentEx xmlDoc, string rootName)
         {

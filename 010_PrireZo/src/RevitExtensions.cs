@@ -1,8 +1,5 @@
 using Autodesk.Revit.DB;
-using Autodesk.Revit.DB.Visual;
 using Autodesk.Revit.UI;
-using DalbeTra.Api.Hbim;
-using PrireZo.Model;
 using System;
 using System.Collections.Generic;
 using System.Data;
