@@ -315,6 +315,88 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Keeps the rows holding the clicked value in its column (then selects their matches in the
+    ''' viewer for Select Same), or adds the value to those the column leaves out (Exclude).
+    ''' </summary>
+    Private Sub FindSameMI_Click(sender As Object, e As EventArgs) Handles FindSameMI.Click, SelectSameMI.Click, FilterExcludeMI.Click
+        Try
+            Dim value As String = ConvertUtils.ToStringNullBlank(MainDGV.ClickedCell.Value, True)
+            Dim exclude = sender Is FilterExcludeMI
+            DataView.FilterBuilder.SetColumnValuesFilter(MainDGV.ClickedColumn.DataPropertyName, {value}, Not exclude, exclude)
+            If sender Is SelectSameMI Then Select3DMatches(DataView.GetFilteredRows())
+        Catch ex As Exception
+            MessageBox.Show("Filtering / Selecting Error: " & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the rows that match nothing in the viewer.
+    ''' </summary>
+    Private Sub FilterOrphansBtn_Click(sender As Object, e As EventArgs) Handles FilterOrphansBtn.Click
+        Try
+            Dim matchViewer = CType(Viewer, DalbeTraMatchViewer)
+            Dim match = matchViewer.GetIdMatch(DataView)
+            DataView.FilterBuilder.SetViewerRows("Orphans", Function() matchViewer.GetOrphanRows(match))
+        Catch ex As Exception
+            MessageBox.Show("Select Unmatched Error: " & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub ClearColumnFiltersMI_Click(sender As Object, e As EventArgs) Handles ClearColumnFiltersMI.Click
+        Try
+            DataView.FilterBuilder.RemoveColumnCustomFilter(_HeaderMenuLastOpenedColumn)
+            DataView.FilterBuilder.RemoveColumnValuesFilter(_HeaderMenuLastOpenedColumn)
+        Catch ex As Exception
+            MessageBox.Show("Filter error: " & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets the column's custom filter to the comparison, with the value the user gives, starting
+    ''' from the column's values in the selected rows: their maximum for Greater Than, else their
+    ''' minimum. Between asks for both bounds.
+    ''' </summary>
+    Private Sub CustomFilterComparisonMI_Click(sender As Object, e As EventArgs) Handles EqualsMI.Click, NotEqualsMI.Click, ContainsMI.Click, GreaterThanMI.Click, GreaterThanOrEqualToMI.Click, LessThanMI.Click, LessThanOrEqualToMI.Click, BetweenMI.Click
+        Try
+            Dim column = DataView.Columns(_HeaderMenuLastOpenedColumn)
+            Dim values = GetSelectedDataRows().Select(Function(r) r(column)).Where(Function(v) Not IsDBNull(v)).OrderBy(Function(v) v).ToList()
+            Dim comparator As CustomRowFilterComparator
+            Select Case True
+                Case sender Is EqualsMI : comparator = CustomRowFilterComparator.Equal
+                Case sender Is NotEqualsMI : comparator = CustomRowFilterComparator.NotEqual
+                Case sender Is ContainsMI : comparator = CustomRowFilterComparator.Contain
+                Case sender Is GreaterThanMI : comparator = CustomRowFilterComparator.GreaterThan
+                Case sender Is LessThanMI : comparator = CustomRowFilterComparator.LessThan
+                Case sender Is LessThanOrEqualToMI : comparator = CustomRowFilterComparator.LessThanOrEqual
+                Case Else : comparator = CustomRowFilterComparator.GreaterThanOrEqual
+            End Select
+            Dim isGreater = sender Is GreaterThanMI OrElse sender Is GreaterThanOrEqualToMI
+            Dim value = AskValue(column.ColumnName, If(sender Is BetweenMI, GreaterThanOrEqualToMI, CType(sender, ToolStripItem)).Text.Replace("&", "").TrimEnd("."c), column.DataType, If(isGreater, values.LastOrDefault(), values.FirstOrDefault()))
+            If String.IsNullOrEmpty(value) Then Return
+            Dim filter As New ColumnCustomFilter(column.ColumnName, comparator, value)
+            If sender Is BetweenMI Then
+                filter.FilterType2 = CustomRowFilterComparator.LessThanOrEqual
+                filter.FilterValue2 = AskValue(column.ColumnName, LessThanOrEqualToMI.Text.Replace("&", "").TrimEnd("."c), column.DataType, values.LastOrDefault())
+                If String.IsNullOrEmpty(filter.FilterValue2) Then Return
+            End If
+            DataView.FilterBuilder.SetColumnCustomFilter(column.ColumnName, filter)
+        Catch ex As Exception
+            MessageBox.Show("Filter cannot be applied." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The value the user gives for the property of the target, as text; Nothing when cancelled or
+    ''' cleared.
+    ''' </summary>
+    Private Function AskValue(target As String, propertyName As String, type As Type, value As Object) As String
+        Using uf As New ModifyValueUF(target, propertyName, type, value, DataView.Parent?.Parent?.WorkCalendar)
+            If uf.ShowDialog(Me) <> DialogResult.OK OrElse IsDBNull(uf.SelectedValue) Then Return Nothing
+            Return Convert.ToString(uf.SelectedValue)
+        End Using
+    End Function
+
 #End Region
 
 #Region "Grouping and Merging"
@@ -505,6 +587,49 @@ Partial Public Class DalbeTraDataControl
         TrySetLayoutColumnStyle(Sub(l) l.IsHyperlink = Not l.IsHyperlink)
     End Sub
 
+    ''' <summary>
+    ''' Edits the formula of the clicked calculated column, or adds a calculated column, named by
+    ''' the user, whose formula starts from the clicked column; the view is then loaded again.
+    ''' </summary>
+    Private Sub ColumnFormulaMI_Click(sender As System.Object, e As System.EventArgs) Handles ColumnFormulaMI.Click, NewCalculatedColumnMI.Click
+        Try
+            'Check pustomer and Demo period
+            If Not LicenceHolder.Holder.IsValidAdmin(True, True) Then Return
+
+            Dim calcColumn = DataView.CalculatedColumns.FirstOrDefault(Function(c) c.Name = _HeaderMenuLastOpenedColumn)
+            If sender Is NewCalculatedColumnMI Then
+                Dim name = AskValue(NewCalculatedColumnMI.Text, "Name", GetType(String), "")
+                If String.IsNullOrEmpty(name) Then Return
+                calcColumn = New CalculatedColumn(name, "[" & _HeaderMenuLastOpenedColumn & "]", DalbeTraDataType.Text)
+            End If
+            Dim expression = AskValue(calcColumn.Name, "Formula", GetType(String), calcColumn.Expression)
+            If String.IsNullOrEmpty(expression) Then Return
+            calcColumn.Expression = expression
+            If Not DataView.CalculatedColumns.Contains(calcColumn) Then DataView.CalculatedColumns.Add(calcColumn)
+            DataView.Refresh(RefreshReason.Definition)
+            If calcColumn.HasException Then Throw New ArgumentException(calcColumn.ExceptionMessage)
+        Catch ex As Exception
+            MessageBox.Show("The formula cannot be applied." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the layout editor on the applied layout, or on a new one that is kept only on OK.
+    ''' </summary>
+    Private Sub MoreFormattingOptionsMI_Click(sender As System.Object, e As System.EventArgs) Handles MoreFormattingOptionsMI.Click
+        Try
+            Dim isNewLayout As Boolean
+            Dim layout As SensLayout = GetActiveOrNewLayout(isNewLayout, "")
+            Using uf As New LayoutConfigurationUF(layout)
+                If uf.ShowDialog() <> DialogResult.OK AndAlso isNewLayout Then Return
+            End Using
+            If isNewLayout Then DataView.Layouts.Add(layout)
+            ApplyLayout(layout)
+        Catch ex As Exception
+            MessageBox.Show("Layout cannot be applied: " & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
 #Region "Helper Methods"
 
     Private Sub TrySetLayoutColumnStyle(ByVal setter As Action(Of SensLayoutColumn), Optional ByVal changeName As String = "Formatted")
@@ -538,6 +663,164 @@ Partial Public Class DalbeTraDataControl
     End Sub
 
 #End Region
+
+#End Region
+
+#Region "Grid Menu"
+
+    ''' <summary>
+    ''' Edits the clicked column of the selected rows in the view's form for it.
+    ''' </summary>
+    Private Sub EditMI_Click(sender As Object, e As EventArgs) Handles EditMI.Click
+        Try
+            Dim view = DataView.AsEditView
+            If Not CanEditClickedColumn(view) Then Return
+            Dim columnName = MainDGV.ClickedColumn.DataPropertyName
+            Dim baseRows = view.GetBaseRows(GetSelectedDataRows(), columnName)
+            Dim form = view.GetCachedEditingForm(view.GetBaseColumnName(columnName))
+            Using uf As New EditFormUF(baseRows, form, _AppliedLayout)
+                If uf.ShowDialog() <> DialogResult.OK OrElse Not GuiUtilities.UserConfirmMultiEdit(Me, baseRows.Length) Then Return
+            End Using
+            Cursor = Cursors.WaitCursor
+            view.EditRows(baseRows, form)
+            view.Refresh(RefreshReason.ValuesModified)
+        Catch ex As Exception
+            MessageBox.Show("Properties changes could not be completed." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the sequence of the clicked column on the selected rows; rows selected while it is
+    ''' open join it, and the view is refreshed once it is committed.
+    ''' </summary>
+    Private Sub EditSequenceMI_Click(sender As Object, e As EventArgs) Handles EditSequenceMI.Click
+        Try
+            Dim view = DataView.AsEditView
+            If Not CanEditClickedColumn(view) Then Return
+            _EditingSequence = view.GetEditingPattern(view.GetBaseColumnName(MainDGV.ClickedColumn.DataPropertyName))
+            _EditingSequence.Items.Clear()
+            For Each r In GetSelectedDataRows().Reverse()
+                _EditingSequence.AddItem(r)
+            Next
+            _SequenceEditingForm = New EditSequenceUF(_EditingSequence)
+            AddHandler _SequenceEditingForm.FormClosed, AddressOf SequenceEditingForm_Closed
+            AddHandler _EditingSequence.SequenceCommitted, AddressOf Sequence_Committed
+            AddHandler MainDGV.SelectionChanged, AddressOf AppendGridSelectionToSequence
+            _SequenceEditingForm.Show()
+        Catch ex As Exception
+            MessageBox.Show("The Sequence cannot be created." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub SequenceEditingForm_Closed(sender As Object, e As FormClosedEventArgs)
+        RemoveHandler MainDGV.SelectionChanged, AddressOf AppendGridSelectionToSequence
+        RemoveHandler _EditingSequence.SequenceCommitted, AddressOf Sequence_Committed
+        _EditingSequence = Nothing
+        _SequenceEditingForm.Dispose()
+        _SequenceEditingForm = Nothing
+    End Sub
+
+    Private Sub AppendGridSelectionToSequence(sender As Object, e As EventArgs)
+        If _EditingSequence.IsCommitting Then Return
+        _SequenceEditingForm.SelectItems(GetSelectedDataRows().Reverse().Select(Function(r) _EditingSequence.AddItem(r)).ToList())
+    End Sub
+
+    Private Sub Sequence_Committed(sender As Object, e As EventArgs)
+        Try
+            DataView.Refresh(RefreshReason.ValuesModified)
+        Catch ex As Exception
+            MessageBox.Show("The View cannot be refreshed after Sequence edits." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Editing needs a licence (refused with an exception); otherwise tells why the clicked column
+    ''' of the selected rows cannot be edited.
+    ''' </summary>
+    Private Function CanEditClickedColumn(view As SensEditDataView) As Boolean
+        LicenceHolder.Holder.IsValidAuthor(True, True)
+        Dim message As String = "This View is not editable."
+        If view IsNot Nothing AndAlso view.CanEditColumnOfRows(MainDGV.ClickedColumn.DataPropertyName, GetSelectedDataRows(), False, message) Then Return True
+        MessageBox.Show(message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Shows the source records behind the selected pivoted cells of the clicked column.
+    ''' </summary>
+    Private Sub InspectItemsMI_Click(sender As Object, e As EventArgs) Handles InspectItemsMI.Click
+        Try
+            Dim columnName = MainDGV.ClickedColumn.DataPropertyName
+            Using uf As New SampleDataUF(DataView.GetBaseRows(GetSelectedDataRows().Reverse(), columnName).CopyToDataTable())
+                uf.Text = columnName.Replace(vbCrLf, ">") & " - Pivoted Records"
+                uf.SetFeatureColumns({DataView.GetBaseColumnName(columnName)})
+                uf.ShowDialog()
+            End Using
+        Catch ex As Exception
+            MessageBox.Show("The source items cannot be loaded." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub SelectAllBtn_Click(sender As Object, e As EventArgs) Handles SelectAllBtn.Click
+        MainDGV.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' Copies the clicked value, the clicked row, the selected rows or all the rows shown: cells
+    ''' by tabs in display order, rows by lines, headers first when With Headers is checked (Copy
+    ''' Value copies the bare value).
+    ''' </summary>
+    Private Sub CopyValueMI_Click(sender As Object, e As EventArgs) Handles CopyValueQuickMI.Click, CopyValueMI.Click, CopyRowValueMI.Click, CopySelectedRowsValuesMI.Click, CopyAllValuesMI.Click
+        Try
+            Dim text As String
+            If sender Is CopyValueQuickMI OrElse sender Is CopyValueMI Then
+                text = ConvertUtils.ValueOrDefault(Of String)(MainDGV.ClickedCell.Value, "")
+                If sender Is CopyValueMI AndAlso WithHeadersMI.Checked Then text = MainDGV.ClickedColumn.HeaderText & vbCrLf & text
+            Else
+                ' The selection lists the last selected row first.
+                Dim rows As IEnumerable(Of DataGridViewRow) = If(sender Is CopyRowValueMI, {MainDGV.ClickedRow}, If(sender Is CopySelectedRowsValuesMI, MainDGV.SelectedRows.Cast(Of DataGridViewRow).Reverse(), MainDGV.Rows.Cast(Of DataGridViewRow)))
+                Dim columns = MainDGV.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+                text = String.Join(vbCrLf, rows.Where(Function(r) r.Visible).Select(Function(r) String.Join(vbTab, columns.Select(Function(c) EscapeGridCellValue(r.Cells(c.Index).Value)))))
+                If WithHeadersMI.Checked Then text = String.Join(vbTab, columns.Select(Function(c) EscapeGridCellValue(c.HeaderText))) & vbCrLf & text
+            End If
+            If String.IsNullOrEmpty(text) Then Clipboard.Clear() Else Clipboard.SetText(text)
+        Catch ex As Exception
+            MessageBox.Show("Values cannot be copied: " & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An empty cell gives an empty field; a value holding a tab or a line break is put in double
+    ''' quotes, so that it pastes as one cell.
+    ''' </summary>
+    Private Shared Function EscapeGridCellValue(value As Object) As String
+        Dim text As String = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString())
+        Return If(text.IndexOfAny({ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}) >= 0, """" & text & """", text)
+    End Function
+
+    ''' <summary>
+    ''' Checking With Headers keeps the copy menu open.
+    ''' </summary>
+    Private Sub CopyOptionsMI_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles CopyOptionsMI.DropDownItemClicked
+        _CancelCopyMenuClosing = e.ClickedItem Is WithHeadersMI
+    End Sub
+
+    Private Sub CopyOptionsMI_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+        e.Cancel = e.CloseReason = ToolStripDropDownCloseReason.ItemClicked AndAlso _CancelCopyMenuClosing
+        _CancelCopyMenuClosing = False
+    End Sub
+
+    Private Sub ManageBookmarksMI_Click(sender As Object, e As EventArgs) Handles ManageBookmarksMI.Click
+        Try
+            Using uf As New BookmarkConfigurationUF(DataView)
+                uf.ShowDialog()
+            End Using
+        Catch ex As Exception
+            MessageBox.Show("Cannot edit bookmarks." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
 
 #End Region
 

@@ -366,7 +366,10 @@ Partial Public Class DalbeTraDataControl
         _ShowTransfers = True
         _ShowActions = True
         _SearchDebouncer = New Debouncer(AddressOf ApplySearch)
+        _LoadedToolbarActionsRootItems = New List(Of ToolStripItem)
+        _LoadedMenuActionsRootItems = New List(Of ToolStripMenuItem)
         AddHandler FilterListMI.FilterControl.SelectionValidated, AddressOf FilterListMI_SelectionValidated
+        AddHandler CopyOptionsMI.DropDown.Closing, AddressOf CopyOptionsMI_DropDownClosing
         ClearViewerBinding()
         SyncToolbarVisibility()
     End Sub
@@ -441,6 +444,7 @@ Partial Public Class DalbeTraDataControl
             If view IsNot Nothing Then MainDGV.DataSource = view.View
             ApplyLayoutToGrid(layout)
             ApplyRowFilterAppearances()
+            LoadActions()
         Finally
             ResumeControlLayout(True)
         End Try
@@ -623,6 +627,7 @@ Partial Public Class DalbeTraDataControl
         End Get
         Set(value As Boolean)
             _ShowActions = value
+            LoadActions()
         End Set
     End Property
 
@@ -695,6 +700,10 @@ Partial Public Class DalbeTraDataControl
         ErrorMessagePnl.Visible = False
     End Sub
 
+    Private Sub InfoMessageCloseBtn_Click(sender As Object, e As EventArgs) Handles InfoMessageCloseBtn.Click
+        InfoMessagePnl.Visible = False
+    End Sub
+
     ''' <summary>
     ''' A right click on a column header opens the header menu on that column, with its values.
     ''' </summary>
@@ -702,14 +711,26 @@ Partial Public Class DalbeTraDataControl
         If e.Button <> MouseButtons.Right OrElse DataView Is Nothing Then Return
         _HeaderMenuLastOpenedColumn = MainDGV.Columns(e.ColumnIndex).DataPropertyName
         FilterListMI.FilterControl.LoadValuesPreview(DataView, _HeaderMenuLastOpenedColumn, 350)
+        ColumnFormulaMI.Visible = DataView.IsCalculatedColumn(_HeaderMenuLastOpenedColumn)
+        CustomFilterMI.Checked = DataView.FilterBuilder.GetColumnCustomFilter(_HeaderMenuLastOpenedColumn) IsNot Nothing
+        ' Text columns are compared by Contains, the others by order.
+        Dim isText = DataView.Columns(_HeaderMenuLastOpenedColumn)?.DataType Is GetType(String)
+        For Each item As ToolStripItem In CustomFilterMI.DropDownItems
+            item.Visible = item Is EqualsMI OrElse item Is NotEqualsMI OrElse (item Is ContainsMI) = isText
+        Next
         HeaderCM.Show(MousePosition)
     End Sub
 
     ''' <summary>
-    ''' A right click on a cell opens the grid menu.
+    ''' A right click on a cell opens the grid menu. Editing is offered on a selected row of a view
+    ''' that can be edited, with a licence; source items are inspected behind pivoted cells.
     ''' </summary>
     Private Sub MainDGV_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles MainDGV.CellMouseClick
-        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then GridCM.Show(MousePosition)
+        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 Then Return
+        EditMI.Enabled = MainDGV.ClickedRow.Selected AndAlso DataView.IsEditView AndAlso LicenceHolder.Holder.IsValidAuthor(False, True)
+        EditSequenceMI.Enabled = EditMI.Enabled
+        InspectItemsMI.Visible = DataView.IsPivoted
+        GridCM.Show(MousePosition)
     End Sub
 
     Private Sub FilterListMI_SelectionValidated(sender As Object, e As EventArgs)
@@ -729,6 +750,71 @@ Partial Public Class DalbeTraDataControl
     ''' </summary>
     Private Sub ApplySearch()
         DataView?.FilterBuilder.SetSearchValue(QuickSearchTB.Text)
+    End Sub
+
+#End Region
+
+#Region "Actions"
+
+    ''' <summary>
+    ''' Lists the actions of the view, when shown: those of the toolbar in an Actions drop-down (a
+    ''' single one as its own item), those of the grid menu above its action separator.
+    ''' </summary>
+    Private Sub LoadActions()
+        For Each item In _LoadedToolbarActionsRootItems : MainTS.Items.Remove(item) : Next
+        For Each item In _LoadedMenuActionsRootItems : GridCM.Items.Remove(item) : Next
+        _LoadedToolbarActionsRootItems.Clear()
+        _LoadedMenuActionsRootItems.Clear()
+        If _ShowActions AndAlso DataView.IsActionable Then
+            Dim toolbarItems = NewActionItems(ActionLocations.Toolbar)
+            If toolbarItems.Count = 1 Then _LoadedToolbarActionsRootItems.Add(toolbarItems(0))
+            If toolbarItems.Count > 1 Then
+                Dim actionsBtn As New ToolStripDropDownButton("Actions")
+                actionsBtn.DropDownItems.AddRange(toolbarItems.ToArray())
+                _LoadedToolbarActionsRootItems.Add(actionsBtn)
+            End If
+            _LoadedMenuActionsRootItems.AddRange(NewActionItems(ActionLocations.GridMenu))
+        End If
+        MainTS.Items.AddRange(_LoadedToolbarActionsRootItems.ToArray())
+        For Each item In _LoadedMenuActionsRootItems : GridCM.Items.Insert(GridCM.Items.IndexOf(ActionSeparator), item) : Next
+        ActionSeparator.Visible = _LoadedMenuActionsRootItems.Count > 0
+        SyncToolbar()
+    End Sub
+
+    Private Function NewActionItems(location As ActionLocations) As List(Of ToolStripMenuItem)
+        Return DataView.AsActionable.Actionables.Where(Function(a) (a.Locations And location) = location).
+            Select(Function(a) New ToolStripMenuItem(a.Name, Nothing, AddressOf ActionItem_Click) With {.Tag = a, .ToolTipText = a.Description}).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Runs the action on each selected row (once without a row when none is selected and it needs
+    ''' none), in one transaction of the view, then refreshes the view. Running an action needs a
+    ''' licence.
+    ''' </summary>
+    Private Sub ActionItem_Click(sender As Object, e As EventArgs)
+        Dim action = DirectCast(DirectCast(sender, ToolStripItem).Tag, Actionable)
+        Try
+            LicenceHolder.Holder.IsValidAuthor(True, True)
+            Dim rows = action.Parent.GetBaseRows(GetSelectedDataRows().Reverse(), "")
+            If rows.Length = 0 AndAlso action.NeedRowSource Then Throw New ArgumentException("Select the rows to run the action on.")
+            Dim needConfirmation = Not My.Settings.ACTION_CONFIRM_DELETE_ONLY OrElse action.ActionType = ActionableType.Delete
+            If needConfirmation AndAlso MessageBox.Show(String.Format("Do you want to execute action '{0}'?", action.Name), "DalbeTra - Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+            action.Parent.BeginTransaction()
+            Try
+                For Each row In If(rows.Length = 0, {CType(Nothing, DataRow)}, rows)
+                    action.LoadArguments(True, row, TryCast(_Viewer, DalbeTraMatchViewer)?.GetIdMatch(DataView), False)
+                    action.ExecuteAction()
+                Next
+                action.Parent.CommitTransaction()
+            Catch
+                action.Parent.RollbackTransaction()
+                Throw
+            End Try
+            action.Parent.Refresh(RefreshReason.ValuesModified)
+            If My.Settings.ACTION_CONFIRM_COMPLETED Then MessageBox.Show("Action completed.", "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            MessageBox.Show("The action failed to execute:" & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 #End Region

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports DalbeTra.Api
 Imports DalbeTra.Api.Tests
@@ -64,8 +65,8 @@ Public Class GuiTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub QuickSearchFiltersTheViewShown()
+    ''' <summary>A loaded view of four people and their city.</summary>
+    Private Shared Function PeopleView() As SensDataView
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         Dim file As String = Path.Combine(dir, "people.csv")
         IO.File.WriteAllLines(file, {"Name,City", "Ann,Paris", "Bob,Lyon", "Cid,Rome", "Dan,Paris"})
@@ -73,6 +74,23 @@ Public Class GuiTests
         source.LoadSourceFile(file)
         Dim view = source.DataViews(0)
         view.Refresh(RefreshReason.User)
+        Return view
+    End Function
+
+    ''' <summary>A click of the mouse on a cell (row -1: on a column header) of the grid.</summary>
+    Private Shared Sub Click(grid As DataGridView, onEvent As String, column As Integer, row As Integer, button As MouseButtons)
+        GetType(DataGridView).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(grid, {New DataGridViewCellMouseEventArgs(column, row, 1, 1, New MouseEventArgs(button, 1, 1, 1, 0))})
+    End Sub
+
+    ''' <summary>A menu item of the control's grid or header menu.</summary>
+    Private Shared Function MenuItem(control As Control, name As String) As ToolStripItem
+        Return DirectCast(control.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(control), ToolStripItem)
+    End Function
+
+    <Fact>
+    Public Sub QuickSearchFiltersTheViewShown()
+        Dim view = PeopleView()
 
         Dim control As New DalbeTraDataControl(view, New TestViewer) With {.ShowSearch = True}
         InWindow(control,
@@ -100,6 +118,32 @@ Public Class GuiTests
         Dim source As New CsvTestSource()
         Dim view As New CsvTestView(source)
         Assert.Throws(Of DalbeTraLicenseException)(Function() New LayoutConfigurationUF(view.NewLayout("Sample")))
+    End Sub
+
+    <Fact>
+    Public Sub GridMenusFilterOnTheClickedValue()
+        Dim view = PeopleView()
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim names = Function() view.GetFilteredRows().Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray()
+        InWindow(control,
+            Sub()
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                ' Filter Same on Ann's city keeps Paris; Exclude on her name leaves her out too.
+                Click(grid, "OnCellMouseClick", 1, 0, MouseButtons.Left)
+                MenuItem(control, "FindSameMI").PerformClick()
+                Assert.Equal({"Ann", "Dan"}, names())
+                Click(grid, "OnCellMouseClick", 0, 0, MouseButtons.Left)
+                MenuItem(control, "FilterExcludeMI").PerformClick()
+                Assert.Equal({"Dan"}, names())
+                ' Clearing the city's filters keeps the exclusion, which a second Exclude extends.
+                Click(grid, "OnColumnHeaderMouseClick", 1, -1, MouseButtons.Right)
+                MenuItem(control, "ClearColumnFiltersMI").PerformClick()
+                Assert.Equal({"Bob", "Cid", "Dan"}, names())
+                Click(grid, "OnCellMouseClick", 0, grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "Bob").Index, MouseButtons.Left)
+                MenuItem(control, "FilterExcludeMI").PerformClick()
+                Assert.Equal({"Cid", "Dan"}, names())
+                Assert.Equal(2, grid.Rows.Count)
+            End Sub)
     End Sub
 
 End Class

@@ -38,10 +38,11 @@ namespace DalbeTra.BoardElements.Tree
             // expanded so matches are visible.
             this._searchDebouncer = new Debouncer(() => this.RebuildTree(false, true), 250);
             this.MainTS.ApplyDalbeTraStyle();
-            GuiUtils.Bind(this, nameof(CompactLayout), DalbeTra.Api.Gui.AppUI.ActiveUI, nameof(AppUI.Compact), DataSourceUpdateMode.Never);
-            // Set last, because binding the element rebuilds the tree and needs the controls and
-            // the debouncer to exist.
+            // Set after the controls and the debouncer, because binding the element rebuilds the
+            // tree, and before the compact-layout binding, whose first push (at once under Mono)
+            // syncs the toolbar from the element.
             this.TreeElement = Element;
+            GuiUtils.Bind(this, nameof(CompactLayout), DalbeTra.Api.Gui.AppUI.ActiveUI, nameof(AppUI.Compact), DataSourceUpdateMode.Never);
         }
 
         public BoardTreeElement TreeElement
