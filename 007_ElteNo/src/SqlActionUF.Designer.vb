@@ -451,7 +451,7 @@ Partial Class SqlActionUF
         Me.ParametersDG.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ParametersDG.GridColor = System.Drawing.Color.Gainsboro
         Me.ParametersDG.Location = New System.Drawing.Point(3, 28)
-        Me.ParametersDG.ManualSort = DalbeTra.Api.Gui.DataGridViewManualSortMode.DragAndDrop
+        Me.ParametersDG.ManualSort = DalbeTra.Api.Gui.DataGridViewManualSortMode.MultipleRows
         Me.ParametersDG.Margin = New System.Windows.Forms.Padding(3, 3, 3, 0)
         Me.ParametersDG.Name = "ParametersDG"
         Me.ParametersDG.RaiseRestoreStateSelectionEvents = False

@@ -10,9 +10,9 @@ Public Class SqlActionUF
     Private _ConnectionFailed As Boolean = False
     Public Sub New(Action As SqlActionable)
         InitializeComponent()
-        Style.ApplyDalbeTraStyle(ParametersDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ParametersDG)
         SortingTS.ApplyDalbeTraStyle()
-        Style.ApplyDalbeTraStyle(TCController, False)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(TCController, False)
 
         ' Each enum list must be filled before BindAction runs. Setting SelectedItem to the action
         ' type only takes effect once the items exist.
@@ -271,7 +271,7 @@ Public Class SqlActionUF
         End If
 
         Dim p As ActionArgument = ParametersDG.Rows(e.RowIndex).DataBoundItem
-        Using langUF As New ActionParameterInfoUF(p)
+        Using langUF As New SqlParamInfoUF(p)
             langUF.ShowDialog()
         End Using
     End Sub
@@ -329,7 +329,7 @@ Public Class SqlActionUF
 
     Private Sub SaveBtn_Click(sender As Object, e As EventArgs) Handles SaveBtn.Click
         Try
-            Gui.Utils.SaveAsWithPrompt(_Action, _Action.Name & " - Action")
+            GuiUtilities.SaveAsWithPrompt(_Action, _Action.Name & " - Action")
         Catch ex As Exception
             MessageBox.Show($"Action cannot be saved: {ex.Message}", "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try

@@ -167,6 +167,18 @@ Public Class SqlObjectsBrowserUF
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' The checked columns of tables and views as editable columns: each writes to its own table or view, where its
+    ''' rows are found by the primary key columns of that object.
+    ''' </summary>
+    Public Function GetSelectedColumnsInfo() As List(Of UpdatableColumnInfo)
+        Return (From node In ObjectsTree.Nodes.Descendants(True)
+                Let def = TryCast(node.Tag, SqlObjectDefinition)
+                Where def IsNot Nothing AndAlso def.IsColumn AndAlso def.ParentType <> SqlObjectDefinitionType.Procedure
+                Select New UpdatableColumnInfo With {.ColumnName = def.ColumnName, .TableName = def.ParentFullNameSafe,
+                    .IDColumnsNames = String.Join(UpdatableColumnInfo.ID_COLUMN_DELIMITER, def.GetParentKeyNames())}).ToList()
+    End Function
+
     Private Sub ObjectsTree_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles ObjectsTree.NodeMouseDoubleClick
         Dim node = ObjectsTree.SelectedNode
         If node Is Nothing OrElse node.Tag Is Nothing Then

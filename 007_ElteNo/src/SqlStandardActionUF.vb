@@ -90,7 +90,7 @@ Public Class SqlStandardActionUF
         ' Only tables are listed, and Distinct collapses their per-column entries to one name per
         ' table.
         Dim objs = (From obj In _AllObjects
-                    Where obj.ParentType = SqlObjectType.Table _
+                    Where obj.ParentType = SqlObjectDefinitionType.Table _
                     AndAlso obj.ParentFullName.Contains(FilterTb.Text, True, True)).Select(Function(obj) obj.ParentFullName).Distinct.ToList()
         TargetLbx.DataSource = objs
     End Sub

@@ -616,7 +616,7 @@ Partial Class SqlViewControl
         Me.ActionsDG.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ActionsDG.GridColor = System.Drawing.Color.Gainsboro
         Me.ActionsDG.Location = New System.Drawing.Point(0, 101)
-        Me.ActionsDG.ManualSort = DalbeTra.Api.Gui.DataGridViewManualSortMode.Manual
+        Me.ActionsDG.ManualSort = DalbeTra.Api.Gui.DataGridViewManualSortMode.SingleRow
         Me.ActionsDG.Margin = New System.Windows.Forms.Padding(0)
         Me.ActionsDG.Name = "ActionsDG"
         Me.ActionsDG.RaiseRestoreStateSelectionEvents = False

@@ -12,17 +12,17 @@ Public Class SqlViewControl
         ' Cet appel est requis par le concepteur.
         InitializeComponent()
 
-        ApplyDalbeTraStyle(ActionTS)
-        ApplyDalbeTraStyle(ColumnsDG)
-        ApplyDalbeTraStyle(CustomNotificationsQueriesDG)
-        ApplyDalbeTraStyle(ActionsDG)
+        RendererExtensions.ApplyDalbeTraStyle(ActionTS)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ColumnsDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(CustomNotificationsQueriesDG)
+        DalbeTra.Api.Style.ApplyDalbeTraStyle(ActionsDG)
 
         ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
         _View = View
         ' Setting Text here raises TextChanged before binding, so HelpPnl starts hidden when a
         ' query already exists.
         SelectQueryTB.Text = _View.SelectQuery
-        Bind(SelectQueryTB, NameOf(TextBox.Text), _View, NameOf(_View.SelectQuery), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SelectQueryTB, NameOf(TextBox.Text), _View, NameOf(_View.SelectQuery), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
         ColumnsDG.AutoGenerateColumns = False
         ColumnsDG.DataSource = _View.ColumnsInfo
@@ -37,19 +37,19 @@ Public Class SqlViewControl
         CheckInfoPnl3Visible()
 
         SubscribeToNotificationsCbx.Checked = _View.ListenToNotifications
-        Bind(SubscribeToNotificationsCbx, NameOf(CheckBox.Checked), _View, NameOf(_View.ListenToNotifications), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(SubscribeToNotificationsCbx, NameOf(CheckBox.Checked), _View, NameOf(_View.ListenToNotifications), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ' With DataSourceUpdateMode.Never, panel visibility only follows the checkbox and never
         ' writes back to it.
-        Bind(NotificationsTLP, NameOf(Visible), SubscribeToNotificationsCbx, NameOf(SubscribeToNotificationsCbx.Checked), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(NotificationsTLP, NameOf(Visible), SubscribeToNotificationsCbx, NameOf(SubscribeToNotificationsCbx.Checked), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
 
         ' Both radio buttons sit in NotificationsTLP, so checking one clears the other. Only the
         ' custom-queries button is bound, and its Checked state alone carries
         ' UseCustomNotificationsQueries.
         NotificationsFromSelectQueryRBtn.Checked = Not _View.UseCustomNotificationsQueries
         NotificationsFromCustomQueriesRBtn.Checked = _View.UseCustomNotificationsQueries
-        Bind(NotificationsFromCustomQueriesRBtn, NameOf(RadioButton.Checked), _View, NameOf(_View.UseCustomNotificationsQueries), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(NotificationsFromCustomQueriesRBtn, NameOf(RadioButton.Checked), _View, NameOf(_View.UseCustomNotificationsQueries), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
         ' The custom queries grid is shown only while custom queries are in use.
-        Bind(CustomNotificationsQueriesDG, NameOf(Visible), _View, NameOf(_View.UseCustomNotificationsQueries), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
+        GuiUtils.Bind(CustomNotificationsQueriesDG, NameOf(Visible), _View, NameOf(_View.UseCustomNotificationsQueries), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
 
         CustomNotificationsQueriesDG.AutoGenerateColumns = False
         CustomNotificationsQueriesDG.DataSource = _View.CustomNotificationsQueries
@@ -77,7 +77,7 @@ Public Class SqlViewControl
     Private Sub PermissionsBtn_Click() Handles PermissionsBtn.Click, ObjectBrowserLlbl.LinkClicked
         Try
             Cursor = Cursors.WaitCursor
-            Using owner As New SqlPermissionsUF(_View.ParentSource)
+            Using owner As New SqlObjectsBrowserUF(_View.ParentSource)
                 If owner.ShowDialog() = DialogResult.OK Then
                     Dim columns = owner.GetSelectedColumnsInfo()
                     If columns IsNot Nothing AndAlso columns.Count > 0 Then

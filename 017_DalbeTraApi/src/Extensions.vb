@@ -106,10 +106,16 @@ Namespace DalbeTra.Api
         <Extension>
         Public Function FuzzyMatch(Of T)(candidates As Dictionary(Of String, T), name As String) As T
             If candidates Is Nothing OrElse String.IsNullOrEmpty(name) Then Return Nothing
-            Dim plain As Func(Of String, String) = Function(s) New String(s.Where(Function(c) Not " _-".Contains(c)).ToArray()).ToLowerInvariant()
+            Dim plain As Func(Of String, String) = Function(s) New String(s.Where(Function(c) Not " _-@".Contains(c)).ToArray()).ToLowerInvariant()
             Dim key = If(candidates.Keys.FirstOrDefault(Function(k) String.Equals(k, name, StringComparison.OrdinalIgnoreCase)),
                          candidates.Keys.FirstOrDefault(Function(k) plain(k.Substring(k.LastIndexOf(PropertyWrapper.SPLITTER) + 1)) = plain(name)))
             Return If(key Is Nothing, Nothing, candidates(key))
+        End Function
+
+        ''' <summary>The name that best fits the given one, by the rule of the Dictionary form; Nothing when none fits.</summary>
+        <Extension>
+        Public Function FuzzyMatch(names As IEnumerable(Of String), name As String) As String
+            Return names?.Distinct().ToDictionary(Function(n) n).FuzzyMatch(name)
         End Function
 
         ''' <summary>

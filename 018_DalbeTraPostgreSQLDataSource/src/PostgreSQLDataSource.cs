@@ -24,8 +24,9 @@ namespace DalbeTraPostgreSQLDataSource
     ]
     public class PostgreSQLDataSource : SensDataSource, IUserConfigurable
     {
-        public override AuthenticationType AuthenticationMode => AuthenticationType.Login;
-        public override bool SupportsWindowsAuthentication => false;
+        // A login and its password, the one mode the source connects with.
+        public PostgreSQLDataSource() { EnabledAuthenticationModes.Add(SupportedAuthenticationModes()[0]); }
+        public override AuthenticationMode[] SupportedAuthenticationModes() => new[] { new AuthenticationMode(0, "Login", UserAuthenticationType.LoginAndPassword) };
 
         // Shared by every view through Connection. It is opened here only briefly, so views must
         // open it themselves or leave that to the adapter.
@@ -67,7 +68,7 @@ namespace DalbeTraPostgreSQLDataSource
             // Check Password to ensure Login success at first launch
             this._Connection.ConnectionString = GetConnectionString(Database);
             // Opens and closes at once only to test the credentials at startup. Any failure is
-            // rethrown; an "Access denied" message also clears the stored password.
+            // rethrown; a refused password also clears the stored password.
             try
             {
                 this._Connection.Open();
@@ -76,7 +77,7 @@ namespace DalbeTraPostgreSQLDataSource
             catch (Exception ex)
             {
                 // Ask for Password
-                if (ex.Message.Contains("Access denied")) this.Password = "";
+                if (ex is PostgresException pgEx && pgEx.SqlState == PostgresErrorCodes.InvalidPassword) this.Password = "";
                 throw;
             }
         }
@@ -89,8 +90,8 @@ namespace DalbeTraPostgreSQLDataSource
             if (this.Connection != null)
             {
                 this.Connection.Close();
-                this.Connection.ConnectionString = null;
                 NpgsqlConnection.ClearPool(this.Connection);
+                this.Connection.ConnectionString = null;
             }
         }
 

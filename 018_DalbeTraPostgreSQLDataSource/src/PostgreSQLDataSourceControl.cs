@@ -4,6 +4,7 @@ using System.Windows.Forms;
 
 using DalbeTra.Api;
 using DalbeTra.Api.Gui;
+using ColumnStyle = System.Windows.Forms.ColumnStyle;
 
 namespace DalbeTraPostgreSQLDataSource
 {
