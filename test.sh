@@ -12,9 +12,13 @@ for proj in */tests/*.Tests.*proj; do
   name=$(grep -oP '(?<=<AssemblyName>)[^<]+' "$proj" || basename "${proj%.*}")
   dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
   grep -q "$proj" <(sed 's#\\#/#g' DalbeTra.slnx) || continue
-  out=$(cd "$(dirname "$dll")" && timeout 1200 mono "$runner" "$(basename "$dll")" -noshadow 2>&1)
-  echo "$out" | grep -vE "^\s+at |^\s*$" | tail -40
-  line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
+  for try in 1 2; do
+    # Under Mono a GUI test assembly's domain sometimes hangs in its finalizers at unload, before the summary: run it again once.
+    out=$(cd "$(dirname "$dll")" && timeout 600 mono "$runner" "$(basename "$dll")" -noshadow 2>&1)
+    echo "$out" | grep -vE "^\s+at |^\s*$" | tail -40
+    line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
+    [ -n "$line" ] && break
+  done
   if [ -z "$line" ]; then failed=$((failed+1)); echo "!! $dll did not finish"; continue; fi
   read -r t e f s <<<"$(echo "$line" | sed -E 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/')"
   passed=$((passed+t-e-f-s)); failed=$((failed+e+f))

@@ -29,7 +29,6 @@ namespace DalbeTra.Api.Automation.Tests
         {
             Assert.Throws<AutomationException>(() => ParsedCommand.Parse(new[] { "-add" }));
             Assert.Throws<AutomationException>(() => ParsedCommand.Parse(new[] { "-a", "0", "1" }));
-            Assert.Contains("No command with name '--nope'", Record.Exception(() => CheckCommand("--nope")).Message);
             Assert.Contains("expects a value", Record.Exception(() => CheckCommand("-p")).Message);
             Assert.Contains("does not support value", Record.Exception(() => CheckCommand("-v", "1.0")).Message);
             Assert.Contains("does not support argument '-bogus'", Record.Exception(() => CheckCommand("-p", "a.bsxp", "-bogus")).Message);

@@ -156,9 +156,9 @@ Index 0 is the root folder of the repository, positive indexes are the children 
 > Use the pattern '[c]n' to split the target text by the specified character(s) 'c', and take the nth member (1 based) of the results set;
 > Use '\' (backslash) to concatenate multiple strings together into a hierarchy 'Pattern1\Pattern2\etc.'
 e.g.:
-    f[-_]l-2   splits the file name by '-' and '_' then takes the 3rd from last string
+    f[-_]l-2   splits the file name by '-' and '_' then takes the 2nd from last string
     2\l       takes the second and last child directory levels, concatenated by a '\'
-    -3\f[.]1  takes the 3rd parent directory and the first string from the file name split by '.', concatenated by a '\'";
+    -3\f[.]1  takes the 3rd parent directory and the second string from the file name split by '.', concatenated by a '\'";
 
         [Category("Files"), Description("The file extensions that will be indexed when using folder/repository mode")]
         public string OnlyFileExtensions

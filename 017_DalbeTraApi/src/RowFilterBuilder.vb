@@ -553,4 +553,41 @@ Public Class RowFilterBuilder
 
 End Class
 
+#If False Then ' Repeats of RowFilterChangedEventArgs and RowFilterChangeSource, which 017 holds in files of their own.
+Public Class RowFilterChangedEventArgs
+    Inherits EventArgs
+
+    Public Sub New(filter As String, source As RowFilterChangeSource)
+        _RowFilter = filter
+        _ChangeSource = source
+    End Sub
+
+    Public ReadOnly Property RowFilter As String
+        Get
+            Return _RowFilter
+        End Get
+    End Property
+    Private _RowFilter As String
+
+    Public ReadOnly Property ChangeSource As RowFilterChangeSource
+        Get
+            Return _ChangeSource
+        End Get
+    End Property
+    Private _ChangeSource As RowFilterChangeSource
+End Class
+
+''' <summary>
+''' Flag values. All = 15 is the OR of the four sources.
+''' </summary>
+<Flags>
+Public Enum RowFilterChangeSource
+    Unknown = 0
+    ColumnValues = 1
+    Search = 2
+    ColumnCustom = 4
+    Viewer = 8
+    All = 15
+End Enum
+#End If
 End Namespace

@@ -32,7 +32,6 @@ Public Class SensDataSourceCreator
             _Provider = assemblyInfo.CompanyName
             _Description = If(String.IsNullOrWhiteSpace(att.ToolTip), assemblyInfo.Description, att.ToolTip)
             _Icon = If(LoadIcon(asm, att.EmbeddedIcon, att.IconPath), My.Resources.UnknownSource)
-            _SmallIcon = If(LoadIcon(asm, att.EmbeddedSmallIcon, att.SmallIconPath), _Icon)
             _FileExtensions = If(ConfigureFromFileExtensions.SupportedExtensions(Type), New String() {})
             Dim urlAtts As ConfigureFromUrlAttribute() = Type.GetCustomAttributes(GetType(ConfigureFromUrlAttribute), False)
             _UrlHosts = If(urlAtts.IsNullOrEmpty, Nothing, urlAtts(0).SupportedUrlHosts)
@@ -64,7 +63,6 @@ Public Class SensDataSourceCreator
     Public ReadOnly Property DisplayName As String
     Public ReadOnly Property Description As String
     Public ReadOnly Property Icon As Bitmap
-    Public ReadOnly Property SmallIcon As Bitmap
     Public ReadOnly Property Categories As DataSourceCategory()
     ''' <summary>The extensions of the files the source can be configured from (ConfigureFromFile).</summary>
     Public ReadOnly Property FileExtensions As String()

@@ -179,12 +179,6 @@ Public Class SensParameter
         Return Not String.IsNullOrEmpty(text) AndAlso Not String.IsNullOrEmpty(systemName) AndAlso text.IndexOf(AsSystemName(systemName), StringComparison.InvariantCultureIgnoreCase) >= 0
     End Function
 
-    ''' <summary>The names of the parameters used in a text, in order of appearance.</summary>
-    Public Shared Function GetParametersNames(text As String) As String()
-        If String.IsNullOrEmpty(text) Then Return New String() {}
-        Return SYSTEM_NAME_RGX.Matches(text).Cast(Of Match).Select(Function(m) m.Groups(1).Value).Distinct.ToArray
-    End Function
-
     ''' <summary>Replaces each "{#Name}" of text by what resolve returns for Name.</summary>
     Public Shared Function ReplaceParameters(text As String, resolve As Func(Of String, String)) As String
         If String.IsNullOrEmpty(text) Then Return text

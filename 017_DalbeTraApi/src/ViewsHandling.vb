@@ -138,9 +138,6 @@ Namespace DalbeTra.Api
         LoginAndPassword = 0
         PasswordOnly = 1
         Custom = 2
-        Login = LoginAndPassword
-        Basic = LoginAndPassword
-        Secure = PasswordOnly
     End Enum
 
 End Namespace

@@ -514,7 +514,8 @@ Partial Public Class DalbeTraDataControl
 
     ''' <summary>
     ''' Gives the columns that are not autosized their preferred or measured width, then makes the
-    ''' last visible column fill the rest.
+    ''' last visible column fill the rest. Widths are measured by AutoResizeColumn, which Mono also
+    ''' implements (its GetPreferredWidth and GetLastColumn give no result).
     ''' </summary>
     Private Sub ApplyLayoutColumnSizes(layout As SensLayout)
         Const maxAutosizeWidth As Integer = 2048
@@ -526,13 +527,15 @@ Partial Public Class DalbeTraDataControl
                 If layoutCol IsNot Nothing AndAlso layoutCol.PreferredWidth > 0 Then
                     dgvcol.Width = layoutCol.PreferredWidth
                 Else
-                    dgvcol.Width = Math.Max(20, Math.Min(maxAutosizeWidth, dgvcol.GetPreferredWidth(DataGridViewAutoSizeColumnMode.DisplayedCells, True)))
+                    MainDGV.AutoResizeColumn(dgvcol.Index, DataGridViewAutoSizeColumnMode.DisplayedCells)
+                    dgvcol.Width = Math.Max(20, Math.Min(maxAutosizeWidth, dgvcol.Width))
                 End If
             End If
         Next
-        Dim fillcol = MainDGV.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+        Dim fillcol = MainDGV.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).LastOrDefault()
         If fillcol IsNot Nothing AndAlso Not fillcol.Frozen Then
-            fillcol.MinimumWidth = Math.Max(20, Math.Min(maxAutosizeWidth, fillcol.GetPreferredWidth(DataGridViewAutoSizeColumnMode.DisplayedCells, True)))
+            MainDGV.AutoResizeColumn(fillcol.Index, DataGridViewAutoSizeColumnMode.DisplayedCells)
+            fillcol.MinimumWidth = Math.Max(20, Math.Min(maxAutosizeWidth, fillcol.Width))
             fillcol.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         End If
     End Sub

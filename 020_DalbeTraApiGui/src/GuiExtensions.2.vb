@@ -31,6 +31,20 @@ Partial Public Module GuiExtensions
         Return i
     End Function
 
+#If False Then ' Another version of Descendants: GuiExtensions.vb's is built.
+    <Extension()>
+    Iterator Function Descendants(ByVal treeNodeCollection As TreeNodeCollection, Optional ByVal onlyChecked As Boolean = False) As IEnumerable(Of TreeNode)
+        For Each node As TreeNode In treeNodeCollection
+            If Not onlyChecked OrElse node.Checked Then
+                Yield node
+            End If
+            For Each child In node.Nodes.Descendants(onlyChecked)
+                Yield child
+            Next
+        Next
+    End Function
+#End If
+
     <Extension()>
     Function AllChecked(ByVal treeView As TreeView) As Boolean
         ' An empty tree counts as all checked.

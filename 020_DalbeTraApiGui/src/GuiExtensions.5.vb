@@ -2,6 +2,29 @@ Imports System.Runtime.CompilerServices
 Imports DalbeTra.Api
 
 Namespace DalbeTra.Api.Gui
+#If False Then ' Another version of Descendants: GuiExtensions.vb's is built.
+Public Module GuiExtensions
+
+
+''' <summary>
+''' Yields parents before their children, depth first, in collection order.
+''' </summary>
+<Extension> Iterator Function Descendants(nodes As TreeNodeCollection, Optional ByVal onlyChecked As Boolean = False) As IEnumerable(Of TreeNode)
+    For Each node As TreeNode In nodes
+        ' An unticked node is skipped along with its whole subtree, so ticked descendants under an
+        ' unticked parent are never yielded.
+        If onlyChecked AndAlso Not node.Checked Then Continue For
+        Yield node
+        For Each child In node.Nodes.Descendants(onlyChecked)
+            Yield child
+        Next
+    Next
+End Function
+
+
+End Module
+#End If
+
 Public Class ParameterLabel
     Inherits FlowLayoutPanel
     

@@ -17,6 +17,8 @@ Public Class SourceAuthenticationControl
 
     Public Sub New()
         AutoSize = True
+        ' The fields fill the width: the control keeps the width of the forms' designs.
+        MinimumSize = New Size(320, 0)
         _Layout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         _Layout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(SizeType.Percent, 100))
         _Layout.Controls.Add(_ModeLbl, 0, 0)

@@ -62,6 +62,7 @@ Public Class P6WSDataSource
 
     Public Sub New()
         EncryptionEntropy = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
+        EnabledAuthenticationModes.Add(SupportedAuthenticationModes()(0))
     End Sub
 
 #Region "Server and Web Services Services Urls"
@@ -491,9 +492,9 @@ Public Class P6WSDataSource
             ' login; This will set the cookies on the client used to maintain the user credentials for subsequent calls. 
             AuthenticationService().Login(credentials)
             ' IsConfigured becomes True only after Login returns without throwing.
-            SetUnlockedProperty(_IsConfigured, True, "IsConfigured")
+            SetProperty(_IsConfigured, True, "IsConfigured")
         Catch ex As Exception
-            SetUnlockedProperty(_IsConfigured, False, "IsConfigured")
+            SetProperty(_IsConfigured, False, "IsConfigured")
             Throw
         End Try
 

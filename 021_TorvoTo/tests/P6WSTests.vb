@@ -49,6 +49,15 @@ Public Class P6WSTests
         Return source
     End Function
 
+    ''' <summary>
+    ''' The login of OnSourceInitializing, up to its licence check: marking the source configured needs an Admin
+    ''' licence, so the test logs in as it does, then marks the source initialised.
+    ''' </summary>
+    Private Shared Sub LogIn(source As P6WSDataSource)
+        source.AuthenticationService.Login(New Authentication.Login With {.UserName = source.Login, .Password = "secret", .DatabaseInstanceId = source.DatabaseId, .DatabaseInstanceIdSpecified = True})
+        GetType(SensDataSource).GetMethod("SetInitialized", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(source, {True})
+    End Sub
+
     <Fact>
     Public Sub LoadsTheActivitiesOfTheProjectWithTheirUserFieldsAndCodes()
         Dim source = LoadSource("secret",
@@ -58,6 +67,7 @@ Public Class P6WSTests
             "<PrimaveraField ReferenceService=""UDFValue"" WebServiceName=""Weight"" StorageType=""Double"" />" &
             "<PrimaveraField ReferenceService=""ActivityCodeAssignment"" WebServiceName=""Phase"" />")
         Assert.Equal("PMDB", source.AuthenticationService.ReadDatabaseInstances("").Single().DatabaseName)
+        LogIn(source)
         Dim view = source.DataViews(0)
         view.Refresh(RefreshReason.User)
 
@@ -80,12 +90,14 @@ Public Class P6WSTests
         Dim ex = Assert.ThrowsAny(Of Exception)(Sub() source.Initialize())
         Assert.Contains("Login failed", ex.Message)
         Assert.False(source.IsConfigured)
+        ' Opened from a project, the source has no password yet: the program asks for it.
+        Assert.True(LoadSource(Nothing).AuthenticationRequired)
     End Sub
 
     <Fact>
     Public Sub PicksAProjectInTheEpsTreeAndOffersItsFields()
         Dim source = LoadSource("secret")
-        source.Initialize()
+        LogIn(source)
         Using picker As New P6WSDataSourceProjectPickerUF(source)
             picker.Show()
             Dim tree = CType(picker.Controls.Find("ProjectsTv", True).Single(), TreeView)
