@@ -12,13 +12,11 @@ for proj in */tests/*.Tests.*proj; do
   name=$(grep -oP '(?<=<AssemblyName>)[^<]+' "$proj" || basename "${proj%.*}")
   dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
   grep -q "$proj" <(sed 's#\\#/#g' DalbeTra.slnx) || continue
-  for try in 1 2; do
-    # Under Mono a GUI test assembly's domain sometimes hangs in its finalizers at unload, before the summary: run it again once.
-    out=$(cd "$(dirname "$dll")" && timeout 600 mono "$runner" "$(basename "$dll")" -noshadow 2>&1)
-    echo "$out" | grep -vE "^\s+at |^\s*$" | tail -40
-    line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
-    [ -n "$line" ] && break
-  done
+  # No test domain: Mono's domain unload aborts its timer thread mid-sort when HTTP timers are live, and xunit's
+  # handler of the error that follows deadlocks the unload before the summary.
+  out=$(cd "$(dirname "$dll")" && timeout 600 mono "$runner" "$(basename "$dll")" -noshadow -appdomains denied 2>&1)
+  echo "$out" | grep -vE "^\s+at |^\s*$" | tail -40
+  line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); echo "!! $dll did not finish"; continue; fi
   read -r t e f s <<<"$(echo "$line" | sed -E 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/')"
   passed=$((passed+t-e-f-s)); failed=$((failed+e+f))

@@ -79,7 +79,7 @@ namespace DalbeTra.Api.Automation.Tests
 
         private static string FindRoot()
         {
-            var dir = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            var dir = new DirectoryInfo(Path.GetDirectoryName(typeof(AutomationTests).Assembly.Location));
             while (!Directory.Exists(Path.Combine(dir.FullName, "024_DalbeTraViewer"))) dir = dir.Parent;
             return dir.FullName;
         }
@@ -98,7 +98,7 @@ namespace DalbeTra.Api.Automation.Tests
         /// </summary>
         private static Tuple<int, string> RunAutomation(params string[] args)
         {
-            var configuration = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory).Parent.Name;
+            var configuration = new DirectoryInfo(Path.GetDirectoryName(typeof(AutomationTests).Assembly.Location)).Parent.Name;
             var exe = Path.Combine(Root, "024_DalbeTraViewer", "src", "bin", configuration, "net48", "DalbeTra.Api.Automation.exe");
             var psi = new ProcessStartInfo("mono", string.Join(" ", new[] { exe }.Concat(args).Select(a => "\"" + a + "\"")))
             {

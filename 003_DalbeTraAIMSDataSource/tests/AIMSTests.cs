@@ -38,7 +38,8 @@ namespace DalbeTraAIMSDataSource.Tests
             string url = $"http://127.0.0.1:{((IPEndPoint)free.LocalEndpoint).Port}/";
             free.Stop();
             new Thread(() => AimsServer.Program.Main(new[] { url, assets, Path.Combine(dir, "definitions.csv"), "--login", "surveyor:secret" })) { IsBackground = true }.Start();
-            Thread.Sleep(1000);
+            // Waits until the server takes connections.
+            SpinWait.SpinUntil(() => { try { using (new TcpClient("127.0.0.1", new Uri(url).Port)) return true; } catch (SocketException) { return false; } }, 10000);
             return url;
         }
 

@@ -31,7 +31,8 @@ namespace DalbeTraSharePointListSource.Tests
             string url = $"http://127.0.0.1:{((IPEndPoint)free.LocalEndpoint).Port}/";
             free.Stop();
             new Thread(() => SharePointServer.Program.Main(new[] { url, dir, "--basic", "clerk:secret" })) { IsBackground = true }.Start();
-            Thread.Sleep(1000);
+            // Waits until the server takes connections.
+            SpinWait.SpinUntil(() => { try { using (new TcpClient("127.0.0.1", new Uri(url).Port)) return true; } catch (SocketException) { return false; } }, 10000);
 
             var doc = new XmlDocument();
             doc.LoadXml($"<SensDataSource SourceType='DalbeTraSharePointListSource.SharePointListDataSource' Name='Site' Login='clerk' SiteUrl='{url}'>" +

@@ -46,7 +46,8 @@ namespace TallaNex.Tests
             string url = $"http://127.0.0.1:{((IPEndPoint)free.LocalEndpoint).Port}/";
             free.Stop();
             new Thread(() => SharePointServer.Program.Main(new[] { url, data })) { IsBackground = true }.Start();
-            Thread.Sleep(1000);
+            // Waits until the server takes connections.
+            SpinWait.SpinUntil(() => { try { using (new TcpClient("127.0.0.1", new System.Uri(url).Port)) return true; } catch (SocketException) { return false; } }, 10000);
 
             var indexer = new Indexer();
             indexer.ParseParameters(new[] { "--connection=Server=127.0.0.1", "--project=1", "--root=" + url + "sites/p/Shared%20Documents", "--filter=*.nwc", "--history",

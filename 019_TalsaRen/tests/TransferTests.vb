@@ -39,7 +39,7 @@ Public Class TransferTests
 
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "TalsaRenTests", Guid.NewGuid().ToString())
         Directory.CreateDirectory(dir)
-        For Each f In Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Site"))
+        For Each f In Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TransferTests).Assembly.Location), "Site"))
             File.Copy(f, IO.Path.Combine(dir, IO.Path.GetFileName(f)))
         Next
         CsvPath = IO.Path.Combine(dir, "Elements.csv")

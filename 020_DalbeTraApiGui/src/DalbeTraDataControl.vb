@@ -397,6 +397,11 @@ Partial Public Class DalbeTraDataControl
             _Viewer = Nothing
             _SearchDebouncer?.Dispose()
             components?.Dispose()
+            ' Under Mono a ContextMenuStrip does not join the container it is given, so the menus are disposed here;
+            ' left to the finalizer, the header menu disposes its filter control off the window thread.
+            HeaderCM.Dispose()
+            GridCM.Dispose()
+            BookmarksCM.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

@@ -36,7 +36,15 @@ Public Class P6WSTests
         free.Stop()
         Dim t As New Thread(Sub() P6Server.Program.Main({url, dir, "--login", "planner:secret"})) With {.IsBackground = True}
         t.Start()
-        Thread.Sleep(1000)
+        ' Waits until the server takes connections.
+        SpinWait.SpinUntil(Function()
+                               Try
+                                   Call New TcpClient("127.0.0.1", New Uri(url).Port).Close()
+                                   Return True
+                               Catch ex As SocketException
+                                   Return False
+                               End Try
+                           End Function, 10000)
         Return url.TrimEnd("/"c)
     End Function
 

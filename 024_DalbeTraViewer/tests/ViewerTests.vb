@@ -42,7 +42,7 @@ Public Class ViewerTests
     Private Shared ReadOnly DataHome As String = Path.Combine(Temp, "settings")
 
     Private Shared Function CopySample() As String
-        Dim root = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim root = New DirectoryInfo(Path.GetDirectoryName(GetType(ViewerTests).Assembly.Location))
         While Not Directory.Exists(Path.Combine(root.FullName, "017_DalbeTraApi"))
             root = root.Parent
         End While
@@ -77,7 +77,7 @@ Public Class ViewerTests
     End Class
 
     Private Shared Function StartViewer(file As String, Optional monoOptions As String = "") As RunningViewer
-        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DalbeTraViewer.exe")
+        Dim exe = Path.Combine(Path.GetDirectoryName(GetType(ViewerTests).Assembly.Location), "DalbeTraViewer.exe")
         Dim psi As New ProcessStartInfo("mono", $"{monoOptions} ""{exe}"" ""{file}""") With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("XDG_DATA_HOME") = DataHome
