@@ -49,17 +49,7 @@ namespace AsiteServer
             for (int i = 2; i < args.Length; i++)
                 if (args[i] == "--login") _Login = args[++i];
 
-            var listener = new HttpListener();
-            listener.Prefixes.Add(_Root);
-            listener.Start();
-            Console.WriteLine("Listening on " + _Root);
-            while (true)
-            {
-                var ctx = listener.GetContext();
-                try { Answer(ctx); }
-                catch (Exception ex) { Console.Error.WriteLine(ex); }
-                finally { ctx.Response.Close(); }
-            }
+            return HttpStandIn.Serve(_Root, Answer);
         }
 
         static void Answer(HttpListenerContext ctx)

@@ -47,17 +47,7 @@ namespace ODataServer
                 if (args[i] == "--basic") _Login = args[++i];
                 else Load(args[i]);
             }
-            var listener = new HttpListener();
-            listener.Prefixes.Add(args[0]);
-            listener.Start();
-            Console.WriteLine("Listening on " + args[0]);
-            while (true)
-            {
-                var ctx = listener.GetContext();
-                try { Answer(ctx, new Uri(args[0]).AbsolutePath); }
-                catch (Exception ex) { Console.Error.WriteLine(ex); }
-                finally { ctx.Response.Close(); }
-            }
+            return HttpStandIn.Serve(args[0], ctx => Answer(ctx, new Uri(args[0]).AbsolutePath));
         }
 
         static void Load(string file)

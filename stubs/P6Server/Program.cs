@@ -54,17 +54,7 @@ namespace P6Server
             for (int i = 2; i < args.Length; i++)
                 if (args[i] == "--login") _Login = args[++i];
 
-            var listener = new HttpListener();
-            listener.Prefixes.Add(args[0]);
-            listener.Start();
-            Console.WriteLine("Listening on " + args[0]);
-            while (true)
-            {
-                var ctx = listener.GetContext();
-                try { Answer(ctx); }
-                catch (Exception ex) { Console.Error.WriteLine(ex); }
-                finally { ctx.Response.Close(); }
-            }
+            return HttpStandIn.Serve(args[0], Answer);
         }
 
         static void Answer(HttpListenerContext ctx)

@@ -36,17 +36,7 @@ namespace SharePointServer
             }
             _Data = Path.GetFullPath(args[1]);
             if (args.Length > 3 && args[2] == "--basic") _Login = args[3];
-            var listener = new HttpListener();
-            listener.Prefixes.Add(args[0]);
-            listener.Start();
-            Console.WriteLine("Listening on " + args[0]);
-            while (true)
-            {
-                var ctx = listener.GetContext();
-                try { Answer(ctx); }
-                catch (Exception ex) { Console.Error.WriteLine(ex); }
-                finally { ctx.Response.Close(); }
-            }
+            return HttpStandIn.Serve(args[0], Answer);
         }
 
         static void Answer(HttpListenerContext ctx)

@@ -43,17 +43,7 @@ namespace SiteSenseServer
             _Columns = lines[0].Split(',').Select(c => c.Trim()).ToArray();
             _Rows.AddRange(lines.Skip(1).Select(l => l.Split(',')));
 
-            var listener = new HttpListener();
-            listener.Prefixes.Add(args[0]);
-            listener.Start();
-            Console.WriteLine("Listening on " + args[0]);
-            while (true)
-            {
-                var ctx = listener.GetContext();
-                try { Answer(ctx, new Uri(args[0]).AbsolutePath); }
-                catch (Exception ex) { Console.Error.WriteLine(ex); }
-                finally { ctx.Response.Close(); }
-            }
+            return HttpStandIn.Serve(args[0], ctx => Answer(ctx, new Uri(args[0]).AbsolutePath));
         }
 
         static void Answer(HttpListenerContext ctx, string rootPath)
