@@ -61,7 +61,7 @@ namespace TallaNex
                     // This is skipped while InsertItem is pushing an insert made here into the
                     // base list.
                     if (!_isAdding && !_isSyncing)
-                        this.Add(new DumpsterHost(_baselist[e.NewIndex]));
+                        base.InsertItem(e.NewIndex, new DumpsterHost(_baselist[e.NewIndex]));
                     break;
                 case ListChangedType.ItemDeleted:
                     if (!_isRemoving && !_isSyncing)

@@ -2,6 +2,7 @@ using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
+using System.Reflection;
 using System.Threading;
 using Xunit;
 
@@ -87,22 +88,39 @@ namespace TallaNex.Tests
         }
 
         [Fact]
-        public void StoresExportToXmlAndImportBack()
+        public void StoreListKeepsExactlyItsStores()
         {
             var stores = new DumpsterList
             {
                 new SQLDumpster("Server=db1;Database=Models", "dss") { StoreName = "Main", TimeoutSeconds = 60 },
                 new SQLDumpster("Server=db2", "dbo") { StoreName = "Backup" }
             };
+            // As StoreConfigUF binds its grid: the host list must mirror the stores one for one.
+            var hosts = new DumpsterHostList(stores);
+            string Stores() { Assert.Equal(stores, hosts.Select(h => h.Store)); return string.Join(",", stores.Select(d => $"{d.StoreName}|{d.ConnectionString}|{d.Schema}|{d.TimeoutSeconds}")); }
+
+            hosts.AddNew().Store.StoreName = "New";                                      // the grid's new row
+            stores.Add(new SQLDumpster("Server=db1", "") { StoreName = "Copy" });       // "New Dumpster" copying a store
+            hosts.RemoveAt(2);                                                            // the delete column
+            var moved = hosts[2]; hosts.RemoveAt(2); hosts.Insert(0, moved);              // a drag to the top
+            string kept = "Copy|Server=db1||300,Main|Server=db1;Database=Models|dss|60,Backup|Server=db2|dbo|300";
+            Assert.Equal(kept, Stores());
+
             string file = Path.GetTempFileName();
             stores.SaveAs(file);
+            stores.LoadFile(file);
+            Assert.Equal(kept, Stores());
+            stores.LoadFile(file, merge: true);
+            Assert.Equal(kept + "," + kept, Stores());
+        }
 
-            var imported = new DumpsterList();
-            imported.LoadFile(file);
-            Assert.Equal(new[] { "Main|Server=db1;Database=Models|dss|60", "Backup|Server=db2|dbo|300" },
-                imported.Select(d => $"{d.StoreName}|{d.ConnectionString}|{d.Schema}|{d.TimeoutSeconds}"));
-            imported.LoadFile(file, merge: true);
-            Assert.Equal(new[] { "Main", "Backup", "Main", "Backup" }, imported.Select(d => d.StoreName));
+        [Fact]
+        public void StoreStatementsAndMigrationAreEmbedded()
+        {
+            var statements = typeof(Properties.Resources).GetProperties(BindingFlags.Static | BindingFlags.NonPublic).Where(p => p.PropertyType == typeof(string));
+            Assert.Equal(30, statements.Count(p => !string.IsNullOrEmpty((string)p.GetValue(null))));
+            // What a new store's deployment runs: the migrations from version 0.0 on.
+            Assert.True(new SQLDumpster().HasSchemaUpdate(new System.Version("0.0")));
         }
     }
 }

@@ -1,0 +1,1 @@
+INSERT INTO [{0}].[AttributeRule] (ProjectId, Include, CategoryPattern, PropertyPattern) VALUES (@ProjectId, @Include, @CategoryPattern, @PropertyPattern)

@@ -1,0 +1,1 @@
+DELETE FROM [{0}].[AttributeRule] WHERE ProjectId = @ProjectId AND Include = @Include AND CategoryPattern = @CategoryPattern AND PropertyPattern IS NULL

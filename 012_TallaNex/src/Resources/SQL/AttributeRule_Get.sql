@@ -1,0 +1,1 @@
+SELECT CategoryPattern, PropertyPattern, Include FROM [{0}].[AttributeRule] WHERE ProjectId = @ProjectId

@@ -1,0 +1,1 @@
+DELETE FROM [{0}].[AttributeStatistics] WHERE ModelId = @ModelId AND Category = @Category AND Property = @Property

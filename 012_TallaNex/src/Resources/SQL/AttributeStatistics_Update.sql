@@ -1,0 +1,2 @@
+UPDATE [{0}].[AttributeStatistics] SET InclusionStatus = @InclusionStatus
+WHERE ModelId = @ModelId AND Category = @Category AND Property = @Property

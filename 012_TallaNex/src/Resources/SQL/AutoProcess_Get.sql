@@ -1,0 +1,1 @@
+SELECT Name FROM [{0}].[AutoProcess]

@@ -1,0 +1,1 @@
+SELECT ComponentId, Path FROM [{0}].[Component] WHERE ModelId = {1}

@@ -1,0 +1,1 @@
+INSERT INTO [{0}].[ParsingExclusion] (Category, Property) VALUES (@Category, @Property)

@@ -1,0 +1,1 @@
+SELECT ProjectId, Name FROM [{0}].[Project]

@@ -1,0 +1,1 @@
+UPDATE [{0}].[Repository] SET IgnoreValues = @IgnoreValues WHERE RepositoryId = @RepositoryId

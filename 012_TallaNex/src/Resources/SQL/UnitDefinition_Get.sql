@@ -1,0 +1,1 @@
+SELECT Label, SIFactor, Dimension FROM [{0}].[UnitDefinition]

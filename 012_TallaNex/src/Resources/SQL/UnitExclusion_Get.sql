@@ -1,0 +1,1 @@
+SELECT Category, Property FROM [{0}].[ParsingExclusion]

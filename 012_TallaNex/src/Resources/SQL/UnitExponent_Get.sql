@@ -1,0 +1,1 @@
+SELECT Label, Exponent FROM [{0}].[UnitExponent]

@@ -1,0 +1,1 @@
+SELECT Prefix, Factor FROM [{0}].[UnitPrefix]
