@@ -343,7 +343,7 @@ Public Class RowFilterBuilder
             If rf.Length > 0 Then rf.Append(" AND ")
             rf.Append("(" & _ViewerRowFilter & ")")
         End If
-        For Each part In {ColumnsCrossRowFilter, ColumnsCrossSelectionRowFilter, DirectRowFilter}
+        For Each part In {ColumnsCrossRowFilter, ColumnsCrossSelectionRowFilter, DirectRowFilter, ViewerRowsRowFilter}
             If part = "" Then Continue For
             If rf.Length > 0 Then rf.Append(" AND ")
             rf.Append("(" & part & ")")
@@ -540,6 +540,21 @@ Public Class RowFilterBuilder
         _ViewerRowsSignature = signature
         RaiseFilterChanged(RowFilterChangeSources.Viewer)
     End Sub
+
+    ''' <summary>
+    ''' The viewer rows as a row filter: a row is kept when the text of its cells, joined, is that of
+    ''' one of the viewer rows. "" when none are set; FALSE, which keeps no row, when none matched.
+    ''' </summary>
+    Public ReadOnly Property ViewerRowsRowFilter As String
+        Get
+            If _ViewerRowsSignature Is Nothing Then Return ""
+            Dim rows = GetViewerRows()
+            If rows.IsNullOrEmpty Then Return "FALSE"
+            Dim cols = rows(0).Table.Columns.Cast(Of DataColumn).Where(Function(c) GetType(IConvertible).IsAssignableFrom(c.DataType)).ToArray
+            Dim key = String.Join(" + '|' + ", cols.Select(Function(c) "ISNULL(Convert(" & c.ColumnName.EscapeFilterColumn & ", 'System.String'), '')"))
+            Return key & " IN (" & String.Join(", ", rows.Select(Function(r) "'" & String.Join("|", cols.Select(Function(c) Convert.ToString(r(c), r.Table.Locale))).EscapeFilterValue & "'")) & ")"
+        End Get
+    End Property
 
     ''' <summary>
     ''' The rows of the viewer restriction, or Nothing when there is none.

@@ -149,4 +149,17 @@ Public Class ProjectTests
         Assert.Equal({"Ann", "Bob", "Cid", "Dan"}, Names(people))
     End Sub
 
+    <Fact>
+    Public Sub ViewShowsOnlyTheViewerRowsWhileTheyAreSet()
+        Dim people = New SensDispatcher(Nothing, NewProject()).DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
+        people.Refresh(RefreshReason.User)
+        Dim rows = people.AllRecords.ToArray
+        ' As a match viewer does on a selection of two elements: their rows, then every row shown.
+        people.FilterBuilder.SetViewerRows("2 elements", Function() {rows(0), rows(2)})
+        people.SelectAll()
+        Assert.Equal({"Ann", "Cid"}, people.GetSelectedRows.Select(Function(r) CStr(r("Name"))))
+        people.FilterBuilder.SetViewerRows(Nothing, Nothing)
+        Assert.Equal({"Ann", "Bob", "Cid", "Dan"}, Names(people))
+    End Sub
+
 End Class
