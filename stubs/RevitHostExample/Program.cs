@@ -1,7 +1,9 @@
 // Plays Revit's part for the DalbeTra add-in (010 PrireZo) on the Revit stand-in: like Revit, it reads
-// PrireZo.addin and starts the application it names, opens a model (three walls with their parameters), shows the
-// DalbeTra pane and lets Revit idle; then, as a user would, it opens Walls.bsxp (a text-file view tied to the walls
-// by their Mark), selects a wall and runs the project's two transfers.
+// PrireZo.addin and starts the application it names, opens a model (three walls with their parameters) and shows
+// the DalbeTra pane. The user's part is only what the pane needs to show rows: Walls.bsxp (a text-file view tied to
+// the walls by their Mark) is opened as the standalone viewer opens a project from its command line, the pane's
+// refresh button opens its view and its "Auto Filter Grid" button is ticked. Then Revit's events: idling, and a
+// selection change (two walls selected), after which it prints what the pane's grid shows; and the shut-down.
 using System;
 using System.IO;
 using System.Linq;
@@ -10,7 +12,6 @@ using System.Windows.Forms;
 using System.Xml.Linq;
 using Autodesk.Revit.DB;
 using Autodesk.Revit.UI;
-using DalbeTra.Api;
 using PrireZo;
 
 static class Program
@@ -28,41 +29,29 @@ static class Program
         revit.GetDockablePane(DalbeTraApp.PaneId).Show();
         Idle(revit);
 
-        var controller = ((DalbeTraApp)app).Controller;
-        controller.AddProjectFromFile(Path.Combine(dir, "Walls.bsxp"));
-        SensDispatcher project = controller.Dispatchers.Last();
-        SensDataView view = project.DataNode.GetViews(false).Single();
-        view.Refresh(RefreshReason.User);
-        var viewer = (DalbeTraAppearancesViewer)controller.Viewer;
-        Console.WriteLine($"Pane shown: {revit.GetDockablePane(DalbeTraApp.PaneId).IsShown()}; view '{view.Name}': {view.RecordsCount} rows");
-
-        // A wall selected in Revit gives its rows of the view.
-        Element w2 = Wall(doc, "W2");
-        uidoc.Selection.SetElementIds(new[] { w2.Id });
+        ((DalbeTraApp)app).Controller.AddProjectFromFile(Path.Combine(dir, "Walls.bsxp"));
+        Form pane = Application.OpenForms.Cast<Form>().Single(f => f.Text == "DalbeTra");
+        Item(pane, "RefreshDataBtn").PerformClick();
         Idle(revit);
-        var rows = viewer.GetViewerSelectionRows(viewer.GetIdMatch(view), false, false);
-        Console.WriteLine($"Selected in Revit: W2 -> view rows: {string.Join(", ", rows.Select(r => r["Mark"]))}");
+        ((ToolStripButton)Item(pane, "Trig_Grid_FilterCBx")).Checked = true;
+        var grid = (DataGridView)pane.Controls.Find("MainDGV", true).Single();
+        Console.WriteLine($"Pane shown: {revit.GetDockablePane(DalbeTraApp.PaneId).IsShown()}; its grid shows {Rows(grid)}");
 
-        foreach (DataTransfer t in ((ITransferViewer)viewer).Transfers)
-        {
-            try
-            {
-                t.Execute(project.DataNode, viewer);
-                Idle(revit);
-                Console.WriteLine($"Transfer '{t.TransferName}' done.");
-            }
-            catch (Exception ex)
-            {
-                Console.WriteLine($"Transfer '{t.TransferName}' stopped: {ex.Message}");
-            }
-        }
-        foreach (string mark in new[] { "W1", "W2", "W3" })
-            Console.WriteLine($"{mark}: Fire Rating = {Wall(doc, mark).Parameters.Cast<Parameter>().First(p => p.Definition.Name == "Fire Rating").AsString()}");
+        uidoc.Selection.SetElementIds(new[] { Wall(doc, "W1").Id, Wall(doc, "W3").Id });
+        Idle(revit);
+        Console.WriteLine($"Selected in Revit: W1, W3; the pane's grid shows {Rows(grid)}");
 
         app.OnShutdown(new UIControlledApplication(revit));
         Application.Exit();
         return 0;
     }
+
+    /// <summary>A button of the pane's tool bars.</summary>
+    static ToolStripItem Item(Control pane, string name)
+        => pane.Controls.Cast<Control>().Select(c => (c as ToolStrip)?.Items[name] ?? Item(c, name)).FirstOrDefault(i => i != null);
+
+    static string Rows(DataGridView grid)
+        => string.Join(", ", grid.Rows.Cast<DataGridViewRow>().Where(r => !r.IsNewRow).Select(r => r.Cells["Mark"].Value));
 
     /// <summary>One idle cycle of Revit, and the window messages that came with it.</summary>
     static void Idle(UIApplication revit)
