@@ -102,8 +102,8 @@ Public Class SqlActionable
                 End If
                 Dim param = New SqlParameter(Arg.Name, Value)
                 Dim specificParameterType = CType(Arg.DataType.ToDbType, SqlDbType)
-                If param.DbType <> specificParameterType Then
-                    param.DbType = CType(specificParameterType, DbType)
+                If param.SqlDbType <> specificParameterType Then
+                    param.SqlDbType = specificParameterType
                 End If
                 cmd.Parameters.Add(param)
             Next

@@ -134,6 +134,7 @@ Public Class SqlDataSource
 
     ''' <summary>Opens and closes a connection to the database; throws when the server or the login refuses it.</summary>
     Public Sub TryConnection()
+        If AuthenticationRequired Then SourceAuthenticator.Authenticator.AuthenticateSource(Me)
         Using connection = GetSqlConnection(Database)
             connection.OpenVerbose()
         End Using
@@ -205,6 +206,7 @@ Public Class SqlDataSource
     ''' for an object that has none). The list is read once per connection, or again when forced.
     ''' </summary>
     Public Function GetDatabaseObjectsDefinitions(force As Boolean) As List(Of SqlObjectDefinition)
+        If AuthenticationRequired Then SourceAuthenticator.Authenticator.AuthenticateSource(Me)
         Dim connectionString = GetConnectionString(Database)
         If force OrElse _ObjectsDefinitions Is Nothing OrElse connectionString <> _ObjectsConnectionString Then
             Dim table As New DataTable

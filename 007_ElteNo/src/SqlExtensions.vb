@@ -7,19 +7,19 @@ Imports Microsoft.Data.SqlClient
 ''' </summary>
 Public Module SqlExtensions
 
-    Private ReadOnly DbTypes As New Dictionary(Of Type, DbType) From {
-        {GetType(String), DbType.String}, {GetType(Boolean), DbType.Boolean}, {GetType(Byte), DbType.Byte},
-        {GetType(Short), DbType.Int16}, {GetType(Integer), DbType.Int32}, {GetType(Long), DbType.Int64},
-        {GetType(Decimal), DbType.Decimal}, {GetType(Single), DbType.Single}, {GetType(Double), DbType.Double},
-        {GetType(Date), DbType.DateTime}, {GetType(DateTimeOffset), DbType.DateTimeOffset}, {GetType(TimeSpan), DbType.Time},
-        {GetType(Guid), DbType.Guid}, {GetType(Byte()), DbType.Binary}}
+    Private ReadOnly DbTypes As New Dictionary(Of Type, SqlDbType) From {
+        {GetType(String), SqlDbType.NVarChar}, {GetType(Boolean), SqlDbType.Bit}, {GetType(Byte), SqlDbType.TinyInt},
+        {GetType(Short), SqlDbType.SmallInt}, {GetType(Integer), SqlDbType.Int}, {GetType(Long), SqlDbType.BigInt},
+        {GetType(Decimal), SqlDbType.Decimal}, {GetType(Single), SqlDbType.Real}, {GetType(Double), SqlDbType.Float},
+        {GetType(Date), SqlDbType.DateTime}, {GetType(DateTimeOffset), SqlDbType.DateTimeOffset}, {GetType(TimeSpan), SqlDbType.Time},
+        {GetType(Guid), SqlDbType.UniqueIdentifier}, {GetType(Byte()), SqlDbType.VarBinary}}
 
-    ''' <summary>The type of a parameter holding values of this .NET type; Object for any other.</summary>
+    ''' <summary>The SQL type of a parameter holding values of this .NET type; Variant for any other.</summary>
     <Extension>
-    Public Function ToDbType(type As Type) As DbType
-        Dim result As DbType
+    Public Function ToDbType(type As Type) As SqlDbType
+        Dim result As SqlDbType
         If type IsNot Nothing AndAlso DbTypes.TryGetValue(type, result) Then Return result
-        Return DbType.Object
+        Return SqlDbType.Variant
     End Function
 
     ''' <summary>The text to write between single quotes in T-SQL: each quote doubled, e.g. O'Brien gives O''Brien.</summary>

@@ -1,5 +1,6 @@
 Imports System.Windows.Forms
 Imports DalbeTra.Api
+Imports Microsoft.Data.SqlClient
 Imports Xunit
 
 ''' <summary>
@@ -46,5 +47,28 @@ Public Class SqlConfigurationTests
             Assert.Equal("SELECT * FROM [dbo].[Orders]", Find(Of TextBox)(control, "SelectQueryTB").Text)
             Assert.Equal("[dbo].[Orders]", Find(Of DataGridView)(control, "ColumnsDG").Rows(0).Cells("TableDGC").Value)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub TestingTheConnectionAsksForTheLoginFirst()
+        Dim source = LoadView().ParentSource
+        source.AuthenticationMode = source.SupportedAuthenticationModes()(1)
+        source.Login = "sales"
+        ' Left unanswered, as when the login window is closed, so no SqlConnection is made (Mono can't make one).
+        Dim asked As SensDataSource = Nothing
+        Dim answer As SourceAuthenticator.SourceAuthenticationRequiredEventHandler = Sub(s, e) asked = e.Source
+        AddHandler SourceAuthenticator.Authenticator.SourceAuthenticationRequired, answer
+        Try
+            Assert.StartsWith("Authentication failed", Record.Exception(Sub() source.TryConnection()).Message)
+        Finally
+            RemoveHandler SourceAuthenticator.Authenticator.SourceAuthenticationRequired, answer
+        End Try
+        Assert.Same(source, asked)
+    End Sub
+
+    <Fact>
+    Public Sub EditParametersCarryTheirSqlType()
+        Dim param = New SqlParameter("@p1", GetType(Byte()).ToDbType()) With {.Value = DBNull.Value}
+        Assert.Equal(SqlDbType.VarBinary, param.SqlDbType)
     End Sub
 End Class

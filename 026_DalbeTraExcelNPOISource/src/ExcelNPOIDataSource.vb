@@ -310,6 +310,7 @@ Public Class ExcelNPOIDataSource
         If HasExternalChanges() Then Throw New ArgumentException("The workbook has been modified externally since it was last loaded, it must be reloaded before change can be made. To avoid this message, activate the change notification and automatic refresh.")
 
         ' Recomputes formulas so the cached results written to the file match the edited cells.
+        FormulaEvaluator.ClearAllCachedResultValues()
         FormulaEvaluator.EvaluateAll()
 
         Try

@@ -77,6 +77,19 @@ Public Class ExcelNPOIDataSourceTests
     End Sub
 
     <Fact>
+    Public Sub SavesTheNewFormulaResultsOfAnEdit()
+        Dim view = OpenPeople()
+        Dim form As New SensForm(view, "Age")
+        form.Fields(0).Value = 35
+        GetType(ExcelNPOIDataView).GetMethod("EditRowsData", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(view, New Object() {New DataRow() {view.AllRecords.First()}, form, "tester", Now})
+
+        Using s = File.OpenRead(view.ParentSource.WorkbookAbsolutePath)
+            Assert.Equal(420.0, WorkbookFactory.Create(s).GetSheet("People").GetRow(1).GetCell(5).NumericCellValue)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReloadsTheWorkbookChangedOutside()
         Dim view = OpenPeople()
         Dim workbookPath = view.ParentSource.WorkbookAbsolutePath
