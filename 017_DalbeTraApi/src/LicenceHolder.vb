@@ -35,6 +35,7 @@ Namespace DalbeTra.Api
         Private _Mode As LicenceMode
         Private _FileLicence As Licence
         Private WithEvents _Client As ServerClient
+        Private _ExpiredSeat As Licence
 
         Private Sub New()
             Try
@@ -88,13 +89,14 @@ Namespace DalbeTra.Api
         End Property
 
         ''' <summary>
-        ''' The licence of the current mode: the nodelock file licence or the server seat.
+        ''' The licence of the current mode: the nodelock file licence or the server seat, none once
+        ''' the seat's lease has expired.
         ''' </summary>
         Public ReadOnly Property Token As Licence
             Get
                 Select Case _Mode
                     Case LicenceMode.Nodelock : Return _FileLicence
-                    Case LicenceMode.Floating : Return If(_Client Is Nothing, Nothing, _Client.Seat)
+                    Case LicenceMode.Floating : Return If(_Client Is Nothing OrElse _Client.Seat Is _ExpiredSeat, Nothing, _Client.Seat)
                     Case Else : Return Nothing
                 End Select
             End Get
@@ -328,6 +330,7 @@ Namespace DalbeTra.Api
         End Sub
 
         Private Sub Client_LeaseExpired(sender As Object, e As EventArgs) Handles _Client.LicenceLeaseExpired
+            _ExpiredSeat = _Client.Seat
             OnLicenceStateChanged(_Mode)
         End Sub
 

@@ -1027,13 +1027,13 @@ Public MustInherit Class SensDataView
     Public ReadOnly Property Bookmarks As New BindingList(Of RowFilterBookmark)
 
     ''' <summary>
-    ''' Applies a bookmark of the view as the direct filter named after it (negated when asked), or
-    ''' removes it when reset.
+    ''' Applies a bookmark of the view as the direct filter named after it (negated when asked);
+    ''' reset removes the other direct filters first.
     ''' </summary>
     Public Sub SetBookmark(bookmarkName As String, reset As Boolean, negate As Boolean)
         Dim bookmark = Bookmarks.FirstOrDefault(Function(b) b.Name = bookmarkName)
         If bookmark Is Nothing Then Throw New ArgumentException(String.Format("The view '{0}' has no bookmark '{1}'.", Name, bookmarkName))
-        Dim filter As String = If(reset, "", CStr(bookmark.EvaluateFilter(ParametersStore)))
+        Dim filter As String = CStr(bookmark.EvaluateFilter(ParametersStore))
         If negate AndAlso Not String.IsNullOrEmpty(filter) Then filter = "NOT (" & filter & ")"
         FilterBuilder.SetDirectFilter(bookmark.Name, filter, reset)
     End Sub

@@ -126,6 +126,21 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub BookmarkWithResetReplacesTheOtherFilters()
+        Dim project As New SensDispatcher(Nothing, NewProject())
+        Dim people = project.DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
+        people.Refresh(RefreshReason.User)
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml("<RowFilterBookmark Name=""Paris""><RowFilter>[City] = 'Paris'</RowFilter></RowFilterBookmark>")
+        people.Bookmarks.Add(New RowFilterBookmark(doc.DocumentElement))
+        people.FilterBuilder.SetDirectFilter("Custom", "[Name] <> 'Ann'", False)
+
+        ' As the automation program's "-b Paris -reset" does.
+        people.SetBookmark("Paris", True, False)
+        Assert.Equal({"Ann", "Dan"}, Names(people))
+    End Sub
+
+    <Fact>
     Public Sub TransactionListsTheChangedRows()
         Dim project As New SensDispatcher(Nothing, NewProject())
         Dim people = project.DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
