@@ -55,6 +55,10 @@ Partial Public Class DalbeTraControl
         AddHandler RecentProjectsMI.DropDown.Closing, AddressOf RecentProjectsMI_DropDownItemClosing
         ' Both drop-downs share the same Closing handler.
         AddHandler HomeMI.DropDown.Closing, AddressOf RecentProjectsMI_DropDownItemClosing
+        ' The recent files list's own items, which SyncRecentFilesList adds back on each rebuild.
+        _PinSeparator = New ToolStripSeparator()
+        ClearMissingMI = New ToolStripMenuItem("Clear missing")
+        ClearAllMI = New ToolStripMenuItem("Clear all")
 
         'Detach Message Controls
         Me.DetachMessageControls()

@@ -273,6 +273,7 @@ Partial Public Class DalbeTraDataControl
             Me.MainDGV.SetFilteredColumns(DataView.FilterBuilder.GetFilteredColumnNames)
             'Set quicksearch band
             Me.MainDGV.SearchValue = DataView.FilterBuilder.SearchValue
+            UpdateStatusFilter()
         Catch ex As Exception
             ' If the grid cannot reflect the filter state, the filter builder is reset entirely.
             DataView.FilterBuilder.ResetAll()

@@ -450,6 +450,7 @@ Partial Public Class DalbeTraDataControl
             ApplyLayoutToGrid(layout)
             ApplyRowFilterAppearances()
             LoadActions()
+            UpdateStatusData()
         Finally
             ResumeControlLayout(True)
         End Try
@@ -562,6 +563,36 @@ Partial Public Class DalbeTraDataControl
         ElseIf Not CrossfilterEventsSuspended Then
             ApplyRowFilterAppearances()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The status strip's data label: when the view was loaded and its record count, or that its
+    ''' source has changed since.
+    ''' </summary>
+    Private Sub UpdateStatusData()
+        If DataView Is Nothing Then
+            DataStatusLbl.Text = "No Data"
+        ElseIf DataView.HasDataChanges() Then
+            DataStatusLbl.Text = "Changes detected on the data source"
+            DataStatusLbl.ForeColor = Color.OrangeRed
+        Else
+            DataStatusLbl.ForeColor = SystemColors.ControlDarkDark
+            DataStatusLbl.Text = String.Format("Refreshed {0:d/MM HH:mm:ss}, {1} items", DataView.RefreshDate, DataView.RecordsCount)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The status strip's filter label: the count of rows that the view's filter shows.
+    ''' </summary>
+    Private Sub UpdateStatusFilter()
+        FilterStatusLbl.Text = If(DataView IsNot Nothing AndAlso DataView.HasFilter(), String.Format("{0} Filtered", MainDGV.Rows.Count), "Showing all")
+    End Sub
+
+    ''' <summary>
+    ''' The status strip's grid label: the count of selected rows.
+    ''' </summary>
+    Private Sub UpdateStatusGrid() Handles MainDGV.SelectionChanged
+        GridStatusLbl.Text = String.Format("{0} Selected", MainDGV.SelectedRows.Count)
     End Sub
 
     Private Sub RefreshDataBtn_Click(sender As Object, e As EventArgs) Handles RefreshDataBtn.Click, RefreshLlbl.LinkClicked
@@ -741,6 +772,35 @@ Partial Public Class DalbeTraDataControl
         GridCM.Show(MousePosition)
     End Sub
 
+    ''' <summary>
+    ''' A cell of a column that the layout colours by a colour filter is drawn in the colour that the
+    ''' filter gives its value, as the column's ColorLayout says: its text, its background (within a
+    ''' margin when Padded), a band along its bottom, or a band beside its text, which it does not
+    ''' cover; the text is left out when HideTextWhenColored is set.
+    ''' </summary>
+    Private Sub MainDGV_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles MainDGV.CellPainting
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _AppliedLayout Is Nothing Then Return
+        Dim layoutCol = _AppliedLayout.GetLayoutColumn(MainDGV.Columns(e.ColumnIndex).DataPropertyName)
+        Dim filter = _AppliedLayout.GetColumnColorFilter(MainDGV.Columns(e.ColumnIndex).DataPropertyName)
+        Dim value As New ColorValue(e.Value)
+        If filter Is Nothing OrElse (Not filter.SetColorFromReferenceList(value, filter.GetColorValues()) AndAlso Not filter.ApplyAppearanceToTheRest) Then Return
+        Dim r = e.CellBounds, area As Rectangle
+        Select Case layoutCol.ColorLayout
+            Case CellColorLayout.Text : e.CellStyle.ForeColor = value.Color : e.CellStyle.SelectionForeColor = value.Color
+            Case CellColorLayout.Background : area = New Rectangle(r.X, r.Y, r.Width - 1, r.Height - 1)
+            Case CellColorLayout.Padded : area = New Rectangle(r.X + 3, r.Y + 3, r.Width - 7, r.Height - 7)
+            Case CellColorLayout.HorizontalBand : area = New Rectangle(r.X, r.Bottom - 6, r.Width - 1, 5)
+            Case CellColorLayout.VerticalBand : area = New Rectangle(r.X + 1, r.Y + 1, 5, r.Height - 3)
+        End Select
+        If Not IsCoveringText(layoutCol.ColorLayout) Then e.CellStyle.Padding = New Padding(8, 0, 0, 0)
+        e.PaintBackground(e.ClipBounds, True)
+        Using brush As New SolidBrush(value.Color)
+            e.Graphics.FillRectangle(brush, area)
+        End Using
+        If Not layoutCol.HideTextWhenColored Then e.PaintContent(e.ClipBounds)
+        e.Handled = True
+    End Sub
+
     Private Sub FilterListMI_SelectionValidated(sender As Object, e As EventArgs)
         Try
             FilterListMI.FilterControl.ApplyViewFilter()
@@ -809,10 +869,7 @@ Partial Public Class DalbeTraDataControl
             If needConfirmation AndAlso MessageBox.Show(String.Format("Do you want to execute action '{0}'?", action.Name), "DalbeTra - Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
             action.Parent.BeginTransaction()
             Try
-                For Each row In If(rows.Length = 0, {CType(Nothing, DataRow)}, rows)
-                    action.LoadArguments(True, row, TryCast(_Viewer, DalbeTraMatchViewer)?.GetIdMatch(DataView), False)
-                    action.ExecuteAction()
-                Next
+                ExecuteUserActionLoop(action, If(rows.Length = 0, {CType(Nothing, DataRow)}, rows))
                 action.Parent.CommitTransaction()
             Catch
                 action.Parent.RollbackTransaction()
@@ -820,9 +877,32 @@ Partial Public Class DalbeTraDataControl
             End Try
             action.Parent.Refresh(RefreshReason.ValuesModified)
             If My.Settings.ACTION_CONFIRM_COMPLETED Then MessageBox.Show("Action completed.", "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As WarningException
+            MessageBox.Show(ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch ex As Exception
             MessageBox.Show("The action failed to execute:" & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action on the rows in turn. When it needs input, ActionUF asks for its arguments
+    ''' first: Cancel stops with a warning (the caller rolls back), OK stops after this row, OK +
+    ''' Repeat runs it again on this row, OK + Next and OK + All go on with the next rows, keeping
+    ''' the values typed.
+    ''' </summary>
+    Private Sub ExecuteUserActionLoop(action As Actionable, rows As DataRow())
+        Dim choice = DialogResultMultiple.None, index = 0
+        Do While index < rows.Length
+            action.LoadArguments(choice = DialogResultMultiple.None, rows(index), TryCast(_Viewer, DalbeTraMatchViewer)?.GetIdMatch(DataView), False)
+            If action.NeedUserInput Then
+                Using form As New ActionUF(action, rows.Length - index)
+                    If form.ShowDialog(choice) <> DialogResult.OK Then Throw New WarningException("User canceled.")
+                End Using
+            End If
+            action.ExecuteAction()
+            If choice = DialogResultMultiple.[Stop] Then Exit Do
+            If choice <> DialogResultMultiple.OKRepeat Then index += 1
+        Loop
     End Sub
 
 #End Region

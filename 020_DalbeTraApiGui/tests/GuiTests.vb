@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -42,6 +43,15 @@ Public Class GuiTests
         Return condition()
     End Function
 
+    ''' <summary>Runs act while a timer hands each modal window that opens to answer, which closes it.</summary>
+    Private Shared Sub WithDialogs(answer As Action(Of Form), act As Action)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(answer)
+            timer.Start()
+            act()
+        End Using
+    End Sub
+
     Private Shared Function Find(Of T As Control)(parent As Control) As T
         For Each c As Control In parent.Controls
             If TypeOf c Is T Then Return DirectCast(c, T)
@@ -65,6 +75,32 @@ Public Class GuiTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FileMenuOffersToClearTheMissingRecentFiles()
+        Dim controller As New DalbeTraController(New TestViewer)
+        Dim panel As New DalbeTraControl(controller)
+        Dim sample = Path.GetFullPath(Path.Combine("samples", "Sample.bsxp"))
+        controller.RemoveRecentFiles()
+        controller.AddRecentFile(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".bsxp"))
+        controller.AddRecentFile(sample)
+        Dim messages As New List(Of String)
+        InWindow(panel,
+            Sub() WithDialogs(Sub(f)
+                                  messages.Add(f.Text)
+                                  f.Close()
+                              End Sub,
+                Sub()
+                    DirectCast(MenuItem(panel, "HomeMI"), ToolStripDropDownItem).ShowDropDown()
+                    Dim recent = DirectCast(MenuItem(panel, "RecentProjectsMI"), ToolStripMenuItem)
+                    Assert.Equal(2, recent.DropDownItems.OfType(Of FileMenuItem).Count())
+                    Assert.Contains(MenuItem(panel, "ClearAllMI"), recent.DropDownItems.Cast(Of ToolStripItem))
+                    MenuItem(panel, "ClearMissingMI").PerformClick()
+                    Assert.Equal({sample}, recent.DropDownItems.OfType(Of FileMenuItem).Select(Function(i) i.FilePath).ToArray())
+                    Assert.Equal({sample}, controller.GetAllRecentFiles())
+                End Sub))
+        Assert.Empty(messages)
+    End Sub
+
     ''' <summary>A loaded view of four people and their city.</summary>
     Private Shared Function PeopleView() As SensDataView
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
@@ -83,7 +119,7 @@ Public Class GuiTests
             Invoke(grid, {New DataGridViewCellMouseEventArgs(column, row, 1, 1, New MouseEventArgs(button, 1, 1, 1, 0))})
     End Sub
 
-    ''' <summary>A menu item of the control's grid or header menu.</summary>
+    ''' <summary>A tool strip item of the control: an item of its menus, a label of its status strip.</summary>
     Private Shared Function MenuItem(control As Control, name As String) As ToolStripItem
         Return DirectCast(control.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(control), ToolStripItem)
     End Function
@@ -143,6 +179,98 @@ Public Class GuiTests
                 MenuItem(control, "FilterExcludeMI").PerformClick()
                 Assert.Equal({"Cid", "Dan"}, names())
                 Assert.Equal(2, grid.Rows.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActionAsksForItsArgumentsAndPostsThem()
+        ' The AIMS stand-in, on a bridge (uaid 100) holding a pier (101).
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim assets = Path.Combine(dir, "assets.xml"), definitions = Path.Combine(dir, "definitions.csv")
+        IO.File.WriteAllText(assets, "<assets><asset uaid='100' name='Bridge' class='Structure'><constituents><asset uaid='101' name='Pier 1' class='Pier'/></constituents></asset></assets>")
+        IO.File.WriteAllLines(definitions, {"code,name,group,dataType,writeMode,values", "name,Name,General,strAttr,Root,"})
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url = $"http://127.0.0.1:{DirectCast(free.LocalEndpoint, Net.IPEndPoint).Port}/"
+        free.Stop()
+        Dim server As New Threading.Thread(Sub() AimsServer.Program.Main({url, assets, definitions, "--login", "surveyor:secret"})) With {.IsBackground = True}
+        server.Start()
+        Dim doc As New Xml.XmlDocument()
+        doc.LoadXml($"<SensDataSource Name='AIMS' Login='surveyor' ServerAddress='{url}' ApiVersion='v1'><DataViews>" &
+            "<SensDataView ViewType='DalbeTraAIMSDataSource.AIMSDataView' Name='Bridge' Item='100' MaxLevel='5'>" &
+            "<CallParameters><UrlParameter Name='expandConstituents' Value='true'/></CallParameters></SensDataView></DataViews></SensDataSource>")
+        Dim source As New DalbeTraAIMSDataSource.AIMSDataSource With {.Password = "secret"}
+        source.LoadXmlElement(doc.DocumentElement)
+        Dim view = source.DataViews(0)
+        Assert.True(Pump(Function()
+                             Try
+                                 view.Refresh(RefreshReason.User)
+                                 Return True
+                             Catch ex As Exception
+                                 Return False
+                             End Try
+                         End Function))
+
+        ' Create Asset on the pier, past its licence check: the form asks for the asset's element and name.
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim create = DirectCast(view, IActionables).Actionables.Single()
+        Dim pier = view.BaseTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("uaid")) = "101")
+        Dim asked As New List(Of String)
+        InWindow(control,
+            Sub() WithDialogs(Sub(f)
+                                  asked.Add(f.GetType().Name)
+                                  Dim editors = f.Controls.Find("FieldsTLP", True)(0).Controls.OfType(Of TextEditingControl).ToArray()
+                                  editors(1).Text = "E-9"
+                                  editors(3).Text = "Pier 2"
+                                  f.AcceptButton.PerformClick()
+                              End Sub,
+                Sub() GetType(DalbeTraDataControl).GetMethod("ExecuteUserActionLoop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {create, New DataRow() {pier}})))
+        Assert.Equal({"ActionUF"}, asked)
+        Dim saved = IO.File.ReadAllText(assets)
+        Assert.Contains("name=""Pier 2"" class=""Pier""", saved)
+        Assert.Contains("elementID=""E-9""", saved)
+    End Sub
+
+    <Fact>
+    Public Sub ColorFilterColoursTheCellsOfItsColumn()
+        Dim view = PeopleView()
+        ' A filter as a project holds it (its name is set behind the licence check).
+        Dim doc As New Xml.XmlDocument()
+        doc.LoadXml("<ColorFilter Name='Cities' FilteredProperty='City'/>")
+        Dim filter As New ColorFilter(view, "City")
+        filter.LoadXmlElement(doc.DocumentElement)
+        filter.ColoredValues.Add(New ColorValue("Paris", Color.Red, True))
+        view.ColorFilters.Add(filter)
+        Dim layout = view.NewLayout("Colours")
+        layout.SynchronizeColumns()
+        layout.Columns.ToList().ForEach(Sub(c) c.Show = True)
+        layout.GetLayoutColumn("City").ColorFilterName = "Cities"
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        InWindow(control,
+            Sub()
+                control.ApplyLayout(layout)
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                Using image As New Bitmap(grid.Width, grid.Height)
+                    grid.DrawToBitmap(image, grid.ClientRectangle)
+                    Dim pixel = Function(row As Integer) image.GetPixel(grid.GetCellDisplayRectangle(1, row, False).X + 3, grid.GetCellDisplayRectangle(1, row, False).Y + 3).ToArgb()
+                    Assert.Equal(Color.Red.ToArgb(), pixel(0))
+                    Assert.NotEqual(Color.Red.ToArgb(), pixel(1))
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StatusStripCountsTheRowsShownFilteredAndSelected()
+        Dim view = PeopleView()
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        InWindow(control,
+            Sub()
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                Dim status = Function() String.Join(" | ", {"DataStatusLbl", "FilterStatusLbl", "GridStatusLbl"}.Select(Function(n) MenuItem(control, n).Text))
+                Assert.StartsWith($"Refreshed {view.RefreshDate:d/MM HH:mm:ss}, 4 items | Showing all | ", status())
+                view.FilterBuilder.SetSearchValue("paris")
+                grid.SelectAll()
+                Assert.True(Pump(Function() status().EndsWith("| 2 Filtered | 2 Selected")))
             End Sub)
     End Sub
 
