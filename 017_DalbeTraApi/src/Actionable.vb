@@ -216,7 +216,7 @@ Public MustInherit Class Actionable
     ''' <summary>Whether the user must be asked for values: an editable argument is shown.</summary>
     Public ReadOnly Property NeedUserInput As Boolean
         Get
-            Return Arguments.Any(Function(a) a.Show AndAlso a.EditMode.Editable AndAlso (a.EditMode.IsMandatory AndAlso IsBlank(a.Value)))
+            Return Arguments.Any(Function(a) a.Show AndAlso a.EditMode.Editable)
         End Get
     End Property
 
