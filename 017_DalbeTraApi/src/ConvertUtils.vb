@@ -76,11 +76,11 @@ Namespace DalbeTra.Api
         ''' Display names of the encodings of this machine, sorted.
         ''' </summary>
         Public Function EncodingNames() As String()
-            Return Encoding.GetEncodings().Select(Function(e) e.DisplayName).Distinct().OrderBy(Function(n) n).ToArray()
+            Return Encoding.GetEncodings().Select(Function(e) e.GetEncoding().EncodingName).Distinct().OrderBy(Function(n) n).ToArray()
         End Function
 
         Private Function FindEncoding(name As String) As Encoding
-            Dim info = Encoding.GetEncodings().FirstOrDefault(Function(e) String.Equals(e.DisplayName, name, StringComparison.OrdinalIgnoreCase) OrElse
+            Dim info = Encoding.GetEncodings().FirstOrDefault(Function(e) String.Equals(e.GetEncoding().EncodingName, name, StringComparison.OrdinalIgnoreCase) OrElse
                                                                          String.Equals(e.Name, name, StringComparison.OrdinalIgnoreCase))
             If info Is Nothing Then Throw New ArgumentException(String.Format("Encoding '{0}' is not available.", name))
             Return info.GetEncoding()

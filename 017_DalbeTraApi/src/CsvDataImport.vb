@@ -96,7 +96,7 @@ Namespace DalbeTra.Api
         End Function
 
         Public Overrides Function GetConfigurationControl(node As SensDataNode, viewer As DalbeTraViewer, View As SensDataView) As UserControl
-            Return Nothing
+            Return New CsvDataImportControl(Me, View)
         End Function
 
 #End Region
@@ -133,8 +133,12 @@ Namespace DalbeTra.Api
             Return lines
         End Function
 
-        Private Function GetFilePath() As String
-            If Not String.IsNullOrWhiteSpace(FilePath) AndAlso File.Exists(FilePath) Then Return FilePath
+        ''' <summary>
+        ''' A relative path is resolved against the project, as the views resolve theirs.
+        ''' </summary>
+        Private Function GetFilePath(view As SensDataView) As String
+            Dim resolved As String = view.ResolveRelativePath(FilePath)
+            If Not String.IsNullOrWhiteSpace(resolved) AndAlso File.Exists(resolved) Then Return resolved
             Dim input As New TransferInput(INPUT_FILE, GetType(String), FilePath, ".csv", "Text files|*.csv;*.txt") With {.Flag = TransferInputFlags.OpenFile}
             OnInputsNeeded(New TransferInputsNeededEventArgs(input))
             ' The file dialog gives the chosen files as an array.
@@ -159,7 +163,7 @@ Namespace DalbeTra.Api
 
         Protected Overrides Sub OnExecute(node As SensDataNode, viewer As DalbeTraViewer, SourceView As SensDataView, TargetView As SensEditDataView)
             If TargetView Is Nothing Then LogFatalError(New ArgumentException(String.Format("{0} '{1}' requires a target view.", TypeDisplayName, TransferName)))
-            Dim path As String = GetFilePath()
+            Dim path As String = GetFilePath(TargetView)
             Log(String.Format("Reading file '{0}'", path))
             Dim lines As List(Of String()) = ReadFile(path)
             Dim headers As String() = lines(0)
@@ -178,6 +182,8 @@ Namespace DalbeTra.Api
                 Next
             End If
 
+            ' Rows are edited and created only with a Contributor licence, as EditRows requires.
+            LicenceHolder.Holder.IsValidAuthor(True, True)
             Dim records As List(Of DataRow) = TargetView.AllRecords.ToList()
             Dim updated, created, skipped As Integer
             For i As Integer = 1 To lines.Count - 1

@@ -1045,7 +1045,7 @@ Public MustInherit Class SensDataView
     ''' <summary>The types of export that can be created on the view.</summary>
     Public Overridable ReadOnly Property ExportTypes As TypeDefinition()
         Get
-            Return New TypeDefinition() {}
+            Return New TypeDefinition() {New TypeDefinition(GetType(CsvDataExport), CsvDataExport.TypeDisplayName)}
         End Get
     End Property
 

@@ -149,4 +149,27 @@ Public Class ProjectTests
         Assert.Equal({"Ann", "Bob", "Cid", "Dan"}, Names(people))
     End Sub
 
+    <Fact>
+    Public Sub CsvExportIsSavedWithTheProjectAndWritesTheFilteredRows()
+        Dim project As New SensDispatcher(Nothing, NewProject())
+        Dim people = project.DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
+        ' Created as the Export tab creates it, from the types the view offers.
+        Dim export = DirectCast(people.ExportTypes.Single().CreateInstance(), CsvDataExport)
+        ' Configured as a saved transfer is loaded (setting it needs a licence).
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml($"<FileDataExport SourceViewId=""{PEOPLE_ID}"" Delimiter=""Semicolon""><ColumnsFilter><CsvExportColumnFormat ColumnName=""City"" /><CsvExportColumnFormat ColumnName=""Name"" /></ColumnsFilter></FileDataExport>")
+        export.LoadXmlElement(doc.DocumentElement)
+        people.DataExports.Add(export)
+        Dim copy As String = Path.Combine(project.SerializedDirectory, "Copy.bsxp")
+        SaveUnsecured(project, copy)
+
+        Dim reopened = New SensDispatcher(Nothing, copy).DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
+        reopened.Refresh(RefreshReason.User)
+        reopened.FilterBuilder.SetColumnValuesFilter("City", {"Paris"}, True)
+        Dim file As String = Path.Combine(project.SerializedDirectory, "out", "people.csv")
+        DirectCast(reopened.DataExports.Single(), CsvDataExport).ExportFile(reopened.ParentDispatcher.DataNode, DataExportScope.Filtered, file)
+        Assert.Equal({"City;Name"}.Concat(reopened.GetFilteredRows().Select(Function(r) CStr(r("City")) & ";" & CStr(r("Name")))), IO.File.ReadAllLines(file))
+        Assert.Equal({&HEF, &HBB, &HBF}, IO.File.ReadAllBytes(file).Take(3).Select(Function(b) CInt(b)))
+    End Sub
+
 End Class

@@ -56,6 +56,9 @@ Public Class CrossViewsTransfer
     Protected Overrides Sub OnExecute(ByVal node As SensDataNode, ByVal viewer As DalbeTraViewer, ByVal SourceView As SensDataView, ByVal TargetView As SensEditDataView)
         If SourceView Is Nothing OrElse TargetView Is Nothing Then LogFatalError(New ArgumentException(String.Format("{0} '{1}' requires a source and a target view.", TypeDisplayName, TransferName)))
         If IdMappings.Count = 0 Then LogFatalError(New ArgumentException("At least one mapping must identify the rows."))
+        ' Views that were not opened yet are loaded before their columns are checked.
+        If Not SourceView.DataLoaded Then SourceView.Refresh(RefreshReason.Connect)
+        If Not TargetView.DataLoaded Then TargetView.Refresh(RefreshReason.Connect)
         For Each m As CrossViewsMapping In IdMappings.Cast(Of CrossViewsMapping).Concat(Mappings)
             m.Validate(SourceView, TargetView, True)
         Next

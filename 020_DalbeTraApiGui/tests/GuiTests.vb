@@ -146,4 +146,41 @@ Public Class GuiTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CsvImportShowsItsConfiguration()
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml("<CsvDataImport FilePath=""scores.csv"" Delimiter=""Semicolon""><Mappings><ImportMapping SourceColumnName=""Id"" TargetName=""Name"" IsIdMapping=""True"" /></Mappings></CsvDataImport>")
+        ' The control that TransferConfigurationUF hosts once its licence check has passed.
+        Dim control = New CsvDataImport(doc.DocumentElement).GetConfigurationControl(Nothing, New TestViewer, PeopleView())
+        InWindow(control,
+            Sub()
+                Assert.Equal("scores.csv", control.Controls.Find("FilePathTB", True).Single().Text)
+                Assert.Equal("Semicolon", control.Controls.Find("DelimiterCB", True).Single().Text)
+                Dim grid = DirectCast(control.Controls.Find("MappingsDGV", True).Single(), DataGridView)
+                Assert.Equal({"Id", "Name", True}, grid.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CrossViewTransferLoadsItsSourceView()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        File.WriteAllLines(Path.Combine(dir, "People.csv"), {"Name,City,Country", "Ann,Paris,", "Cid,Rome,"})
+        File.WriteAllLines(Path.Combine(dir, "Cities.csv"), {"City,Country", "Paris,France", "Rome,Italy"})
+        Dim view = "<SensDataView ViewType=""DalbeTraTextDataSource.TextDataView"" ViewId=""{0}"" Name=""{1}"" SourceFilePath=""{1}.csv"" Delimiter="","" HasHeaders=""True"" />"
+        Dim people As String = Guid.NewGuid().ToString(), cities As String = Guid.NewGuid().ToString()
+        File.WriteAllText(Path.Combine(dir, "Test.bsxp"),
+            "<SensDispatcher Name=""Test""><SensDataNode><DataSources><SensDataSource SourceType=""DalbeTraTextDataSource.TextDataSource"" Name=""Files""><DataViews>" &
+            String.Format(view, people, "People") & String.Format(view, cities, "Cities") & "</DataViews></SensDataSource></DataSources><CrossViewTransfers>" &
+            $"<CrossViewsTransfer TransferType=""{GetType(CrossViewsTransfer).AssemblyQualifiedName}"" SourceViewId=""{cities}"" TargetViewId=""{people}"">" &
+            "<IdMappings><CrossViewsIdMapping SourceFieldName=""City"" TargetName=""City"" /></IdMappings><Mappings><CrossViewsTransferMapping SourceFieldName=""Country"" TargetName=""Country"" /></Mappings>" &
+            "</CrossViewsTransfer></CrossViewTransfers></SensDataNode></SensDispatcher>")
+        Dim node = New SensDispatcher(Nothing, Path.Combine(dir, "Test.bsxp")).DataNode
+        Dim views = node.GetViews(False).OfType(Of DalbeTraTextDataSource.TextDataView).ToList()
+        ' Only the target view, People, is active: the transfer reads Cities, then stops at the
+        ' licence check of the edits it makes.
+        views(0).Refresh(RefreshReason.User)
+        Assert.Throws(Of DalbeTraLicenseException)(Sub() node.CrossViewTransfers.Single().Execute(node, New TestViewer))
+        Assert.True(views(1).DataLoaded)
+    End Sub
+
 End Class
