@@ -236,7 +236,8 @@ Namespace DalbeTra.Api
                 ' Starting transaction
                 If targetView IsNot Nothing Then
                     ' A transaction is opened only when a target view exists. Without one there is
-                    ' nothing to commit or roll back.
+                    ' nothing to commit or roll back. A view not opened yet is loaded first.
+                    If Not targetView.DataLoaded Then targetView.Refresh(RefreshReason.Connect)
                     targetView.BeginTransaction()
                     Log("Initiated transfer transaction")
                 End If

@@ -56,6 +56,8 @@ Public Class CrossViewsTransfer
     Protected Overrides Sub OnExecute(ByVal node As SensDataNode, ByVal viewer As DalbeTraViewer, ByVal SourceView As SensDataView, ByVal TargetView As SensEditDataView)
         If SourceView Is Nothing OrElse TargetView Is Nothing Then LogFatalError(New ArgumentException(String.Format("{0} '{1}' requires a source and a target view.", TypeDisplayName, TransferName)))
         If IdMappings.Count = 0 Then LogFatalError(New ArgumentException("At least one mapping must identify the rows."))
+        ' A source view not opened yet is loaded before its columns are checked (the target is, before its transaction).
+        If Not SourceView.DataLoaded Then SourceView.Refresh(RefreshReason.Connect)
         For Each m As CrossViewsMapping In IdMappings.Cast(Of CrossViewsMapping).Concat(Mappings)
             m.Validate(SourceView, TargetView, True)
         Next
