@@ -81,6 +81,11 @@ Public Class BookmarkConfigurationUF
         ' write an empty Locations value into the previously bound bookmark.
         _SelectedBookmark = Nothing
         'remove potential bindings
+        ' Under Mono a removed binding still writes the box's text to its bookmark, so it is told to
+        ' write no more first.
+        For Each b As Binding In Me.NameTb.DataBindings.Cast(Of Binding).Concat(Me.FilterTB.DataBindings.Cast(Of Binding))
+            b.DataSourceUpdateMode = DataSourceUpdateMode.Never
+        Next
         Me.NameTb.DataBindings.Clear()
         Me.NameTb.Text = ""
 

@@ -813,6 +813,41 @@ Partial Public Class DalbeTraDataControl
         _CancelCopyMenuClosing = False
     End Sub
 
+    ''' <summary>
+    ''' The bookmarks of the view shown, listed again when they change.
+    ''' </summary>
+    Private WithEvents _Bookmarks As BindingList(Of RowFilterBookmark)
+
+    ''' <summary>
+    ''' Lists one item per bookmark of the view above Manage Bookmarks in the Bookmarks drop-down,
+    ''' which shows for a loaded view.
+    ''' </summary>
+    Private Sub LoadBookmarks()
+        If _BookmarkItems IsNot Nothing Then
+            For Each item In _BookmarkItems : BookmarksCM.Items.Remove(item) : Next
+        End If
+        _Bookmarks = DataView?.Bookmarks
+        _BookmarkItems = If(_Bookmarks, New BindingList(Of RowFilterBookmark)).Select(Function(b) CType(New ToolStripMenuItem(b.Name, Nothing, AddressOf BookmarkItem_Click), ToolStripItem)).ToList()
+        For i = 0 To _BookmarkItems.Count - 1 : BookmarksCM.Items.Insert(i, _BookmarkItems(i)) : Next
+        BookmarksBtn.Visible = DataView IsNot Nothing AndAlso DataView.DataLoaded
+        SyncToolbar()
+    End Sub
+
+    Private Sub Bookmarks_ListChanged(sender As Object, e As ListChangedEventArgs) Handles _Bookmarks.ListChanged
+        LoadBookmarks()
+    End Sub
+
+    ''' <summary>
+    ''' Applies the clicked bookmark's filter, as the automation program's -b does.
+    ''' </summary>
+    Private Sub BookmarkItem_Click(sender As Object, e As EventArgs)
+        Try
+            DataView.SetBookmark(DirectCast(sender, ToolStripItem).Text, False, False)
+        Catch ex As Exception
+            MessageBox.Show("The bookmark cannot be applied." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Private Sub ManageBookmarksMI_Click(sender As Object, e As EventArgs) Handles ManageBookmarksMI.Click
         Try
             Using uf As New BookmarkConfigurationUF(DataView)
@@ -820,6 +855,19 @@ Partial Public Class DalbeTraDataControl
             End Using
         Catch ex As Exception
             MessageBox.Show("Cannot edit bookmarks." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets the pivot of the view; the view is refreshed on OK only.
+    ''' </summary>
+    Private Sub PivotMI_Click(sender As Object, e As EventArgs) Handles PivotMI.Click
+        Try
+            Using uf As New PivotConfigurationUF(DataView)
+                If uf.ShowDialog() = DialogResult.OK Then DataView.Refresh(RefreshReason.Definition)
+            End Using
+        Catch ex As Exception
+            MessageBox.Show("The pivot cannot be configured." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

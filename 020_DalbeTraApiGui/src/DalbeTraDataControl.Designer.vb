@@ -874,6 +874,7 @@ Partial Public Class DalbeTraDataControl
         '
         'BookmarksBtn
         '
+        Me.BookmarksBtn.DropDown = Me.BookmarksCM
         Me.BookmarksBtn.Image = My.Resources.Resources.Bookmark
         Me.BookmarksBtn.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BookmarksBtn.Name = "BookmarksBtn"

@@ -395,6 +395,7 @@ Partial Public Class DalbeTraDataControl
             _DataView = Nothing
             _PendingViewBinding = Nothing
             _Viewer = Nothing
+            _Bookmarks = Nothing
             _SearchDebouncer?.Dispose()
             components?.Dispose()
             ' Under Mono a ContextMenuStrip does not join the container it is given, so the menus are disposed here;
@@ -449,6 +450,7 @@ Partial Public Class DalbeTraDataControl
             If view IsNot Nothing Then MainDGV.DataSource = view.View
             ApplyLayoutToGrid(layout)
             ApplyRowFilterAppearances()
+            LoadBookmarks()
             LoadActions()
             UpdateStatusData()
         Finally

@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The panel and its forms built for real in a window (run under Xvfb). There is no licence here,
-''' so what a licence opens is only seen to stay shut.
+''' so what a licence opens is seen to stay shut, or reached behind the check (BehindTheLicenceCheck).
 ''' </summary>
 Public Class GuiTests
 
@@ -309,6 +309,113 @@ Public Class GuiTests
         views(0).Refresh(RefreshReason.User)
         Assert.Throws(Of DalbeTraLicenseException)(Sub() node.CrossViewTransfers.Single().Execute(node, New TestViewer))
         Assert.True(views(1).DataLoaded)
+    End Sub
+
+    ''' <summary>A project of four people, their city and team, with two bookmarks.</summary>
+    Private Shared Function PeopleProject() As SensDispatcher
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        File.WriteAllLines(Path.Combine(dir, "people.csv"), {"Name,City,Team", "Ann,Paris,A", "Bob,Lyon,B", "Cid,Rome,A", "Dan,Paris,B"})
+        File.WriteAllText(Path.Combine(dir, "Test.bsxp"),
+            $"<SensDispatcher Name=""Test"" BackupOnSave=""Never""><SensDataNode><DataSources><SensDataSource SourceType=""{GetType(CsvTestSource).FullName}"" Name=""Files""><DataViews>" &
+            $"<SensDataView ViewType=""{GetType(CsvTestView).FullName}"" Name=""People"" FileName=""people.csv""><Bookmarks>" &
+            "<RowFilterBookmark Name=""Paris""><RowFilter>[City] = 'Paris'</RowFilter></RowFilterBookmark>" &
+            "<RowFilterBookmark Name=""Lyon""><RowFilter>[City] = 'Lyon'</RowFilter></RowFilterBookmark>" &
+            "</Bookmarks></SensDataView></DataViews></SensDataSource></DataSources></SensDataNode></SensDispatcher>")
+        Return New SensDispatcher(Nothing, Path.Combine(dir, "Test.bsxp"))
+    End Function
+
+    ''' <summary>
+    ''' Runs act behind the licence checks, as 017's tests get there: the test's own seat is put in a
+    ''' 022 server's pool, leased from the server object and set in the holder's client as its
+    ''' GetLicence sets it; the holder is given back as it was.
+    ''' </summary>
+    Private Shared Sub BehindTheLicenceCheck(act As Action)
+        Const ANY As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim seat As New IxleRel.Api.Licence() With {.Id = "G", .SeatNumber = 1, .Type = IxleRel.Api.LicenceType.Developer, .LicensedTo = "Me", .ExpiryDate = Today.AddDays(30), .Content = "<Licence Id='G'/>"}
+        Dim srv As New IxleRel.Api.Server(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "", "", 10, 8)
+        DirectCast(GetType(IxleRel.Api.Server).GetField("_Seats", ANY).GetValue(srv), IList).Add(Activator.CreateInstance(GetType(IxleRel.Api.Server).Assembly.GetType("IxleRel.Api.LicenceLeaseManager"), seat))
+        Assert.Equal(IxleRel.Api.LicenceLeaseResponseType.Success, srv.GetLicence(IxleRel.Api.Licence.GetMachineID(), IxleRel.Api.LicenceType.Developer, False).Status)
+        Dim client As New IxleRel.Api.ServerClient("http://127.0.0.1/DalbeTraLicences/Server", "", False)
+        Dim setLicence = GetType(IxleRel.Api.ServerClient).GetMethod("SetLicence", ANY, Nothing, {GetType(IxleRel.Api.Licence), GetType(TimeSpan)}, Nothing)
+        setLicence.Invoke(client, {seat, TimeSpan.FromHours(1)})
+        Dim h = LicenceHolder.Holder
+        Dim holderClient = GetType(LicenceHolder).GetProperty("_Client", ANY), oldClient = holderClient.GetValue(h), oldMode = h.Mode
+        GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, LicenceMode.Floating)
+        holderClient.SetValue(h, client)
+        Try
+            act()
+        Finally
+            holderClient.SetValue(h, oldClient)
+            GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, oldMode)
+            setLicence.Invoke(client, {Nothing, TimeSpan.Zero})
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BookmarksButtonListsAndAppliesTheViewsBookmarks()
+        Dim view = PeopleProject().DataNode.GetViews(False).Single()
+        view.Refresh(RefreshReason.User)
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim managed As New List(Of String)
+        InWindow(control,
+            Sub()
+                Dim button = DirectCast(Find(Of ToolStripQuickAccess)(control).Items("BookmarksBtn"), ToolStripDropDownButton)
+                Dim texts = Function() button.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray()
+                Assert.True(button.Visible)
+                Assert.Equal({"Paris", "Lyon", "Manage Bookmarks..."}, texts())
+                button.DropDownItems(0).PerformClick()
+                Assert.Equal({"Ann", "Dan"}, view.GetFilteredRows().Select(Function(r) CStr(r("Name"))))
+                Assert.True(Pump(Function() Find(Of DalbeTraSearchGridView)(control).Rows.Count = 2))
+                view.Bookmarks.RemoveAt(0)
+                Assert.Equal({"Lyon", "Manage Bookmarks..."}, texts())
+                WithDialogs(Sub(f)
+                                managed.Add(f.GetType().Name)
+                                f.Close()
+                            End Sub,
+                    Sub() button.DropDownItems(1).PerformClick())
+            End Sub)
+        ' The form opened on the bookmark leaves its name as it was.
+        Assert.Equal({"BookmarkConfigurationUF"}, managed)
+        Assert.Equal("Lyon", view.Bookmarks.Single().Name)
+    End Sub
+
+    <Fact>
+    Public Sub PivotItemSetsThePivotShownAndSavedWithTheProject()
+        Dim project = PeopleProject()
+        Dim view = project.DataNode.GetViews(False).Single()
+        view.Refresh(RefreshReason.User)
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim pivoted = {"City", "A" & vbCrLf & "Name (Count)", "B" & vbCrLf & "Name (Count)"}
+        Dim editedGroup As Boolean = False
+        ' One row group, one column group (opened in its own form, whose timer runs while the pivot form's waits) and one data field.
+        Dim setPivot = Sub(f As Form)
+                           If TypeOf f IsNot PivotConfigurationUF Then Return
+                           For Each columnAndButton In {"City:AddRowGroupBtn", "Team:AddColumnGroupBtn", "Name:AddDataFieldBtn"}
+                               DirectCast(f.Controls.Find("ColumnCB", True).Single(), ComboBox).SelectedItem = columnAndButton.Split(":"c)(0)
+                               DirectCast(f.Controls.Find(columnAndButton.Split(":"c)(1), True).Single(), Button).PerformClick()
+                           Next
+                           DirectCast(f.Controls.Find("EditColumnGroupBtn", True).Single(), Button).PerformClick()
+                           f.AcceptButton.PerformClick()
+                       End Sub
+        Dim editGroup = Sub(f As Form)
+                            If TypeOf f IsNot PivotColumnGroupConfigurationUF Then Return
+                            editedGroup = True
+                            f.AcceptButton.PerformClick()
+                        End Sub
+        InWindow(control,
+            Sub()
+                BehindTheLicenceCheck(Sub() WithDialogs(editGroup, Sub() WithDialogs(setPivot, Sub() MenuItem(control, "PivotMI").PerformClick())))
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                Assert.Equal(pivoted, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName))
+                Assert.Equal({"Paris", "Lyon", "Rome"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            End Sub)
+        Assert.True(editedGroup)
+        ' Saved behind the save's licence check, as 017's tests save, and opened again.
+        Dim copy As String = Path.Combine(project.SerializedDirectory, "Copy.bsxp")
+        GetType(XmlSerializable).GetMethod("SaveAsUnsecured", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(project, {copy})
+        Dim reopened = New SensDispatcher(Nothing, copy).DataNode.GetViews(False).Single()
+        reopened.Refresh(RefreshReason.User)
+        Assert.Equal(pivoted, reopened.ColumnsNames())
     End Sub
 
 End Class
