@@ -34,16 +34,41 @@ Public Class LicenceHolderTests
                                                     End Sub)
     End Sub
 
+    ''' <summary>A 022 server whose pool holds the test's own seat, as FromFloatingFile would put it after its check.</summary>
+    Public Shared Function SeatServer(seat As Licence) As Server
+        Dim srv As New Server(Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "", "", 10, 8)
+        DirectCast(GetType(Server).GetField("_Seats", ANY).GetValue(srv), IList).Add(Activator.CreateInstance(GetType(Server).Assembly.GetType("IxleRel.Api.LicenceLeaseManager"), seat))
+        Return srv
+    End Function
+
     ''' <summary>
-    ''' Behind the check: the test's own seat is put in a 022 server's pool and leased from the server object (Mono's
-    ''' WCF can't carry the secure binding), then set in a client as its GetLicence sets it. The server is stopped
-    ''' and the client's lease check runs as its timer runs it, with no grace period left.
+    ''' Runs act behind the licence checks: the seat leased from the server object (Mono's WCF can't carry the secure
+    ''' binding) is set in client as its GetLicence sets it, and client is the holder's; the holder is given back as it was.
+    ''' </summary>
+    Public Shared Sub WithFloatingSeat(client As ServerClient, seat As Licence, act As Action)
+        Dim setLicence = GetType(ServerClient).GetMethod("SetLicence", ANY, Nothing, {GetType(Licence), GetType(TimeSpan)}, Nothing)
+        setLicence.Invoke(client, {seat, TimeSpan.FromHours(1)})
+        Dim h As LicenceHolder = LicenceHolder.Holder
+        Dim holderClient = GetType(LicenceHolder).GetProperty("_Client", ANY), oldClient = holderClient.GetValue(h), oldMode = h.Mode
+        GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, LicenceMode.Floating)
+        holderClient.SetValue(h, client)
+        Try
+            act()
+        Finally
+            holderClient.SetValue(h, oldClient)
+            GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, oldMode)
+            setLicence.Invoke(client, {Nothing, TimeSpan.Zero})
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Behind the check, with the test's own seat; the server is stopped and the client's lease check runs as its
+    ''' timer runs it, with no grace period left.
     ''' </summary>
     <Fact>
     Public Sub HolderLosesAFloatingSeatOnceItsLeaseHasExpired()
         Dim seat As New Licence() With {.Id = "F", .SeatNumber = 1, .Type = LicenceType.Developer, .LicensedTo = "Me", .ExpiryDate = Today.AddDays(30), .Content = "<Licence Id='F'/>"}
-        Dim srv As New Server(Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "", "", 10, 8)
-        DirectCast(GetType(Server).GetField("_Seats", ANY).GetValue(srv), IList).Add(Activator.CreateInstance(GetType(Server).Assembly.GetType("IxleRel.Api.LicenceLeaseManager"), seat))
+        Dim srv = SeatServer(seat)
         Dim free As New TcpListener(IPAddress.Loopback, 0)
         free.Start()
         Dim url As String = "http://127.0.0.1:" & CType(free.LocalEndpoint, IPEndPoint).Port & "/DalbeTraLicences"
@@ -51,25 +76,16 @@ Public Class LicenceHolderTests
         srv.Start(url)
         Assert.Equal(LicenceLeaseResponseType.Success, srv.GetLicence(Licence.GetMachineID(), LicenceType.Developer, False).Status)
         Dim client As New ServerClient(url & "/Server", "", False)
-        Dim setLicence = GetType(ServerClient).GetMethod("SetLicence", ANY, Nothing, {GetType(Licence), GetType(TimeSpan)}, Nothing)
-        setLicence.Invoke(client, {seat, TimeSpan.FromHours(1)})
-
-        Dim h As LicenceHolder = LicenceHolder.Holder
-        Dim holderClient = GetType(LicenceHolder).GetProperty("_Client", ANY), oldClient = holderClient.GetValue(h), oldMode = h.Mode
-        GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, LicenceMode.Floating)
-        holderClient.SetValue(h, client)
-        Try
-            Assert.True(h.IsValidAuthor(False, False))
-            srv.Stop()
-            GetType(ServerClient).GetField("_ExpiryRecoveryDuration", ANY).SetValue(client, 0)
-            GetType(ServerClient).GetMethod("CheckLease", ANY).Invoke(client, Nothing)
-            Assert.False(h.HasValidLicence(False))
-            Assert.False(h.IsValidAuthor(False, False))
-        Finally
-            holderClient.SetValue(h, oldClient)
-            GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, oldMode)
-            setLicence.Invoke(client, {Nothing, TimeSpan.Zero})
-        End Try
+        WithFloatingSeat(client, seat,
+            Sub()
+                Dim h As LicenceHolder = LicenceHolder.Holder
+                Assert.True(h.IsValidAuthor(False, False))
+                srv.Stop()
+                GetType(ServerClient).GetField("_ExpiryRecoveryDuration", ANY).SetValue(client, 0)
+                GetType(ServerClient).GetMethod("CheckLease", ANY).Invoke(client, Nothing)
+                Assert.False(h.HasValidLicence(False))
+                Assert.False(h.IsValidAuthor(False, False))
+            End Sub)
     End Sub
 
 End Class

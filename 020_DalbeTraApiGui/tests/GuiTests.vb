@@ -330,25 +330,9 @@ Public Class GuiTests
     ''' GetLicence sets it; the holder is given back as it was.
     ''' </summary>
     Private Shared Sub BehindTheLicenceCheck(act As Action)
-        Const ANY As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim seat As New IxleRel.Api.Licence() With {.Id = "G", .SeatNumber = 1, .Type = IxleRel.Api.LicenceType.Developer, .LicensedTo = "Me", .ExpiryDate = Today.AddDays(30), .Content = "<Licence Id='G'/>"}
-        Dim srv As New IxleRel.Api.Server(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "", "", 10, 8)
-        DirectCast(GetType(IxleRel.Api.Server).GetField("_Seats", ANY).GetValue(srv), IList).Add(Activator.CreateInstance(GetType(IxleRel.Api.Server).Assembly.GetType("IxleRel.Api.LicenceLeaseManager"), seat))
-        Assert.Equal(IxleRel.Api.LicenceLeaseResponseType.Success, srv.GetLicence(IxleRel.Api.Licence.GetMachineID(), IxleRel.Api.LicenceType.Developer, False).Status)
-        Dim client As New IxleRel.Api.ServerClient("http://127.0.0.1/DalbeTraLicences/Server", "", False)
-        Dim setLicence = GetType(IxleRel.Api.ServerClient).GetMethod("SetLicence", ANY, Nothing, {GetType(IxleRel.Api.Licence), GetType(TimeSpan)}, Nothing)
-        setLicence.Invoke(client, {seat, TimeSpan.FromHours(1)})
-        Dim h = LicenceHolder.Holder
-        Dim holderClient = GetType(LicenceHolder).GetProperty("_Client", ANY), oldClient = holderClient.GetValue(h), oldMode = h.Mode
-        GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, LicenceMode.Floating)
-        holderClient.SetValue(h, client)
-        Try
-            act()
-        Finally
-            holderClient.SetValue(h, oldClient)
-            GetType(LicenceHolder).GetField("_Mode", ANY).SetValue(h, oldMode)
-            setLicence.Invoke(client, {Nothing, TimeSpan.Zero})
-        End Try
+        Assert.Equal(IxleRel.Api.LicenceLeaseResponseType.Success, LicenceHolderTests.SeatServer(seat).GetLicence(IxleRel.Api.Licence.GetMachineID(), IxleRel.Api.LicenceType.Developer, False).Status)
+        LicenceHolderTests.WithFloatingSeat(New IxleRel.Api.ServerClient("http://127.0.0.1/DalbeTraLicences/Server", "", False), seat, act)
     End Sub
 
     <Fact>
