@@ -775,6 +775,16 @@ Partial Public Class DalbeTraDataControl
     End Sub
 
     ''' <summary>
+    ''' The colour values of the filters drawn in one paint of the grid: read once a paint, not once a cell (a
+    ''' filter's new values are read from all the view's rows).
+    ''' </summary>
+    Private ReadOnly _PaintColorValues As New Dictionary(Of ColorFilter, List(Of ColorValue))
+
+    Private Sub MainDGV_Paint(sender As Object, e As PaintEventArgs) Handles MainDGV.Paint
+        _PaintColorValues.Clear()
+    End Sub
+
+    ''' <summary>
     ''' A cell of a column that the layout colours by a colour filter is drawn in the colour that the
     ''' filter gives its value, as the column's ColorLayout says: its text, its background (within a
     ''' margin when Padded), a band along its bottom, or a band beside its text, which it does not
@@ -785,7 +795,13 @@ Partial Public Class DalbeTraDataControl
         Dim layoutCol = _AppliedLayout.GetLayoutColumn(MainDGV.Columns(e.ColumnIndex).DataPropertyName)
         Dim filter = _AppliedLayout.GetColumnColorFilter(MainDGV.Columns(e.ColumnIndex).DataPropertyName)
         Dim value As New ColorValue(e.Value)
-        If filter Is Nothing OrElse (Not filter.SetColorFromReferenceList(value, filter.GetColorValues()) AndAlso Not filter.ApplyAppearanceToTheRest) Then Return
+        If filter Is Nothing Then Return
+        Dim values As List(Of ColorValue) = Nothing
+        If Not _PaintColorValues.TryGetValue(filter, values) Then
+            values = filter.GetColorValues()
+            _PaintColorValues.Add(filter, values)
+        End If
+        If Not filter.SetColorFromReferenceList(value, values) AndAlso Not filter.ApplyAppearanceToTheRest Then Return
         Dim r = e.CellBounds, area As Rectangle
         Select Case layoutCol.ColorLayout
             Case CellColorLayout.Text : e.CellStyle.ForeColor = value.Color : e.CellStyle.SelectionForeColor = value.Color
