@@ -35,7 +35,7 @@ Public Class ProjectTests
         Return project
     End Function
 
-    Private Shared Sub SaveUnsecured(project As SensDispatcher, path As String)
+    Public Shared Sub SaveUnsecured(project As SensDispatcher, path As String)
         GetType(XmlSerializable).GetMethod("SaveAsUnsecured", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(project, {path})
     End Sub
 

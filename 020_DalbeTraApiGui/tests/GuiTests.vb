@@ -396,7 +396,7 @@ Public Class GuiTests
         Assert.True(editedGroup)
         ' Saved behind the save's licence check, as 017's tests save, and opened again.
         Dim copy As String = Path.Combine(project.SerializedDirectory, "Copy.bsxp")
-        GetType(XmlSerializable).GetMethod("SaveAsUnsecured", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(project, {copy})
+        ProjectTests.SaveUnsecured(project, copy)
         Dim reopened = New SensDispatcher(Nothing, copy).DataNode.GetViews(False).Single()
         reopened.Refresh(RefreshReason.User)
         Assert.Equal(pivoted, reopened.ColumnsNames())
