@@ -124,6 +124,9 @@ namespace PrireZo
 			foreach (var elId in potentialIds)
 			{
 				var rows = SourceView.SelectRows(rViewer.GetElementRowFilter(elId, idMatch));
+				// An element with no matched row is one that the view does not match: it is passed over.
+				if (rows.Length == 0)
+					continue;
 				foreach (var mapping in Mappings)
 				{
 					var param = rViewer.GetElementParameter(elId, mapping.TargetProperty, true);

@@ -93,6 +93,23 @@ namespace PrireZo.Tests
         }
 
         [Fact]
+        public void TransferPassesOverElementsWithoutARow()
+        {
+            // W3, rated in Revit, has no row in the view: its rating stays.
+            using (var t = new Transaction(_Doc, "Rate W3"))
+            {
+                t.Start();
+                FireRating("W3").Set("EI 15");
+                t.Commit();
+            }
+            new DataTransferViewToParameters(Xml($"<DataTransferViewToParameters SourceViewId='{_View.ViewId}'><Mappings>" +
+                $"<ViewToViewerSyncMapping SourceName='FireRating' Aggregation='First'><TargetProperty {FIRE} /></ViewToViewerSyncMapping></Mappings></DataTransferViewToParameters>")).Execute(_Project.DataNode, _Viewer);
+            _Revit.Idle();
+            Assert.Equal("EI 60", FireRating("W1").AsString());
+            Assert.Equal("EI 15", FireRating("W3").AsString());
+        }
+
+        [Fact]
         public void ColourFilterOverridesTheMatchedElementsOnly()
         {
             var filter = new ColorFilter();

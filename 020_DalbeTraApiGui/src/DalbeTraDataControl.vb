@@ -904,20 +904,27 @@ Partial Public Class DalbeTraDataControl
 
     ''' <summary>
     ''' Runs the action on the rows in turn. When it needs input, ActionUF asks for its arguments
-    ''' first: Cancel stops with a warning (the caller rolls back), OK stops after this row, OK +
-    ''' Repeat runs it again on this row, OK + Next and OK + All go on with the next rows, keeping
-    ''' the values typed.
+    ''' first: OK stops after this row, OK + Repeat runs it again on this row, OK + Next and OK + All
+    ''' go on with the next rows, keeping the values typed. Cancel stops with a warning (the caller
+    ''' rolls back): on several rows "User canceled all." when nothing ran, else how many runs were
+    ''' done; on one row "User canceled." when nothing ran, else it returns quietly, so the caller
+    ''' commits the repeats done.
     ''' </summary>
     Private Sub ExecuteUserActionLoop(action As Actionable, rows As DataRow())
-        Dim choice = DialogResultMultiple.None, index = 0
+        Dim choice = DialogResultMultiple.None, index = 0, iterationsNumber = 0
         Do While index < rows.Length
             action.LoadArguments(choice = DialogResultMultiple.None, rows(index), TryCast(_Viewer, DalbeTraMatchViewer)?.GetIdMatch(DataView), False)
             If action.NeedUserInput Then
                 Using form As New ActionUF(action, rows.Length - index)
-                    If form.ShowDialog(choice) <> DialogResult.OK Then Throw New WarningException("User canceled.")
+                    If form.ShowDialog(choice) <> DialogResult.OK Then
+                        If rows.Length > 1 Then Throw New WarningException(If(iterationsNumber = 0, "User canceled all.", String.Format("User canceled after successful execution on {0} record(s).", iterationsNumber)))
+                        If iterationsNumber = 0 Then Throw New WarningException("User canceled.")
+                        Return
+                    End If
                 End Using
             End If
             action.ExecuteAction()
+            iterationsNumber += 1
             If choice = DialogResultMultiple.[Stop] Then Exit Do
             If choice <> DialogResultMultiple.OKRepeat Then index += 1
         Loop

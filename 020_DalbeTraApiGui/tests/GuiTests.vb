@@ -231,6 +231,52 @@ Public Class GuiTests
         Assert.Contains("elementID=""E-9""", saved)
     End Sub
 
+    ''' <summary>An action that asks for a note and counts its runs.</summary>
+    Private Class CountingAction
+        Inherits Actionable
+        Public Runs As Integer
+        Public Sub New(view As SensDataView)
+            MyBase.New(view, "Count", False, ActionableType.Modify, "", ActionLocations.GridMenu)
+            Arguments.Add(New ActionArgument("Note", GetType(String), ActionArgumentEditMode.Optional, ActionArgumentDefaultMode.Null, "", "Note"))
+        End Sub
+        Public Overrides ReadOnly Property XML_ROOT As String
+            Get
+                Return "Count"
+            End Get
+        End Property
+        Protected Overrides Sub OnExecuteAction()
+            Runs += 1
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub CancelInTheActionFormSaysWhatRan()
+        Dim view = PeopleView()
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim rows = view.BaseTable.Rows.Cast(Of DataRow).ToArray()
+        ' Runs the loop, clicking the form's buttons in turn; gives the runs done and the loop's warning (Nothing when it returned).
+        Dim run = Function(loopRows As DataRow(), buttons As String()) As String
+                      Dim action As New CountingAction(view), answers As New Queue(Of String)(buttons), message As String = Nothing
+                      WithDialogs(Sub(f) DirectCast(f.Controls.Find(answers.Dequeue(), True)(0), Button).PerformClick(),
+                          Sub()
+                              Try
+                                  GetType(DalbeTraDataControl).GetMethod("ExecuteUserActionLoop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {action, loopRows})
+                              Catch ex As TargetInvocationException
+                                  message = ex.InnerException.Message
+                              End Try
+                          End Sub)
+                      Return action.Runs & ":" & message
+                  End Function
+        InWindow(control,
+            Sub()
+                Assert.Equal("0:User canceled all.", run(rows.Take(2).ToArray(), {"CancelBtn"}))
+                Assert.Equal("1:User canceled after successful execution on 1 record(s).", run(rows.Take(2).ToArray(), {"OKNextBtn", "CancelBtn"}))
+                Assert.Equal("0:User canceled.", run({rows(0)}, {"CancelBtn"}))
+                ' Cancel ends the repeats on one row: the runs done are kept.
+                Assert.Equal("1:", run({rows(0)}, {"OKRepeatBtn", "CancelBtn"}))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub ColorFilterColoursTheCellsOfItsColumn()
         Dim view = PeopleView()
