@@ -453,6 +453,7 @@ Partial Public Class DalbeTraDataControl
             LoadBookmarks()
             LoadActions()
             UpdateStatusData()
+            ShowViewSelection()
         Finally
             ResumeControlLayout(True)
         End Try
@@ -721,6 +722,40 @@ Partial Public Class DalbeTraDataControl
             Where(Function(r) TypeOf r.DataBoundItem Is DataRowView).
             Select(Function(r) DirectCast(r.DataBoundItem, DataRowView).Row).ToArray()
     End Function
+
+    ''' <summary>
+    ''' The grid's selected rows become the view's selection, unless the grid is being rebound or
+    ''' the view's selection is being shown.
+    ''' </summary>
+    Private Sub MainDGV_SelectionChanged(sender As Object, e As EventArgs) Handles MainDGV.SelectionChanged
+        If _DataView Is Nothing OrElse MainDGV.IsDataSourceChanging OrElse _IsSyncingViewGridSelection Then Return
+        _DataView.SetSelection(GetSelectedDataRows())
+    End Sub
+
+    Private Sub DataView_SelectionChanged(sender As Object, e As ViewSelectionChangedEventArgs) Handles _DataView.SelectionChanged
+        If InvokeRequired Then
+            Invoke(Sub() DataView_SelectionChanged(sender, e))
+        Else
+            ShowViewSelection()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The grid selects exactly the rows bound to the view's selected rows, without handing that
+    ''' selection back to the view.
+    ''' </summary>
+    Private Sub ShowViewSelection()
+        Dim selected As New HashSet(Of DataRow)(If(_DataView?.GetSelectedRows(), {}))
+        _IsSyncingViewGridSelection = True
+        Try
+            For Each row As DataGridViewRow In MainDGV.Rows
+                Dim item = TryCast(row.DataBoundItem, DataRowView)
+                row.Selected = item IsNot Nothing AndAlso selected.Contains(item.Row)
+            Next
+        Finally
+            _IsSyncingViewGridSelection = False
+        End Try
+    End Sub
 
     ''' <summary>
     ''' True over a cell of a column that the layout edits with a switch or a toggle, in a view

@@ -150,6 +150,28 @@ Public Class GuiTests
     End Sub
 
     <Fact>
+    Public Sub GridAndViewShareTheirSelection()
+        Dim view = PeopleView()
+        Dim changes = 0
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        InWindow(control,
+            Sub()
+                Assert.Empty(view.GetSelectedRows())
+                AddHandler view.SelectionChanged, Sub() changes += 1
+                Dim grid = Find(Of DalbeTraSearchGridView)(control)
+                grid.ClearSelection()
+                grid.Rows(0).Selected = True
+                grid.Rows(3).Selected = True
+                Assert.Equal({"Ann", "Dan"}, view.GetSelectedRows().Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray())
+                changes = 0
+                view.SetSelection({view.Table.Rows(1), view.Table.Rows(2)})
+                Assert.Equal({1, 2}, grid.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).OrderBy(Function(i) i).ToArray())
+                Assert.Equal(1, changes)
+                Assert.Equal({"Bob", "Cid"}, view.GetSelectedRows().Select(Function(r) CStr(r("Name"))).ToArray())
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LayoutEditorNeedsALicence()
         Dim source As New CsvTestSource()
         Dim view As New CsvTestView(source)
