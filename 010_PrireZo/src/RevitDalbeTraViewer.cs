@@ -430,9 +430,9 @@ namespace PrireZo
         protected override void SelectMatchesCore(IEnumerable<DataRow> rows, IDMatch match, MatchSelectionCallbackToken token)
         {
             // The token is stored before the action runs and is completed by CheckSelectionChanged
-            // once the new selection is applied.
+            // once the new selection is applied; an action queued before a newer one is passed over.
             _DelayedSelectionToken = token;
-            EnqueueAction(new RevitAction(uidoc => SelectMatchesCoreAction(uidoc, rows, match), "Select Match"));
+            EnqueueAction(new RevitAction(uidoc => { if (token == _DelayedSelectionToken) SelectMatchesCoreAction(uidoc, rows, match); }, "Select Match"));
         }
 
         private void SelectMatchesCoreAction(UIDocument UIDoc, IEnumerable<DataRow> rows, IDMatch match)

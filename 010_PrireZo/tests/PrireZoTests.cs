@@ -145,6 +145,15 @@ namespace PrireZo.Tests
             Assert.Equal(new[] { Wall("W1") }, _Revit.ActiveUIDocument.Selection.GetElementIds());
             Assert.Equal(1, _Viewer.SelectionCount);
 
+            // Two selections before Revit idles: the latest is made, and it does not come back to filter the view.
+            _Revit.GetDockablePane(DalbeTraApp.PaneId).Show();
+            _Viewer.SyncViewerFilter = true;
+            _Viewer.SelectMatches(_View.SelectRows("Mark = 'W2'"), match);
+            _Viewer.SelectMatches(_View.SelectRows("Mark = 'W1'"), match);
+            _Revit.Idle();
+            Assert.Equal(new[] { Wall("W1") }, _Revit.ActiveUIDocument.Selection.GetElementIds());
+            Assert.Equal(2, _View.GetFilteredRows().Count());
+
             _Viewer.HideUnselected(false);
             _Revit.Idle();
             Assert.True(_Doc.ActiveView.IsElementVisibleInTemporaryViewMode(TemporaryViewMode.TemporaryHideIsolate, Wall("W1")));
