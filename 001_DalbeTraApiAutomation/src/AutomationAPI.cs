@@ -134,14 +134,23 @@ namespace DalbeTra.Api.Automation
 
       if (viewers.Count() == 1) return viewers[0];
       // When several viewers match, "Min"/"Max" with "Latest" pick by FeatureLevel, then by
-      // Version compared as a string, so "10" sorts below "9".
-      if (viewerFeature == "Min" && viewerVersion == "Latest") return viewers.OrderBy(v => v.FeatureLevel).ThenByDescending(v => v.Version).First();
-      else if (viewerFeature == "Max" && viewerVersion == "Latest") return viewers.OrderByDescending(v => v.FeatureLevel).ThenByDescending(v => v.Version).First();
-      else if (viewerVersion == "Latest") return viewers.Where(v => v.Feature == viewerFeature).OrderByDescending(v => v.Version).First();
+      // Version compared numerically, so "10" sorts above "9".
+      if (viewerFeature == "Min" && viewerVersion == "Latest") return viewers.OrderBy(v => v.FeatureLevel).ThenByDescending(v => ParseVersion(v.Version)).ThenByDescending(v => v.Version).First();
+      else if (viewerFeature == "Max" && viewerVersion == "Latest") return viewers.OrderByDescending(v => v.FeatureLevel).ThenByDescending(v => ParseVersion(v.Version)).ThenByDescending(v => v.Version).First();
+      else if (viewerVersion == "Latest") return viewers.Where(v => v.Feature == viewerFeature).OrderByDescending(v => ParseVersion(v.Version)).ThenByDescending(v => v.Version).First();
 
       // Reached when a version other than "Latest" is named; with "Min" or "Max" as the feature,
-      // this is the first matching viewer in file order, not the lowest or highest feature.
+      // the lowest or highest FeatureLevel is picked.
+      if (viewerFeature == "Min") return viewers.OrderBy(v => v.FeatureLevel).First();
+      else if (viewerFeature == "Max") return viewers.OrderByDescending(v => v.FeatureLevel).First();
       return viewers[0];
+    }
+
+    private static System.Version ParseVersion(string version)
+    {
+      if (version == null) return new System.Version(0, 0);
+      var text = version.Contains('.') ? version : version + ".0";
+      return System.Version.TryParse(text, out var parsed) ? parsed : new System.Version(0, 0);
     }
 
     public static ViewerInfo[] GetCommandViewers()
