@@ -64,7 +64,7 @@ namespace DalbeTra.Api.Automation
 
         protected override void OnCellPainting(DataGridViewCellPaintingEventArgs e)
         {
-            if (e.RowIndex == NewRowIndex)
+            if (e.RowIndex >= 0 && e.RowIndex == NewRowIndex)
             {
                 e.AdvancedBorderStyle.Bottom = DataGridViewAdvancedCellBorderStyle.None;
                 e.CellStyle.Override(NewRowStyle, false);
