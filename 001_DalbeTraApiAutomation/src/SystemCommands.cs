@@ -1013,9 +1013,10 @@ namespace DalbeTra.Api.Automation
             if (cmd.HasArg("-path"))
             {
                 var path = cmd.GetArgValue("-path");
-                path = ResolvedName(path, _ContextView.ParametersStore);
+                path = ResolvedName(path, _ContextView?.ParametersStore);
                 string directory = Path.GetDirectoryName(path);
-                Directory.CreateDirectory(directory);
+                if (!string.IsNullOrEmpty(directory))
+                    Directory.CreateDirectory(directory);
                 _ContextImage.Save(path);
                 CLI.Log("Image exported to " + path, LogSeverity.Info);
             }
@@ -1071,7 +1072,7 @@ namespace DalbeTra.Api.Automation
                     message.IsBodyHtml = true;
 
                     //Create Body
-                    string body = null;
+                    string body = string.Empty;
                     if (cmd.HasArg("-body")) body = cmd.GetArgValue("-body");
                     else if (cmd.HasArg("-template"))
                     {
@@ -1183,7 +1184,7 @@ namespace DalbeTra.Api.Automation
                 if (context.Viewer == null || !context.Viewer.IsModelExportViewer())
                     throw new AutomationException($"Model upload scope '{mscope}' cannot be honored: there is no compatible viewer loaded; Are you missing a -w|-viewer command?");
                 // If data is shared also, we will have already refreshed
-                if (!_ContextView.DataLoaded) _ContextView.Refresh(RefreshReason.Connect);
+                if (_ContextView != null && !_ContextView.DataLoaded) _ContextView.Refresh(RefreshReason.Connect);
             }
 
             var url = cmd.GetArgValue("-url","");
