@@ -32,7 +32,7 @@ namespace DalbeTra.BoardElements
                         object boundObj = binding.DataSource;
                         string prop = binding.BindingMemberInfo.BindingField;
                         var prInfo = boundObj.GetType().GetProperty(prop);
-                        if(prInfo.GetValue(boundObj) != SelectedItem)
+                        if(!object.Equals(prInfo.GetValue(boundObj), SelectedItem))
                         {
                             binding.WriteValue();
                             break;
