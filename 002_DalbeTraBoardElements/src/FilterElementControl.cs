@@ -184,7 +184,7 @@ namespace DalbeTra.BoardElements
             _DropDown.Width = this.Width;
             _DropDown.BackColor = this.BackColor;
             // Placed one pixel below the control, in screen coordinates, with the control's width.
-            _DropDown.Location = this.PointToScreen(new Point(this.Left, this.Bottom + 1));
+            _DropDown.Location = this.PointToScreen(new Point(0, this.Height + 1));
 
             _DropDown.Show();
             _DropDown.Activate();
