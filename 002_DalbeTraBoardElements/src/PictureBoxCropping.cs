@@ -51,9 +51,10 @@ namespace DalbeTra.BoardElements {
 		private void ComputeSourceRectangle() {
 			if (Image == null) {
 				_SourceRectangle = new Rectangle(0,0,0,0);
+				Invalidate();
 			}
 			else {
-				// Only this branch invalidates; a null image leaves an empty rectangle.
+				// Both branches invalidate; a null image leaves an empty rectangle.
 				if (FitMode == ImageFitMode.Crop) _SourceRectangle = GetCropRectangle();
 				else _SourceRectangle = GetFitRectangle();
 				Invalidate();
