@@ -127,6 +127,8 @@ namespace DalbeTra.BoardElements.Tree
                 _DataView.ViewClosed += DataView_ViewClosed;
             }
 
+            // Indexes hold the rows of the previous view, so they must go before the rebuild.
+            this._Indexes.Clear();
             this.RebuildTree(true);
         }
 
@@ -504,6 +506,7 @@ namespace DalbeTra.BoardElements.Tree
             string thisLabel = NodeText(dr, lvl, foundKeyField, foundLabelField);
             List<NodeInfo> keyPath = new List<NodeInfo> { new NodeInfo(lvl.Field, thisKey, thisLabel) };
             IEnumerable<DataRow> thisRow = new List<DataRow>() { dr };
+            var skippedKeys = new HashSet<string>();
 
             // Walks upward from the row through ParentField values and looks each one up in the
             // index on Field. Only the first row with a given key decides the next parent. The
@@ -531,7 +534,14 @@ namespace DalbeTra.BoardElements.Tree
                 // Empty parent keys add no node, and neither do whitespace keys when SpacesAsBlank
                 // is set. A key that no row has is still added, as the root.
                 if (!string.IsNullOrEmpty(thisKey) && (!_TreeElement.SpacesAsBlank || !string.IsNullOrWhiteSpace(thisKey)))
+                {
                     keyPath.Add(new NodeInfo(lvl.ParentField, thisKey, thisLabel));
+                    skippedKeys.Clear();
+                }
+                // A skipped key seen again with no key added since would repeat the same rows
+                // forever, so the walk ends there.
+                else if (!skippedKeys.Add(thisKey))
+                    break;
 
             }
             while (!thisRow.IsNullOrEmpty());
@@ -643,7 +653,7 @@ namespace DalbeTra.BoardElements.Tree
         private Dictionary<string, List<DataRow>> RowsIndex(string FieldName, IEnumerable<DataRow> allRows)
         {
             // Indexes are cached per field name, and later calls ignore allRows. The cache is
-            // cleared only on view refresh or close.
+            // cleared only on view change, refresh or close.
             if (_Indexes.ContainsKey(FieldName)) return _Indexes[FieldName];
 
             var retIndex = new Dictionary<string, List<DataRow>>();
