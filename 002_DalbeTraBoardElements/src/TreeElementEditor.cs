@@ -41,6 +41,12 @@ namespace DalbeTra.BoardElements
             return base.GetPreferredSize(proposedSize);
         }
 
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing) ClearElementBinding();
+            base.Dispose(disposing);
+        }
+
         #region Element
 
         private void ClearElementBinding()
