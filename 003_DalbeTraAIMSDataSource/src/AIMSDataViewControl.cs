@@ -102,7 +102,7 @@ namespace DalbeTraAIMSDataSource
     private void ItemTB_TextChanged(object sender, EventArgs e)
     {
       // Checkbox is only visible when the item is a parameter name
-      AutoRefreshCBx.Visible = SensParameter.IsParameterName(_View?.Item);
+      AutoRefreshCBx.Visible = SensParameter.IsParameterName(ItemTB.Text);
     }
 
     #endregion
