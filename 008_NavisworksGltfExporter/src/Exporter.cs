@@ -41,6 +41,8 @@ namespace NavisworksGltfExporter
             // Progress is optional so the export can run without a progress bar. When it is
             // absent, cancellation is never checked.
             Progress progress = null; if (reportProgress) progress = Application.BeginProgress("BIMWatcher: Sharing", "Exporting, please wait...");
+            try
+            {
             progress?.BeginSubOperation(0.1, "Scanning model...");
             ModelItemCollection Filter = null;
             if (ExportItems != null)
@@ -188,6 +190,7 @@ namespace NavisworksGltfExporter
                     {
                         Application.EndProgress();
                         progress.Dispose();
+                        progress = null;
                     }
                 }
 
@@ -223,6 +226,15 @@ namespace NavisworksGltfExporter
                 fileHash = string.Format("{0}|{1}@{2}", sceneHashes.Count, geometryHash, matricesHash);
             }
             return fileHash;
+            }
+            finally
+            {
+                if (progress != null)
+                {
+                    Application.EndProgress();
+                    progress.Dispose();
+                }
+            }
         }
 
         /// <summary>
