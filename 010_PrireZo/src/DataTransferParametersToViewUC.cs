@@ -98,6 +98,7 @@ namespace PrireZo
 			ReadOnlyWarningPnl.Visible = cols.Length == 0;
 
 			this.ViewColumnDGC.DataSource = cols;
+			var selectedAction = _Transfer?.CreateActionName;
 			this.CreateActionCB.Items.Clear();
 			if (_View.IsActionable())
 			{
@@ -108,6 +109,11 @@ namespace PrireZo
 						this.CreateActionCB.Items.Add(a.Name);
 					}
 				}
+			}
+
+			if (!string.IsNullOrWhiteSpace(selectedAction) && CreateActionCB.Items.Contains(selectedAction))
+			{
+				CreateActionCB.SelectedItem = selectedAction;
 			}
 
 			// The combo is disabled when the view offers no CreateUpdate actions, including when
