@@ -482,11 +482,12 @@ namespace PrireZo
                     if (c.Junction == "OR")
                     {
                         // One row value that cannot form a rule, such as a null cell or a missing
-                        // parameter id, blocks collection for the current group and for every
-                        // later group of that row, because stopCollection is never reset.
+                        // parameter id, blocks collection for the current group only, because
+                        // stopCollection is reset when the next group starts.
                         if (rules.Count > 0 && !stopCollection)
                             FetchElements(UIDoc, ids, rules);
                         rules.Clear();
+                        stopCollection = false;
                     }
                     FilterRule rule = CreateEqualsRule(r, c, match.View.CaseSensitive);
                     if (rule == null)
@@ -701,10 +702,15 @@ namespace PrireZo
         private OverrideGraphicSettings GetGraphicSettings(UIDocument uidoc, Color c)
         {
             // Settings are cached per ARGB value for the viewer's lifetime; the solid fill pattern
-            // id is taken from the first document that needs a given color.
+            // id is set again from the given document on each call.
             int argb = c.ToArgb();
             if (_GraphicSettings.ContainsKey(argb))
-                return _GraphicSettings[argb];
+            {
+                OverrideGraphicSettings cached = _GraphicSettings[argb];
+                cached.SetSurfaceForegroundPatternId(uidoc.SolidFillPatternId());
+                cached.SetSurfaceBackgroundPatternId(uidoc.SolidFillPatternId());
+                return cached;
+            }
 
             OverrideGraphicSettings ogs = new OverrideGraphicSettings();
             Autodesk.Revit.DB.Color rc = c.ToRevitColor();
