@@ -355,9 +355,9 @@ namespace Pango.Geometry
 
         private Line NextChain(List<Line> lines, Line l, int dir)
         {
-            // Lines touching the chosen end, other than the current line itself. Because these are
-            // read from the ends index, a closed loop would keep walking and never return null.
-            var c = this._EndsIndex[l.Points[dir].Id].Where(x => x.Key != l.Key);
+            // Lines touching the chosen end, other than the current line itself and any line
+            // already in the chain, so a closed loop stops once it comes back around.
+            var c = this._EndsIndex[l.Points[dir].Id].Where(x => x.Key != l.Key && !lines.Any(y => y.Key == x.Key));
             if (c.Count() == 0) return null;
             Line n = null;
             if (c.Count() == 1)
