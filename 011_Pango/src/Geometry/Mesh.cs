@@ -308,11 +308,11 @@ namespace Pango.Geometry
 				case "Volume":
 					return !HasFaces ? null : (object)(Faces.Volume * scale * scale * scale);
 				case "Top RL":
-					return TopRL;
+					return TopRL * scale;
 				case "Bottom RL":
-					return BottomRL;
+					return BottomRL * scale;
 				case "Delta RL":
-					return DeltaRL;
+					return DeltaRL * scale;
 				case "Outline":
 					return !HasFaces ? null : (object)Faces.Outline(ValidFormatter(formatter, propertyName));
 				case "Outlines":
