@@ -5,7 +5,7 @@ namespace Pango.Geometry
 {
     /// <summary>
     /// Mesh triangle whose derived values are computed on first use and cached. Flip() clears only
-    /// the orientation-dependent caches (edges, cross product, normal).
+    /// the orientation-dependent caches (edges, cross product, normal, volume).
     /// </summary>
     public class Triangle
     {
@@ -174,9 +174,9 @@ namespace Pango.Geometry
         public void InertiaTensor(Point pRef)
         {
             // vertices of the tetrahedron: a, b, c, d (0,0,0)
-            Point ta = V1.Position - vRef;
-            Point tb = V2.Position - vRef;
-            Point tc = V3.Position - vRef;
+            Point ta = V1.Position - pRef;
+            Point tb = V2.Position - pRef;
+            Point tc = V3.Position - pRef;
             Point td = new Point(0, 0, 0) ;
       
             // total density of tetrahedron
@@ -214,9 +214,9 @@ namespace Pango.Geometry
                                  2 * bx * by + cx * by + dx * by + ax * cy + bx * cy +
                                  2 * cx * cy + dx * cy + ax * dy + bx * dy + cx * dy + 2 * dx * dy) / 120;           
 
-            double c1 = -(I00 + I20 + I22);
-            double c2 = I00 * I20 + I00 * I22 + I20 * I22 - (I10 * I10 + I20 * I20 + I21 * I21);
-            double c3 = -(I00 * I20 * I22 - I00 * I10 * I10 - I20 * I20 * I22 - I21 * I21 * I00 + 2 * I10 * I20 * I21);
+            double c1 = -(I00 + I11 + I22);
+            double c2 = I00 * I11 + I00 * I22 + I11 * I22 - (I10 * I10 + I20 * I20 + I21 * I21);
+            double c3 = -(I00 * I11 * I22 - I00 * I10 * I10 - I11 * I20 * I20 - I22 * I21 * I21 - 2 * I10 * I20 * I21);
             double[] roots = SolveCubic(1, c1, c2, c3);
         }
 
@@ -271,9 +271,10 @@ namespace Pango.Geometry
                                  2 * cx * cy + dx * cy + ax * dy + bx * dy + cx * dy + 2 * dx * dy) / 120;
 
 
-            double c1 = -(I00 + I20 + I22);
-            double c2 = I00 * I20 + I00 * I22 + I20 * I22 - (I10 * I10 + I20 * I20 + I21 * I21);
-            double c3 = -(I00 * I20 * I22 - I00 * I10 * I10 - I20 * I20 * I22  -I21*I21 * I00 + 2 * I10 * I20 * I21);
+            double c1 = -(I00 + I11 + I22);
+            double c2 = I00 * I11 + I00 * I22 + I11 * I22 - (I10 * I10 + I20 * I20 + I21 * I21);
+            // I10, I20 and I21 are the yz, xz and xy products, which enter the tensor negated.
+            double c3 = -(I00 * I11 * I22 - I00 * I10 * I10 - I11 * I20 * I20 - I22 * I21 * I21 - 2 * I10 * I20 * I21);
             // The roots of the characteristic cubic are the eigenvalues of the inertia tensor.
             double[] roots = SolveCubic(1, c1, c2, c3);
 
@@ -431,6 +432,7 @@ namespace Pango.Geometry
             _Line31 = null;
             _Cross1213 = null;
             _Normal = null;
+            _Volume = -1;
             _IsFlipped = !_IsFlipped;
         }
 
