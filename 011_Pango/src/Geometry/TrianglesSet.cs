@@ -35,11 +35,14 @@ namespace Pango.Geometry
             _EdgesIndex = null;
             _OpenEdges = null;
             _SharpEdges = null;
+            _FlipEdges = null;
             _TipEdges = null;
             _Splinters = null;
 
             _OutlineEdges = null;
             _OutlinePoints = null;
+            _IsOutlineClosed = null;
+            _Outline = null;
             _ProjectionEdges = null;
             _OptimizedOutlineEdges.Clear();
             _OutlineSkipped.Clear();
@@ -48,6 +51,8 @@ namespace Pango.Geometry
 
             _Area = -1;
             _Volume = -1;
+            _UpFaces = null;
+            _AreaPlanar = -1;
             _Vertices = null;
 
             _TopRL = null;
