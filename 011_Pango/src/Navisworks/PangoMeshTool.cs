@@ -23,6 +23,7 @@ namespace Pango.Navisworks
         public const string PLUGIN_ID = PLUGIN_NAME + ".ZALRILOR";
         private static PangoMeshTool _Tool;
         private Mesh _Mesh;
+        private int? _TmpGeomMax;
         /// <summary>
         /// Kept on the mesh tool and read by the point tool through PangoMeshTool.Tool.Network.
         /// </summary>
@@ -173,7 +174,11 @@ namespace Pango.Navisworks
                 mesh.Clear();
                 mesh.Faces.Add(face);
             }
-            if (_Mesh == null) _Mesh = mesh;
+            if (_Mesh == null)
+            {
+                if (_TmpGeomMax.HasValue) mesh.Faces.MaxAuditIterations = _TmpGeomMax.Value;
+                _Mesh = mesh;
+            }
             else
             {
                 // With Control held, the new mesh is merged into the current one; otherwise the
@@ -194,7 +199,8 @@ namespace Pango.Navisworks
         {
             set
             {
-                // Requires an existing mesh; before the first pick, _Mesh is null and this throws.
+                // Before the first pick, _Mesh is null and the limit is kept for the first mesh.
+                if (_Mesh == null) { _TmpGeomMax = value; return; }
                 _Mesh.Faces.MaxAuditIterations = value;
                 RaiseMeshChanged();
             }
