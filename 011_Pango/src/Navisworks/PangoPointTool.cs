@@ -126,8 +126,10 @@ namespace Pango.Navisworks
                 if (!result.IsValid()) return false;
                 // The tool is left straight after the first valid pick, so each GetPoint yields a
                 // single point.
-                _PointPicker?.TrySetResult(result.Point.ToPoint());
+                var picker = _PointPicker;
+                _PointPicker = null;
                 Deactivate();
+                picker?.TrySetResult(result.Point.ToPoint());
             }
             catch (Exception ex)
             {
