@@ -133,6 +133,9 @@ namespace Pango.UI
 
         private void OnEditTB_LostFocus(object sender, System.EventArgs e)
         {
+            // Focus going to the edit button is left for its click to end editing.
+            if (EditBtn.Visible && EditBtn.ClientRectangle.Contains(EditBtn.PointToClient(MousePosition)))
+                return;
             SetEditMode(false);
         }
 
