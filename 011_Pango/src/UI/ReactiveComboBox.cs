@@ -14,14 +14,13 @@ namespace Pango.UI
                     if (b.PropertyName.Equals("SelectedItem"))
                     {
                         object obj = b.DataSource;
-                        // The binding field must name a public property on the data source's type.
+                        // The binding field may name a public property on the data source's type.
                         System.Reflection.PropertyInfo prop = obj.GetType().GetProperty(b.BindingMemberInfo.BindingField);
                         // obj assumed to be non-null
-                        if (prop.GetValue(obj) != this.SelectedItem)
+                        if (prop == null || !Equals(prop.GetValue(obj), this.SelectedItem))
                         {
-                            // The check compares references, so an equal but distinct object is
-                            // still written. Only the first SelectedItem binding that differs is
-                            // written.
+                            // The check compares values, so an equal boxed enum is not written
+                            // again. Only the first SelectedItem binding that differs is written.
                             b.WriteValue();
                             break;
                         }
