@@ -108,7 +108,7 @@ namespace TallaNex
             } 
         }
 
-        public override string ToString() => FullName + '=' + ValueAsString + " (" + Type.Name + ')';
+        public override string ToString() => FullName + '=' + ValueAsString + " (" + Type?.Name + ')';
         
         /// <summary>
         /// Special "ModelItem"-like constructor from NavisWorks, at a Category.
