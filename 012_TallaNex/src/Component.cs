@@ -309,7 +309,7 @@ namespace TallaNex
         {
             var isRecallMode = Recalls != null && Recalls.Count > 0;
             var hasIgnoredValues = IgnoredValues != null && IgnoredValues.Count() > 0;
-            var isAnyPropertyAllowed = _InternalPropertiesDefinitions.Keys.Any(d => IncludedProperties.Allows(MESH_CAT_NAME, d) && !ExcludedProperties.Rejects(MESH_CAT_NAME, d));
+            var isAnyPropertyAllowed = _InternalPropertiesDefinitions.Keys.Any(d => IncludedProperties.Allows(INTERNAL_CAT_NAME, d) && !ExcludedProperties.Rejects(INTERNAL_CAT_NAME, d));
             // Items without their own geometry take the first geometry found by FindFirstGeometry.
             var geom = Item.HasGeometry ? Item.Geometry : Item.FindFirstGeometry();
 
