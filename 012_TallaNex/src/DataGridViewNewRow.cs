@@ -73,8 +73,8 @@ namespace TallaNex
             if (!HandCursorOnNewRow) return;
 
             // NewRowIndex is -1 when the grid shows no new row, and a hit outside any row also
-            // gives -1, so that case counts as hovering the new row.
-            var lastValue = (HitTest(e.X, e.Y).RowIndex == NewRowIndex);
+            // gives -1, so that case does not count as hovering the new row.
+            var lastValue = NewRowIndex >= 0 && (HitTest(e.X, e.Y).RowIndex == NewRowIndex);
             if (_isNewRowHover != lastValue)
             {
                 _isNewRowHover = lastValue;
@@ -84,7 +84,8 @@ namespace TallaNex
                 else
                     this.Cursor = this.DefaultCursor;
                 // Repaint so the hover colors in OnCellPainting follow the mouse.
-                InvalidateRow(NewRowIndex);
+                if (NewRowIndex >= 0)
+                    InvalidateRow(NewRowIndex);
             }       
         }
 
@@ -174,9 +175,8 @@ namespace TallaNex
                 var dropLocation = this.PointToClient(new Point(e.X, e.Y));
                 var hit = HitTest(dropLocation.X, dropLocation.Y);
                 int targetIndex = hit.RowIndex;
-                // Dropping below the source refers to the position after removal. Example:
-                // dragging row 1 over row 3 removes it and inserts at 2.
-                if (targetIndex > _dragSourceIndex) targetIndex--;
+                // Removing the source and inserting at the hovered index leaves the item at the
+                // hovered row. Example: dragging row 1 over row 3 removes it and inserts at 3.
 
                 dynamic ds = DataSource;
 
