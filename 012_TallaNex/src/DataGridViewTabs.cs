@@ -73,7 +73,7 @@ namespace TallaNex
             // Rebuilds one row per tab page, in order, so a row index always equals its tab index.
             // Column 1 holds the icon and its tooltip holds the tab text.
             Rows.Clear();
-            if (!HasTabPages()) return;
+            if (!HasTabPages() || _Tabs.ImageList == null) return;
             foreach (TabPage tp in _Tabs.TabPages)
             {
                 Rows.Add(null, _Tabs.ImageList.Images[tp.ImageIndex]);
