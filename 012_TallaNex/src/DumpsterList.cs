@@ -33,8 +33,8 @@ namespace TallaNex
     }
 
     /// <summary>
-    /// The root is taken from doc.FirstChild, so an XML declaration or comment placed before the
-    /// root element would break the cast.
+    /// The root is taken from doc.DocumentElement, so an XML declaration or comment placed before the
+    /// root element is skipped.
     /// </summary>
     private void LoadXmlDocument(XmlDocument doc, bool merge)
     {
@@ -42,7 +42,7 @@ namespace TallaNex
       // checked, so a store name can appear twice.
       if (!merge)
         Clear();
-      XmlElement root = (XmlElement)doc.FirstChild;
+      XmlElement root = doc.DocumentElement;
       foreach (XmlElement node in root.ChildNodes)
       {
         SQLDumpster s = new SQLDumpster(node.GetAttribute("ConnectionString"), node.GetAttribute("Schema"));
