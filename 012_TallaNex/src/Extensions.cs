@@ -28,6 +28,7 @@ namespace TallaNex
             bool isExclusionList = false;
             bool doesExitLoop = false;
             int lastPercent = -1;
+            int lastStart = -1;
             int patternPtr = 0;
             var charsList = new List<char>();
             char ptrn = '\0';
@@ -43,6 +44,7 @@ namespace TallaNex
                     if (!isPercent && ptrn == '%')
                     {
                         lastPercent = patternPtr;
+                        lastStart = index;
                         isPercent = true;
                         // Consecutive percent signs act as one, and ptrn becomes the literal that
                         // must be found next, or '\0' when the pattern ends in %.
@@ -51,8 +53,9 @@ namespace TallaNex
                             patternPtr++;
                         }
                         ptrn = patternPtr < pattern.Length ? pattern[patternPtr] : '\0';
+                        isPercent = ptrn != '_' && ptrn != '[';
                     }
-                    else if (ptrn == '_')
+                    if (ptrn == '_')
                     {
                         isUnderscore = true;
                         patternPtr++;
@@ -108,6 +111,7 @@ namespace TallaNex
                     if (char.ToUpper(ch) == char.ToUpper(ptrn))
                     {
                         isPercent = false;
+                        lastStart = index;
                         patternPtr++;
                     }
                 }
@@ -121,7 +125,10 @@ namespace TallaNex
                     if (((isExclusionList) && inlist) || (isInclusionList && !inlist))
                     {
                         if (lastPercent >= 0)
+                        {
                             patternPtr = lastPercent;
+                            index = lastStart;
+                        }
                         else
                         {
                             result = false;
@@ -132,7 +139,7 @@ namespace TallaNex
                 }
                 else
                 {
-                    if (char.ToUpper(ch) == char.ToUpper(ptrn))
+                    if (!doesExitLoop && char.ToUpper(ch) == char.ToUpper(ptrn))
                     {
                         patternPtr++;
                     }
@@ -141,9 +148,9 @@ namespace TallaNex
                         if (lastPercent >= 0)
                         {
                             patternPtr = lastPercent;
-                            // The same character is tried again against the rewound pattern, since
-                            // it may begin the next match.
-                            index--;
+                            // The % takes one more character than in the failed try, and matching
+                            // goes on from the next one.
+                            index = lastStart;
                         }
                         else
                         {
