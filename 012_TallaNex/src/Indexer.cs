@@ -305,7 +305,7 @@ namespace TallaNex
                 Options.DisciplinePattern = GetParameterText(argsList, SWITCH_DISCIPLINE);
                 Options.StagePattern = GetParameterText(argsList, SWITCH_STAGE);
                 Options.RevisionPattern = GetParameterText(argsList, SWITCH_REVISION);
-                Options.VersionPattern = GetParameterText(argsList, SWITCH_VERSION);
+                Options.VersionPattern = GetParameterText(argsList.Where(a => !a.StartsWith(SWITCH_VERSION_REGEX)), SWITCH_VERSION);
                 Options.ReleasePattern = GetParameterText(argsList, SWITCH_RELEASE);
                 Options.MilestonePattern = GetParameterText(argsList, SWITCH_MILESTONE);
                 Options.FileVersioningRegex = GetParameterText(argsList, SWITCH_VERSION_REGEX);
