@@ -92,7 +92,8 @@ namespace TallaNex
             //Create file if not exists
             try
             {
-              System.IO.Directory.CreateDirectory(Path.GetDirectoryName(value));
+              if (!String.IsNullOrEmpty(Path.GetDirectoryName(value)))
+                System.IO.Directory.CreateDirectory(Path.GetDirectoryName(value));
               using (var file = File.OpenWrite(_LogFilePath))
                 file.Close();
               File.SetAttributes(_LogFilePath, File.GetAttributes(_LogFilePath) | System.IO.FileAttributes.Hidden);
