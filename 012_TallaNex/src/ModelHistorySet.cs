@@ -32,7 +32,7 @@ namespace TallaNex
             }
         }
         public IVersionable Earliest => Sorted.FirstOrDefault();
-        public IVersionable Previous => Count > 2 ? Sorted[Count - 2] : null;
+        public IVersionable Previous => Count >= 2 ? Sorted[Count - 2] : null;
         public IVersionable Latest => Sorted.LastOrDefault();
         #endregion
 
