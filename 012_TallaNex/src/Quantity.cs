@@ -44,6 +44,10 @@ namespace TallaNex
             public string Text { get { return _Builder.ToString(); } }
 
 
+            // A dot is always the decimal point. _GetParts admits a comma only where it is the
+            // culture's decimal separator, so a number with a comma, e.g. "1.234,5", is read in that culture.
+            private static double ParseNumber(string s) => double.Parse(s, s.Contains(',') ? CultureInfo.CurrentCulture : CultureInfo.InvariantCulture);
+
             public double AsDouble()
             {
                 if (!IsNumeric)
@@ -56,13 +60,11 @@ namespace TallaNex
                     string[] parts = Text.Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries).Select(e => e.Trim()).ToArray();
                     if (parts.Length != 2)
                         throw new System.InvalidCastException("Invalid elements count in fractional '" + Text + "'.");
-                    // Parsing uses the current culture, which matches the rule in _GetParts that a
-                    // comma is only accepted when it is the culture's decimal separator. For "3/4"
-                    // this returns 0.75.
-                    return double.Parse(parts[0]) / double.Parse(parts[1]);
+                    // Each side is read as a number on its own. For "3/4" this returns 0.75.
+                    return ParseNumber(parts[0]) / ParseNumber(parts[1]);
                 }
                 else
-                    return double.Parse(Text);
+                    return ParseNumber(Text);
             }
 
             public Units AsUnits(UnitParsingOption options, bool throwEx)
@@ -503,9 +505,9 @@ namespace TallaNex
                 return new Quantity(Value);
 
             decimal fac = Units.SIFactor(options);
-            // A factor of exactly 1 returns a unitless copy, which drops the units.
+            // A factor of exactly 1 keeps the value and only expresses the units in SI.
             if (fac == decimal.One)
-                return new Quantity(Value);
+                return new Quantity(Value, Units.SIUnits(options));
 
             return new Quantity((double)fac * Value, Units.SIUnits(options));
         }
