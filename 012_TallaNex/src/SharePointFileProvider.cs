@@ -278,7 +278,7 @@ namespace TallaNex
       try
       {
         string FileName = System.IO.Path.GetFileName(version.Url);
-        string FolderPath = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TallaNex", "Sharepoint Cache", DateTime.Now.ToString("yyyy-MM-dd"));
+        string FolderPath = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TallaNex", "Sharepoint Cache", DateTime.Now.ToString("yyyy-MM-dd"), "Versions", version.VersionLabel);
         System.IO.Directory.CreateDirectory(FolderPath);
         string resultFilePath = System.IO.Path.Combine(FolderPath, FileName);
 
