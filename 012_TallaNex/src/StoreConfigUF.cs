@@ -168,7 +168,15 @@ namespace TallaNex
         {
             // This writes a machine-wide variable, which affects every user of this computer.
             // Windows requires administrator rights for a Machine target.
-            Environment.SetEnvironmentVariable("TALLANEX_STORES_FILEPATH", fileName, EnvironmentVariableTarget.Machine);
+            try
+            {
+                Environment.SetEnvironmentVariable("TALLANEX_STORES_FILEPATH", fileName, EnvironmentVariableTarget.Machine);
+            }
+            catch (Exception ex)
+            {
+                MessageBox.Show("Failed to link the Shared Configuration: " + ex.Message, "TallaNex - Shared Configuration", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+                return;
+            }
             _Dumpsters.LoadSettings();
         }
 
