@@ -28,7 +28,7 @@ namespace TallaNex
             if (!keepBackColor) baseStyle.SelectionBackColor = style.SelectionBackColor;
             baseStyle.ForeColor = style.ForeColor;
             baseStyle.SelectionForeColor = style.SelectionForeColor;
-            if (style.Format != null) baseStyle.Format = style.Format;
+            if (!string.IsNullOrEmpty(style.Format)) baseStyle.Format = style.Format;
             if (style.Padding != Padding.Empty) baseStyle.Padding = style.Padding;
             if (style.Alignment != DataGridViewContentAlignment.NotSet) baseStyle.Alignment = style.Alignment;
         }
