@@ -133,15 +133,18 @@ namespace DalbeTraPostgreSQLDataSource
 
         private String GetConnectionString(String dbName = null)
         {
-            String connstr = "Server=" + ServerAddress + ";User Id=" + Login + ";Password=" + this._Password + ";";
+            NpgsqlConnectionStringBuilder connstr = new NpgsqlConnectionStringBuilder();
+            connstr["Server"] = ServerAddress?.Trim();
+            connstr["User Id"] = Login?.Trim();
+            connstr["Password"] = this._Password;
             // A port of 0 is left out, so Npgsql's default port applies.
-            if (this.Port != 0) connstr += string.Format("Port={0};", Port);
+            if (this.Port != 0) connstr["Port"] = Port;
             // Falls back to the "postgres" database so the server can be reached before a database
-            // is chosen. Example: Server=localhost;User
-            // Id=u;Password=p;Port=5432;Database=postgres;
+            // is chosen. Example values: server localhost, login u, password p, port 5432,
+            // database postgres.
             if (string.IsNullOrEmpty(dbName)) dbName = "postgres"; // Retro compatibility
-            connstr += "Database=" + dbName + ";";
-            return connstr;
+            connstr["Database"] = dbName.Trim();
+            return connstr.ConnectionString;
         }
 
         public String[] GetDatabasesNames()
