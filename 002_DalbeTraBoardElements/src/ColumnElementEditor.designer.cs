@@ -17,6 +17,7 @@ namespace DalbeTra.BoardElements
         /// <param name="disposing">true si les ressources managées doivent être supprimées ; otherwise, false.</param>
         protected override void Dispose(bool disposing)
         {
+            if (disposing) ClearElementBinding();
             if (disposing && (components != null))
             {
                 components.Dispose();

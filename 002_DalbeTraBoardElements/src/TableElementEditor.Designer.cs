@@ -8,6 +8,7 @@ namespace DalbeTra.BoardElements
 
         protected override void Dispose(bool disposing)
         {
+            if(disposing) ClearElementBinding();
             if(disposing && (components != null))
             {
                 components.Dispose();
