@@ -19,11 +19,11 @@ Namespace DalbeTra.Api
 
                         'Test DataIssuer field have same value as SelectedItem
                         Dim propInfo As System.Reflection.PropertyInfo = dataIssuer.GetType.GetProperty(fieldName)
-                        Dim row As Object = propInfo.GetValue(dataIssuer, Nothing)
+                        Dim row As Object = propInfo?.GetValue(dataIssuer, Nothing)
 
                         ' The shared Equals handles Nothing on either side. Writing only on a
                         ' difference avoids redundant writes back to the source.
-                        If Not Equals(row, Me.SelectedItem) Then
+                        If propInfo Is Nothing OrElse Not Equals(row, Me.SelectedItem) Then
                             'Immediate Writing
                             db.WriteValue()
                             Exit For 'Write is made once, not once per binding

@@ -36,7 +36,7 @@ Public Class ReactiveComboBox
                     Dim p As PropertyInfo = ds.GetType().GetProperty(pName)
                     ' Write only when the source value differs from the selection, so reselecting
                     ' the current value causes no redundant write.
-                    If p.GetValue(ds, Nothing) <> Me.SelectedItem Then
+                    If p Is Nothing OrElse p.GetValue(ds, Nothing) <> Me.SelectedItem Then
                         b.WriteValue()
                         ' Only the first differing SelectedItem binding is written.
                         Exit For
