@@ -91,6 +91,8 @@ Public Class LabelEditable
     End Sub
 
     Private Sub EditTB_LostFocus(sender As Object, e As EventArgs) Handles EditTB.LostFocus
+        ' Focus going to the edit button is left for its click to end editing.
+        If EditBtn.Visible AndAlso EditBtn.ClientRectangle.Contains(EditBtn.PointToClient(MousePosition)) Then Return
         SetEditMode(False)
     End Sub
 
