@@ -32,6 +32,31 @@ namespace DalbeTra.BoardElements.Tests
             return new SensDispatcher(null, Path.GetFullPath("Board.bsxp")).DataNode.Boards.Single();
         }
 
+        /// <summary>
+        /// Writes and opens a project of one text view per csv given, each loaded, and a board with
+        /// a tree on the first view, with one parent/child level: Id under Boss.
+        /// </summary>
+        private static BoardTreeElement OpenTree(params string[] csvs)
+        {
+            LoadElements();
+            var ids = csvs.Select(c => Guid.NewGuid()).ToList();
+            var views = string.Concat(csvs.Select((c, i) =>
+            {
+                var csv = Path.GetTempFileName();
+                File.WriteAllText(csv, c);
+                return $"<SensDataView ViewType=\"DalbeTraTextDataSource.TextDataView\" ViewId=\"{ids[i]}\" Name=\"V{i}\" SourceFilePath=\"{csv}\" Delimiter=\",\" HasHeaders=\"True\" TextQualified=\"False\" />";
+            }));
+            var project = Path.GetTempFileName() + ".bsxp";
+            File.WriteAllText(project, "<?xml version=\"1.0\" encoding=\"utf-8\"?><SensDispatcher Name=\"Tree\" BackupOnSave=\"Never\"><SensDataNode><DataSources>" +
+                $"<SensDataSource SourceType=\"DalbeTraTextDataSource.TextDataSource\" SourceId=\"{Guid.NewGuid()}\" Name=\"Text files\"><DataViews>{views}</DataViews></SensDataSource></DataSources>" +
+                $"<Boards><SensBoard BoardId=\"{Guid.NewGuid()}\" Name=\"Tree board\"><Elements><BoardElement ElementType=\"DalbeTra.BoardElements.BoardTreeElement\" ViewId=\"{ids[0]}\">" +
+                "<Position x=\"1\" y=\"1\" /><Size width=\"9\" height=\"9\" /><Levels><TreeElementLevel Type=\"ParentChild\" Field=\"Id\" ParentField=\"Boss\" /></Levels>" +
+                "</BoardElement></Elements></SensBoard></Boards></SensDataNode></SensDispatcher>");
+            var node = new SensDispatcher(null, project).DataNode;
+            foreach (var v in node.DataSources.Single().DataViews) v.Refresh(RefreshReason.User);
+            return (BoardTreeElement)node.Boards.Single().Elements.Single();
+        }
+
         /// <summary>Shows the controls in a window, runs the check and closes the window.</summary>
         private static void InWindow(IEnumerable<Control> controls, Action check)
         {
@@ -121,6 +146,9 @@ namespace DalbeTra.BoardElements.Tests
                 var dropDown = Application.OpenForms.Cast<Form>().Single(f => Find<ViewColumnValuesFilterControl>(f).Any());
                 var values = Find<TreeViewSearch>(dropDown).Single();
                 Assert.True(Pump(() => values.Nodes.Count == 3));
+                // The drop-down opens just below the filter, whatever the filter's place.
+                var filterOnScreen = controls[0].RectangleToScreen(controls[0].ClientRectangle);
+                Assert.Equal(new System.Drawing.Point(filterOnScreen.Left, filterOnScreen.Bottom + 1), dropDown.Location);
                 // Only Paris stays ticked, then a click elsewhere closes the drop-down and applies
                 // the filter: Xvfb has no window manager to move the activation, so the test
                 // raises the drop-down's deactivation itself.
@@ -132,6 +160,38 @@ namespace DalbeTra.BoardElements.Tests
                 Assert.Equal("86", Find<StyledLabel>(controls[1]).Single().Text);
                 Assert.Contains("Paris", Find<Label>(controls[0]).First().Text);
             });
+        }
+
+        [Fact]
+        public void TheTreeShowsTheParentsOfTheViewItIsSwitchedTo()
+        {
+            var tree = OpenTree("Id,Boss\na,\nb,a\n", "Id,Boss\na,\nb,c\nc,a\n");
+            var control = (TreeElementControl)tree.GetCanvasControl();
+            // The element's view binding sets the control's view: in the second view b's parent
+            // is c, whose parent is a, so a is the only root.
+            control.DataView = tree.Board.Parent.DataSources.Single().DataViews[1];
+            Assert.Equal(new[] { "a" }, Find<TreeView>(control).First().Nodes.Cast<TreeNode>().Select(n => n.Text));
+        }
+
+        [Fact]
+        public void ATreeWhoseBlankParentMatchesARowWithABlankParentIsBuilt()
+        {
+            var tree = OpenTree("Id,Boss\nX,\n,\n");
+            TreeView treeView = null;
+            var build = new System.Threading.Thread(() => treeView = Find<TreeView>(tree.GetCanvasControl()).First()) { IsBackground = true };
+            build.Start();
+            Assert.True(build.Join(10000), "The tree was still being built after 10 s.");
+            Assert.Contains("X", treeView.Nodes.Cast<TreeNode>().Select(n => n.Text));
+        }
+
+        [Fact]
+        public void AClosedHierarchyEditorNoLongerFollowsTheLevels()
+        {
+            var tree = (BoardTreeElement)OpenBoard().Elements[4];
+            var editor = new TreeElementEditor(tree);
+            editor.Dispose();
+            tree.Levels.Add(new TreeElementLevel());
+            Assert.Empty(editor.Controls);
         }
     }
 }
