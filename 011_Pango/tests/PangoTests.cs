@@ -1,4 +1,5 @@
 using System.Linq;
+using System.Threading.Tasks;
 using Autodesk.Navisworks.Api;
 using Autodesk.Navisworks.Api.Plugins;
 using NavisworksHostExample;
@@ -51,6 +52,7 @@ namespace Pango.Tests
             Assert.Equal(24e-6, (double)mesh.GetPropertyValue("Area"), 12);
             Assert.Equal(8e-9, (double)mesh.GetPropertyValue("Volume"), 15);
             Assert.Equal(0, mesh.GetPropertyValue("Open Edges Count"));
+            Assert.Equal(0.002, (double)mesh.GetPropertyValue("Top RL"), 12);
             var format = new PolygonFormatter { CoordinateFormat = CoordinateFormat.PlanarXY, Format = "0.000", Scale = 1000 * mesh.Scale, CoordinateSeparator = " ", PointsSeparator = ", " };
             Assert.Equal("POLYGON (( 0.000 0.000, 2.000 0.000, 2.000 2.000, 0.000 2.000, 0.000 0.000 ))", mesh.GetPropertyValue("Outline", 1, format));
         }
@@ -69,6 +71,26 @@ namespace Pango.Tests
             Assert.Empty(flipped.Faces.OpenEdges);
             Assert.Equal(0, flipped.Faces.FlipEdges.Length);
             Assert.Equal(8, flipped.Faces.Volume, 9);
+        }
+
+        [Fact]
+        public void FlippedTriangleTurnsItsVolume()
+        {
+            var t = new Triangle(new Vertex(1, 0, 0, 0, 0, 1), new Vertex(0, 1, 0, 0, 0, 1), new Vertex(0, 0, 1, 0, 0, 1));
+            var origin = new Point(0, 0, 0);
+            var volume = t.SignedVolume(origin);
+            t.Flip();
+            Assert.Equal(-volume, t.SignedVolume(origin), 12);
+        }
+
+        [Fact]
+        public void MergedMeshGetsANewOutline()
+        {
+            var format = new PolygonFormatter { CoordinateFormat = CoordinateFormat.PlanarXY, Format = "0.000", Scale = 1, CoordinateSeparator = " ", PointsSeparator = ", " };
+            var mesh = Parse(SampleDocument.Box(0, 0, 0, 2, 2, 2));
+            Assert.Equal("POLYGON (( 0.000 0.000, 2.000 0.000, 2.000 2.000, 0.000 2.000, 0.000 0.000 ))", mesh.GetPropertyValue("Outline", 1, format));
+            mesh.Union(Parse(SampleDocument.Box(0, 2, 0, 2, 2, 2)));
+            Assert.Equal("POLYGON (( 0.000 0.000, 2.000 0.000, 2.000 4.000, 0.000 4.000, 0.000 0.000 ))", mesh.GetPropertyValue("Outline", 1, format));
         }
 
         [Fact]
@@ -98,6 +120,18 @@ namespace Pango.Tests
 
             alignment.Invert();
             Assert.Equal(113, alignment.Chainage(new Point(7, 1, 0.5)).Chainage, 9);
+        }
+
+        [Fact]
+        public void ClosedAlignmentTakesEachLineOnce()
+        {
+            var p = new[] { new Point(0, 0, 0), new Point(10, 0, 0), new Point(10, 5, 0), new Point(0, 5, 0) };
+            var ring = p.Select((q, i) => new Line(q, p[(i + 1) % 4]));
+            Alignment alignment = null;
+            // A closed loop used to be walked round for ever.
+            Assert.True(Task.Run(() => alignment = new Alignment(ring, 1, 0)).Wait(10000));
+            Assert.Equal(30, alignment.Length, 9);
+            Assert.Equal(alignment.Start.Id, alignment.End.Id);
         }
 
         [Fact]
