@@ -1,9 +1,13 @@
+using System;
+using System.Drawing;
+using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
 using System.Reflection;
 using System.Threading;
+using System.Windows.Forms;
 using Xunit;
 
 namespace TallaNex.Tests
@@ -60,6 +64,51 @@ namespace TallaNex.Tests
 
             Assert.Equal(new[] { "TowerA ARC P02 2.0 current", "TowerA ARC P02 1.0 first" },
                 files.Select(f => $"{f.Area} {f.Discipline} {f.Revision} {f.Version} {File.ReadAllText(indexer.FileProvider.GetSystemFile(f.ResourceAddress))}"));
+            // Both downloads stay apart: the version's copy does not overwrite the current file's.
+            Assert.Equal(new[] { "current", "first" }, files.Select(f => File.ReadAllText(indexer.FileProvider.GetSystemFile(f.ResourceAddress))));
+        }
+
+        [Fact]
+        public void LogFileWithoutFolderIsCreated()
+        {
+            string cwd = Directory.GetCurrentDirectory();
+            Directory.SetCurrentDirectory(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "TallaNexTests", Path.GetRandomFileName())).FullName);
+            try
+            {
+                new Logger("log.txt", false).WriteLine("started");
+                Assert.Contains("started", File.ReadAllText("log.txt"));
+            }
+            finally { Directory.SetCurrentDirectory(cwd); }
+        }
+
+        class DatedVersion : IVersionable
+        {
+            public DateTime Date;
+            public string GetLabel(string title) => null;
+            public DateTime GetBaseDate() => Date;
+            public string GetReleaseLabel() => null;
+            public string GetMilestoneLabel() => null;
+        }
+
+        [Fact]
+        public void OfTwoVersionsTheEarlierIsThePrevious()
+        {
+            var earlier = new DatedVersion { Date = new DateTime(2024, 1, 1) };
+            var versions = new ModelHistorySet(new VersionSetSorter()) { new DatedVersion { Date = new DateTime(2024, 2, 1) }, earlier };
+            Assert.True(versions.IsPrevious(earlier));
+        }
+
+        [Fact]
+        public void QuantityReadsTheDotAsDecimalPointInAnyCulture()
+        {
+            var culture = CultureInfo.CurrentCulture;
+            CultureInfo.CurrentCulture = new CultureInfo("de-DE");
+            try
+            {
+                Assert.Equal(0.5, Quantity.Parse("0.5 m", new UnitParsingOption(), true).Value);
+                Assert.Equal(1234.5, Quantity.Parse("1.234,5 m", new UnitParsingOption(), true).Value);
+            }
+            finally { CultureInfo.CurrentCulture = culture; }
         }
 
         [Fact]
@@ -112,6 +161,78 @@ namespace TallaNex.Tests
             Assert.Equal(kept, Stores());
             stores.LoadFile(file, merge: true);
             Assert.Equal(kept + "," + kept, Stores());
+        }
+
+        [Fact]
+        public void IndexerKeepsTheVersionPatternApartFromTheVersionRegex()
+        {
+            var indexer = new Indexer();
+            indexer.ParseParameters(new[] { "--connection=Server=127.0.0.1", "--project=1", "--root=" + Path.GetTempPath(), "--versionregex=_v\\d+", "--version=f[_]l",
+                "--retainDays=90", "--maxexponent=5", "--maxmixed=25" });
+            Assert.Equal("f[_]l", indexer.Options.VersionPattern);
+            Assert.Equal("_v\\d+", indexer.Options.FileVersioningRegex);
+        }
+
+        [Fact]
+        public void FilterPatternsTakeWildcardsAfterPercent()
+        {
+            Assert.True("abc".SqlLike("a%_c"));
+            Assert.True("aBd".SqlLike("a%[bc]d"));
+            Assert.True("x".SqlLike("%_"));
+            Assert.True("abc".SqlLike("%__"));
+            Assert.False("abaa".SqlLike("%[bc]a"));
+            Assert.True("axxb".SqlLike("a%b"));
+            Assert.False("aba".SqlLike("a%b"));
+        }
+
+        [Fact]
+        public void StoreFileWithXmlDeclarationLoads()
+        {
+            string file = Path.GetTempFileName();
+            File.WriteAllText(file, "<?xml version=\"1.0\" encoding=\"utf-8\"?>\r\n<TallaNexDataStores><DataStore StoreName=\"Main\" ConnectionString=\"Server=db1\" Schema=\"dss\" TimeoutSeconds=\"60\" /></TallaNexDataStores>");
+            var stores = new DumpsterList();
+            stores.LoadFile(file);
+            Assert.Equal("Main|dss|60", string.Join(",", stores.Select(d => $"{d.StoreName}|{d.Schema}|{d.TimeoutSeconds}")));
+        }
+
+        class DragGrid : DataGridViewNewRow
+        {
+            // What OnCellMouseDown records before DoDragDrop, then one DragOver above the row.
+            public void DragOver(int source, int over)
+            {
+                var f = typeof(DataGridViewNewRow).GetField("_dragSourceIndex", BindingFlags.NonPublic | BindingFlags.Instance);
+                if ((int)f.GetValue(this) < 0)
+                {
+                    f.SetValue(this, source);
+                    typeof(DataGridViewNewRow).GetField("_draggedItem", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(this, Rows[source].DataBoundItem);
+                }
+                var r = GetCellDisplayRectangle(0, over, false);
+                var p = PointToScreen(new Point(r.X + r.Width / 2, r.Y + r.Height / 2));
+                OnDragOver(new DragEventArgs(null, 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.None));
+            }
+        }
+
+        [Fact]
+        public void StoreGridDragMovesARowDownAndUp()
+        {
+            var stores = new DumpsterList { new SQLDumpster { StoreName = "A" }, new SQLDumpster { StoreName = "B" }, new SQLDumpster { StoreName = "C" } };
+            using (var form = new Form() { Width = 300, Height = 300 })
+            {
+                // As StoreConfigUF binds ConfigsDGT.
+                var grid = new DragGrid { Dock = DockStyle.Fill, AutoGenerateColumns = false, ReorderingColumnIndex = 0 };
+                grid.Columns.Add(new DataGridViewTextBoxColumn { DataPropertyName = "StoreName" });
+                form.Controls.Add(grid);
+                grid.DataSource = new DumpsterHostList(stores);
+                form.Show();
+                string Order() => string.Join("", stores.Select(s => s.StoreName));
+
+                grid.DragOver(0, 1);
+                Assert.Equal("BAC", Order());
+                grid.DragOver(0, 2);
+                Assert.Equal("BCA", Order());
+                grid.DragOver(0, 0);
+                Assert.Equal("ABC", Order());
+            }
         }
 
         [Fact]
