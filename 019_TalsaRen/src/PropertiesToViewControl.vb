@@ -112,6 +112,7 @@ Public Class PropertiesToViewControl
         'View columns binding
         ViewColumnDGC.DataSource = editCols
         ' The list is rebuilt on each call, including after the actions editor closes.
+        Dim selectedAction = _Transfer?.CreateActionName
         CreateActionCB.Items.Clear()
         If TypeOf _View Is IActionables Then
             For Each action In DirectCast(_View, IActionables).Actionables
@@ -119,6 +120,10 @@ Public Class PropertiesToViewControl
                     CreateActionCB.Items.Add(action.Name)
                 End If
             Next
+        End If
+
+        If Not String.IsNullOrWhiteSpace(selectedAction) AndAlso CreateActionCB.Items.Contains(selectedAction) Then
+            CreateActionCB.SelectedItem = selectedAction
         End If
 
         ' The combo is disabled when the view offers no create-record action or does not implement
