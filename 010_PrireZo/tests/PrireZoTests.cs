@@ -3,6 +3,8 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
 using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
 using System.Xml;
 using Autodesk.Revit.DB;
 using Autodesk.Revit.UI;
@@ -93,6 +95,26 @@ namespace PrireZo.Tests
         }
 
         [Fact]
+        public void TransferPanelKeepsItsCreateActionWhenTheViewsActionsAreReloaded()
+        {
+            var toView = new DataTransferParametersToView(Xml($"<DataTransferParametersToView TargetViewId='{_View.ViewId}' CreateNewRecords='True' CreateActionName='Add'>" +
+                $"<ActionMappings><ViewerToViewSyncMapping TargetName='Mark'>{MARK.Replace("PropertyWrapper", "SourceProperty")}</ViewerToViewSyncMapping></ActionMappings></DataTransferParametersToView>"));
+            using (var form = new Form())
+            {
+                var panel = new DataTransferParametersToViewUC(toView, _View, _Viewer);
+                form.Controls.Add(panel);
+                form.Show();
+                var actions = (ComboBox)panel.Controls.Find("CreateActionCB", true).Single();
+                Assert.Equal("Add", actions.SelectedItem);
+
+                // OK in the view's actions editor lists the actions again.
+                typeof(DataTransferParametersToViewUC).GetMethod("BindView", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(panel, new object[] { _View });
+                Assert.Equal("Add", actions.SelectedItem);
+                Assert.Equal("Add", toView.CreateActionName);
+            }
+        }
+
+        [Fact]
         public void TransferPassesOverElementsWithoutARow()
         {
             // W3, rated in Revit, has no row in the view: its rating stays.
@@ -158,6 +180,19 @@ namespace PrireZo.Tests
             _Revit.Idle();
             Assert.True(_Doc.ActiveView.IsElementVisibleInTemporaryViewMode(TemporaryViewMode.TemporaryHideIsolate, Wall("W1")));
             Assert.False(_Doc.ActiveView.IsElementVisibleInTemporaryViewMode(TemporaryViewMode.TemporaryHideIsolate, Wall("W2")));
+        }
+
+        [Fact]
+        public void SelectsByALaterOrGroupWhenTheRowLacksAnEarlierOnesValue()
+        {
+            // Fire rating or Mark: W3's row has no rating, so its Mark finds it.
+            _View.Data.Rows.Add("W3", null);
+            _View.Refresh(RefreshReason.User);
+            _Viewer.SetIdMatch(_View, new IDMatch(_Viewer, Xml($"<DalbeTraIDMatch><Conditions><Condition Junction='OR' SourcePropertyName='FireRating'><PropertyWrapper {FIRE} /></Condition>" +
+                $"<Condition Junction='OR' SourcePropertyName='Mark'>{MARK}</Condition></Conditions></DalbeTraIDMatch>")));
+            _Viewer.SelectMatches(_View.SelectRows("Mark = 'W3'"), _Viewer.GetIdMatch(_View));
+            _Revit.Idle();
+            Assert.Equal(new[] { Wall("W3") }, _Revit.ActiveUIDocument.Selection.GetElementIds());
         }
     }
 
