@@ -91,7 +91,7 @@ namespace TallaNex
 
         protected override void OnCellPainting(DataGridViewCellPaintingEventArgs e)
         {
-            if (e.RowIndex == NewRowIndex)
+            if (e.RowIndex >= 0 && e.RowIndex == NewRowIndex)
             {
                 // Drops the bottom border so the label row reads as a link rather than a grid
                 // line.
