@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using Xunit;
@@ -34,6 +35,43 @@ namespace DalbeTra.Api.Automation.Tests
             Assert.Contains("does not support argument '-bogus'", Record.Exception(() => CheckCommand("-p", "a.bsxp", "-bogus")).Message);
             Assert.Contains("requires argument '-target'", Record.Exception(() => CheckCommand("-C", "-name=A")).Message);
             CheckCommand("-S", "Some.Source", "-Any-Member=1");
+        }
+
+        [Fact]
+        public void PicksTheLatestVersionAndTheNamedVersionsLowestFeature()
+        {
+            var file = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(typeof(ViewerInfo).Assembly.Location), "CommandViewers")).FullName, "Versioned.xml");
+            File.WriteAllText(file, $"<CommandViewer Name=\"Versioned\" CommandPath=\"{typeof(RenderingViewer).Assembly.Location}\" ViewerTypeName=\"{typeof(RenderingViewer).FullName}\">" +
+                "<Version Name=\"9\" Feature=\"Manage\" FeatureLevel=\"2\"/><Version Name=\"10\" Feature=\"Manage\" FeatureLevel=\"2\"/><Version Name=\"10\" Feature=\"Simulate\" FeatureLevel=\"1\"/></CommandViewer>");
+            try
+            {
+                Assert.Equal("Versioned Manage 10", ViewerInfo.GetExecutionViewer("Versioned").CompleteName);
+                Assert.Equal("Versioned Simulate 10", ViewerInfo.GetExecutionViewer("Versioned Min 10").CompleteName);
+            }
+            finally { File.Delete(file); }
+        }
+
+        [Fact]
+        public void OutputSavesTheRenderWithNoViewActiveInTheCurrentFolder()
+        {
+            var dir = Directory.CreateDirectory(Path.Combine(Temp, Guid.NewGuid().ToString("N"))).FullName;
+            var current = Environment.CurrentDirectory;
+            Environment.CurrentDirectory = dir;
+            try
+            {
+                using (var controller = new Gui.DalbeTraController(new RenderingViewer()))
+                    CLI.ExecuteCommands(new[] { "-o", "-size=20,10", "-path=render.png" }, controller);
+            }
+            finally { Environment.CurrentDirectory = current; }
+            using (var image = Image.FromFile(Path.Combine(dir, "render.png"))) Assert.Equal(new Size(20, 10), image.Size);
+        }
+
+        /// <summary>A viewer that renders a blank image; ExecuteCommands is its automation entry point.</summary>
+        public class RenderingViewer : CLIViewer, IRenderViewer
+        {
+            public static void ExecuteCommands(string viewerName, string[] args) { }
+            public bool CanRenderImage() => true;
+            public Bitmap RenderImage(int width, int height, Color background) => new Bitmap(width, height);
         }
 
         private static void CheckCommand(params string[] args) => SystemCommands.GetCommand(ParsedCommand.Parse(args).Single(), true);

@@ -61,5 +61,17 @@ namespace NavisworksGltfExporter.Tests
             Assert.Equal(2, g["accessors"].Count());
             Assert.Equal(new[] { 4f, 1f, 2f }, Extent(g, "Box"));
         }
+
+        [Fact]
+        public void AFailedExportClosesItsProgress()
+        {
+            // No model is open: the export fails before it meshes anything.
+            Application.ActiveDocument = new Document();
+            var hostProgress = Application.BeginProgress();
+            Assert.Throws<InvalidOperationException>(() => Export(new ExportOptions()));
+            // The host's next EndProgress must close its own progress, not the export's.
+            Application.EndProgress();
+            Assert.True(hostProgress.IsDisposed);
+        }
     }
 }

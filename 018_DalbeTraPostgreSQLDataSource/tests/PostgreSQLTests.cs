@@ -40,14 +40,14 @@ namespace DalbeTraPostgreSQLDataSource.Tests
             }
         }
 
-        private static PostgreSQLDataView LoadView(string password)
+        private static PostgreSQLDataView LoadView(string password, string server = "127.0.0.1")
         {
             Assert.True(Ready);
             var doc = new XmlDocument();
             var source = doc.CreateElement("SensDataSource");
             source.SetAttribute("Name", "PostgreSQL");
             source.SetAttribute("Login", "dalbetra_test");
-            source.SetAttribute("ServerAddress", "127.0.0.1");
+            source.SetAttribute("ServerAddress", server);
             source.SetAttribute("Port", "5432");
             source.SetAttribute("Database", "dalbetra_test");
             var view = (XmlElement)source.AppendChild(doc.CreateElement("DataViews")).AppendChild(doc.CreateElement("SensDataView"));
@@ -79,6 +79,26 @@ namespace DalbeTraPostgreSQLDataSource.Tests
                     sessions = (long)command.ExecuteScalar();
                 }
             Assert.Equal(0, sessions);
+        }
+
+        [Fact]
+        public void APasswordWithASemicolonConnects()
+        {
+            Assert.True(Ready);
+            Execute(Admin, "ALTER ROLE dalbetra_test PASSWORD 'dal;betra'");
+            try
+            {
+                // The server as typed, with a trailing blank.
+                var view = LoadView("dal;betra", "127.0.0.1 ");
+                Assert.Contains("dalbetra_test", view.ParentSource.GetDatabasesNames());
+                view.Refresh(RefreshReason.User);
+                Assert.Equal(2, view.BaseTable.Rows.Count);
+                view.ParentSource.Terminate();
+            }
+            finally
+            {
+                Execute(Admin, "ALTER ROLE dalbetra_test PASSWORD 'dalbetra'");
+            }
         }
 
         [Fact]
