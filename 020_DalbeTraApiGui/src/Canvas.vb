@@ -637,7 +637,7 @@ Public Class Canvas : Inherits UserControl
         Next
 
         ' Track new elements
-        Dim adnElements As New List(Of BoardElement)
+        Dim newElements As New List(Of BoardElement)
 
         ' Update existsing panels
         For Each e As BoardElement In _Board.Elements
@@ -647,7 +647,7 @@ Public Class Canvas : Inherits UserControl
 
             If panel Is Nothing Then
                 ' No panel, the element is new
-                adnElements.Add(e)
+                newElements.Add(e)
             Else
                 ' Update location
                 SetPanelPosition(panel, New CanvasPosition(e.Position.X, e.Position.Y))
@@ -657,7 +657,7 @@ Public Class Canvas : Inherits UserControl
         Next
 
         ' Add all the new elements as panels
-        For Each e As BoardElement In adnElements
+        For Each e As BoardElement In newElements
             AddPanel(e)
         Next
 

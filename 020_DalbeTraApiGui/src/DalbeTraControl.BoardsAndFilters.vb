@@ -103,7 +103,7 @@ Partial Public Class DalbeTraControl
         End Try
     End Sub
 
-    Private Sub BindBoardCanvasEditBtn_Click(sender As Object, e As BoardEditToggleEventArgs) Handles SourceManagerTvw.BoardEditToggle
+    Private Sub SourceManagerTvw_BoardEditToggle(sender As Object, e As BoardEditToggleEventArgs) Handles SourceManagerTvw.BoardEditToggle
         Try
             ' Another board is activated first and then opened in edit mode. For the same board,
             ' or with no board, ForceEdit turns edit mode on, and otherwise edit mode toggles.

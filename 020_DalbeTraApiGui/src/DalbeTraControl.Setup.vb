@@ -30,12 +30,12 @@ Partial Public Class DalbeTraControl
 
         ' One checkable item per ReframeMode value, each inserted just before ReframeSeparator so
         ' the items keep enum order between the header and the separator.
-        For Each e As Object In [Enum].GetValues(GetType(ReframeMode))
-            Dim tsDfilter As New ToolStripMenuItem(e.ToString, Nothing, AddressOf TriggerModeItem_Click)
-            Me.ReframeCM.Items.InsertBefore(tsDfilter, Me.ReframeSeparator)
+        For Each mode As Object In [Enum].GetValues(GetType(ReframeMode))
+            Dim modeItem As New ToolStripMenuItem(mode.ToString, Nothing, AddressOf TriggerModeItem_Click)
+            Me.ReframeCM.Items.InsertBefore(modeItem, Me.ReframeSeparator)
 
-            'is this filter the default filter for the trigger?
-            tsDfilter.Checked = (e = My.Settings.TRIG_REFRAME_MODE)
+            'is this mode the default mode for the trigger?
+            modeItem.Checked = (mode = My.Settings.TRIG_REFRAME_MODE)
 
         Next
         ' End Reframe
@@ -70,7 +70,7 @@ Partial Public Class DalbeTraControl
     End Sub
 
 
-    Private Sub DispatcherControl_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub DalbeTraControl_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' Load failures are reported and swallowed, so the control is still shown.
         Try
             Me.UpdateLicenseStatus()

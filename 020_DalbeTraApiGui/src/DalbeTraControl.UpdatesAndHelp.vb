@@ -75,7 +75,7 @@ Partial Public Class DalbeTraControl
     ''' hold: a VersionInfo exists, its package finished downloading, and the user chose install now
     ''' or later without a later cancel, failure or incompatible state.
     ''' </summary>
-    Private Sub Me_Close(sender As Object, e As EventArgs) Handles Me.Disposed
+    Private Sub Me_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         If _VersionInfo Is Nothing Then Return
         If Not _VersionInfo.Downloaded Then
             Return
@@ -294,7 +294,7 @@ Partial Public Class DalbeTraControl
         End Select
     End Sub
 
-    Private Sub DispatcherControl_HelpLinkClick(sender As Object, e As EventArgs) Handles IdMatchHelpLbl.LinkClicked
+    Private Sub IdMatchHelpLbl_LinkClicked(sender As Object, e As EventArgs) Handles IdMatchHelpLbl.LinkClicked
         HelpMap.HelpMe(Me, "Couplingthe3DwiththeData.html")
     End Sub
 

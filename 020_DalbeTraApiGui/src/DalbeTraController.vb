@@ -1756,8 +1756,8 @@ Namespace DalbeTra.Api.Gui
                 ' Publishing views needs a dispatcher that allows web sharing and has loaded data.
                 ' An exportable model alone is enough, regardless of AllowWebSharing.
                 Dim HasPublishableViews As Boolean = ActiveDispatcher IsNot Nothing AndAlso ActiveDispatcher.AllowWebSharing AndAlso Me.IsDataLoaded
-                Dim _Mev As IModelExportViewer = Me.Viewer.AsModelExportViewer
-                Dim HasPublishableModel As Boolean = _Mev IsNot Nothing AndAlso _Mev.HasModel
+                Dim mev As IModelExportViewer = Me.Viewer.AsModelExportViewer
+                Dim HasPublishableModel As Boolean = mev IsNot Nothing AndAlso mev.HasModel
                 Return HasPublishableViews OrElse HasPublishableModel
             End Get
         End Property

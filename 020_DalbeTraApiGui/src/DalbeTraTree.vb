@@ -745,12 +745,12 @@ Public Class DalbeTraTree
             Select Case node.ContainerType
                 Case NodeHostType.Board
                     Dim dNode As SensDataNode = node.Dispatcher.DataNode
-                    Dim brdstNode As List(Of IVirtualizeStructure) = node.RealParent.GetHosts(NodeHostType.Board)
+                    Dim boards As List(Of IVirtualizeStructure) = node.RealParent.GetHosts(NodeHostType.Board)
                     Dim i As Integer = 0
                     ' Each host is moved to its tree index, so the collection ends up in tree
                     ' order. For example, tree order B, A, C gives Move(B,0), Move(A,1),
                     ' Move(C,2).
-                    For Each _board As SensBoard In brdstNode
+                    For Each _board As SensBoard In boards
                         dNode.Boards.Move(_board, i)
                         i += 1
                     Next

@@ -313,7 +313,7 @@ Partial Public Class LayoutConfigurationUF
         End If
     End Sub
     
-    Private Sub AliasTB_TextChanged2(sender As Object, e As EventArgs) Handles AliasTB.TextChanged
+    Private Sub AliasTB_TextChanged(sender As Object, e As EventArgs) Handles AliasTB.TextChanged
         ' -1 means not yet measured. The height is captured once, on the first change, while the
         ' box is still single-line.
         If _SingleLineTextBoxHeight = -1 Then _SingleLineTextBoxHeight = AliasTB.Height
@@ -321,13 +321,13 @@ Partial Public Class LayoutConfigurationUF
             AliasTB.Multiline = True
             ' Each vbCrLf is 2 characters, so half the length difference is the number of line
             ' breaks. For "a" & vbCrLf & "b" & vbCrLf & "c": (7 - 3) / 2 = 2.
-            Dim crlfLnght As Integer = CInt((AliasTB.Text.Length - AliasTB.Text.Replace(vbCrLf, "").Length) / 2)
+            Dim lineBreakCount As Integer = CInt((AliasTB.Text.Length - AliasTB.Text.Replace(vbCrLf, "").Length) / 2)
             ' Growth is capped at two extra font lines. With a base height of 20 and a font height
             ' of 13, 2 or more breaks give 46.
-            AliasTB.Height = _SingleLineTextBoxHeight + (AliasTB.Font.Height * Math.Min(crlfLnght, 2))
+            AliasTB.Height = _SingleLineTextBoxHeight + (AliasTB.Font.Height * Math.Min(lineBreakCount, 2))
             ' Beyond two breaks the height stays fixed, and a scrollbar lets the user reach the
             ' remaining lines.
-            If crlfLnght > 2 Then
+            If lineBreakCount > 2 Then
                 AliasTB.ScrollBars = ScrollBars.Vertical
                 AliasTB.ScrollToCaret
             Else

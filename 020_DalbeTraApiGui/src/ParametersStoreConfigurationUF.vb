@@ -56,14 +56,14 @@ Public Class ParametersStoreConfigurationUF
 
         ' The store is always on its own chain, so BuildStoreTree always adds a node for it and
         ' this lookup finds it.
-        Dim temp1 As TreeNode = CType(GetStoreNode(store), TreeNode)
+        Dim storeNode As TreeNode = CType(GetStoreNode(store), TreeNode)
 
         ' Collapse first so that EnsureVisible expands only the ancestors of the selected store.
         StoresTvw.CollapseAll()
-        temp1.EnsureVisible()
+        storeNode.EnsureVisible()
         ' Setting SelectedNode raises AfterSelect, which binds that store's grid and
         ' configurations.
-        StoresTvw.SelectedNode = temp1
+        StoresTvw.SelectedNode = storeNode
         UpdateConfigurationStatus()
 
     End Sub
