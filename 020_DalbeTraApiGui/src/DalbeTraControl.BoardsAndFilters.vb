@@ -395,7 +395,6 @@ Partial Public Class DalbeTraControl
         ' each side.
         remaining = Math.Max(remaining - QuickSearchTB.Width, 0)
         With QuickSearchTB
-            Dim oldValue = .Margin.Left
             .Margin = New Padding(CInt(remaining / 2 + minPadding), .Margin.Top, minPadding, .Margin.Bottom)
         End With
 

@@ -175,7 +175,7 @@ Partial Public Class DalbeTraControl
 
                 ' After a removal, the entry at index RECENT_FILES_COUNT - 1 is appended. With
                 ' RECENT_FILES_COUNT = 10 and at least 10 entries left, index 9 is used.
-                Dim ValidFile = AllRecentList(Convert.ToInt32(My.Settings.RECENT_FILES_COUNT - 1))
+                Dim ValidFile = AllRecentList(My.Settings.RECENT_FILES_COUNT - 1)
                 Dim AtMax = _Controller.GetPinnedFiles().Count >= My.Settings.RECENT_FILES_COUNT
                 ' Offset 3 keeps the new entry above the trailing separator, ClearMissingMI and
                 ' ClearAllMI. If pinned files alone fill RECENT_FILES_COUNT, the entry is shown as

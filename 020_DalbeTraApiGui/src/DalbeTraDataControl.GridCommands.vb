@@ -98,8 +98,7 @@ Partial Public Class DalbeTraDataControl
     ''' </summary>
     Private Sub Select3D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Select3DBtn.Click
         Try
-            Dim dataRows = GetSelectedDataRows()
-            Select3DMatches(dataRows)
+            Select3DMatches(GetSelectedDataRows())
         Catch ex As Exception
             SetErrorMessage("Grid match selection failed: " & ex.Message)
         End Try
@@ -481,8 +480,7 @@ Partial Public Class DalbeTraDataControl
                 If hasOneSiblingLine Then
                     ufGroup.GroupName = names.First
                 Else
-                    Dim defaultName = String.Join(" ", ClickedColumn.Name.CommonWords(OtherColumn.Name, 3))
-                    ufGroup.GroupName = defaultName
+                    ufGroup.GroupName = String.Join(" ", ClickedColumn.Name.CommonWords(OtherColumn.Name, 3))
                 End If
 
                 ' On cancel nothing is changed, and a layout created above is not added.
