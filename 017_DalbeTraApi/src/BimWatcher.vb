@@ -393,7 +393,7 @@ Public Class BimWatcher
         Return GetEdnKey(EdnBody, "report/id #uuid")
     End Function
 
-    Public Shared Function GetAuthTokenromUrl(Url As String) As String
+    Public Shared Function GetAuthTokenFromUrl(Url As String) As String
         Dim EdnBody As String = EdnBodyFromEncodedUrl(Url)
         Return GetEdnKey(EdnBody, "token/token")
     End Function

@@ -36,12 +36,12 @@ Public Module ConfigureFromUrlExtensions
 
         ' Only the runtime type's own attribute counts. Inherited is False both here and on the
         ' attribute, so subclasses must declare their own hosts.
-        Dim attbas As ConfigureFromUrlAttribute() = Source.GetType().GetCustomAttributes(GetType(ConfigureFromUrlAttribute), False)
+        Dim atts As ConfigureFromUrlAttribute() = Source.GetType().GetCustomAttributes(GetType(ConfigureFromUrlAttribute), False)
 
-        If attbas.IsNullOrEmpty Then Return Nothing
+        If atts.IsNullOrEmpty Then Return Nothing
 
         ' AllowMultiple is False, so there is at most one attribute.
-        Dim hosts As String() = attbas(0).SupportedUrlHosts
+        Dim hosts As String() = atts(0).SupportedUrlHosts
 
         ' An empty array is turned into Nothing, so callers test a single case.
         If hosts Is Nothing OrElse hosts.Count = 0 Then Return Nothing

@@ -108,7 +108,7 @@ Public Class IDMatchCondition : Inherits XmlSerializable
     End Sub
 
     Public Const XML_IDC_ROOT As String = "Condition"
-    Public Const XML_IDC_DESCRIPION As String = "Description"
+    Public Const XML_IDC_DESCRIPTION As String = "Description"
     Public Const XML_IDC_JUNCTION As String = "Junction"
     Public Const XML_IDC_SOURCE_PROPERTY_NAME As String = "SourcePropertyName"
     Public Overrides ReadOnly Property XML_ROOT() As String
@@ -119,7 +119,7 @@ Public Class IDMatchCondition : Inherits XmlSerializable
 
     Protected Overrides Function GetXmlNamedElement(ByVal xmlDoc As XmlDocumentEx, ByVal rootName As String) As System.Xml.XmlElement
         ' ToString becomes the Description, so an incomplete condition is saved as "<Incomplete>".
-        Dim Root = xmlDoc.CreateElement(rootName, XML_IDC_DESCRIPION, ToString)
+        Dim Root = xmlDoc.CreateElement(rootName, XML_IDC_DESCRIPTION, ToString)
         Root.SetAttribute(XML_IDC_JUNCTION, Junction)
         Root.SetAttribute(XML_IDC_SOURCE_PROPERTY_NAME, SourcePropertyName)
         Root.AppendChild(ModelProperty.ToXmlDefaultElement(xmlDoc))

@@ -79,7 +79,7 @@ Public MustInherit Class DalbeTraMatchViewer
             match.SetView(View)
             _IdMatches.Add(View.ViewId, match)
             OnIdMatchChanged(EventArgs.Empty)
-            AttachmatchHandler(match)
+            AttachMatchHandler(match)
         End If
     End Sub
 
@@ -173,7 +173,7 @@ Public MustInherit Class DalbeTraMatchViewer
 
 #Region "sync view selection"
 
-    Private Sub AttachmatchHandler(match As IDMatch)
+    Private Sub AttachMatchHandler(match As IDMatch)
         ' Removing first keeps the handler attached at most once; RemoveHandler on an unattached
         ' handler does nothing.
         DetachMatchHandler(match)
@@ -291,7 +291,7 @@ Public MustInherit Class DalbeTraMatchViewer
                         ' Only DalbeTraIDMatch children are read; other nodes are ignored.
                         If eltElt.Name = "DalbeTraIDMatch" Then
                             Dim m As New IDMatch(Me, eltElt)
-                            AttachmatchHandler(m)
+                            AttachMatchHandler(m)
                             ' Keyed by ParentId from the XML. Two matches with the same ParentId
                             ' make Add throw ArgumentException.
                             _IdMatches.Add(m.ParentId, m)

@@ -20,7 +20,7 @@ Namespace DalbeTra.Api
         Private Const XML_PSC_NAME As String = "Name"
 
         ' nodes
-        Private Const XML_PSC_PARAMTERS_VALUES As String = "ParametersValues"
+        Private Const XML_PSC_PARAMETERS_VALUES As String = "ParametersValues"
 
 #End Region
 
@@ -96,7 +96,7 @@ Namespace DalbeTra.Api
 
             ' The ParametersValues node is always written, even when empty, so a reload yields an
             ' empty list rather than none.
-            Dim ePV As XmlElement = xmlDoc.CreateElement(XML_PSC_PARAMTERS_VALUES)
+            Dim ePV As XmlElement = xmlDoc.CreateElement(XML_PSC_PARAMETERS_VALUES)
             For Each pv As ParameterConfigurationValue In Me.ParametersValues
                 ePV.AppendChild(pv.ToXmlDefaultElement(xmlDoc))
             Next
@@ -120,7 +120,7 @@ Namespace DalbeTra.Api
             For Each iElt As XmlNode In Elt.ChildNodes
                 Select Case iElt.Name
 
-                    Case XML_PSC_PARAMTERS_VALUES
+                    Case XML_PSC_PARAMETERS_VALUES
 
                         For Each eVal As XmlNode In iElt.ChildNodes
                             ' Only children named ParameterConfigurationValue are loaded. Text and

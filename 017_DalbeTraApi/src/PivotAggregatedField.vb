@@ -92,9 +92,9 @@ Partial Public Class PivotAggregatedField
     ''' Writes the backing fields directly, so no change notifications are raised and DisplayName
     ''' stays Nothing.
     ''' </summary>
-    Public Sub New(name As String, aggregatation As AggregateFunction)
+    Public Sub New(name As String, aggregation As AggregateFunction)
         _FieldName = name
-        _Aggregation = aggregatation
+        _Aggregation = aggregation
     End Sub
 
     Public Overrides ReadOnly Property XML_ROOT As String

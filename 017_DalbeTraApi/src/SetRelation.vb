@@ -66,7 +66,7 @@ Namespace DalbeTra.Api
             End If
         End Sub
 
-        Private Sub OnViewSelctionChanged(ByVal sender As Object, e As EventArgs)
+        Private Sub OnViewSelectionChanged(ByVal sender As Object, e As EventArgs)
 
         End Sub
 
@@ -76,12 +76,12 @@ Namespace DalbeTra.Api
 
         Private Sub MonitorMember(m As SetRelationMember)
             AddHandler m.ViewFilterChanged, AddressOf OnViewFilterChanged
-            AddHandler m.ViewSelectionChanged, AddressOf OnViewSelctionChanged
+            AddHandler m.ViewSelectionChanged, AddressOf OnViewSelectionChanged
 
         End Sub
         Private Sub ReleaseMember(m As SetRelationMember)
             RemoveHandler m.ViewFilterChanged, AddressOf OnViewFilterChanged
-            RemoveHandler m.ViewSelectionChanged, AddressOf OnViewSelctionChanged
+            RemoveHandler m.ViewSelectionChanged, AddressOf OnViewSelectionChanged
         End Sub
     End Class
 
