@@ -404,8 +404,7 @@ Public Class BimWatcher
         ' Only the first query parameter is read, and it must be Base64 of UTF-8 text.
         Dim EdnEncoded As String = HttpUtility.ParseQueryString(url.Query).Get(0)
         Dim EdnBytes As Byte() = Convert.FromBase64String(EdnEncoded)
-        Dim EdnBody As String = Encoding.UTF8.GetString(EdnBytes)
-        Return EdnBody
+        Return Encoding.UTF8.GetString(EdnBytes)
     End Function
 
     Private Shared Function GetEdnKey(EdnBody As String, Key As String) As String

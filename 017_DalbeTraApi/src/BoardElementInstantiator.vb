@@ -143,8 +143,7 @@ Public Class BoardElementInstantiator
     Public Function CreateInstance() As BoardElement
         ' This needs a public parameterless constructor. Without one it fails here, not during the
         ' checks in the constructor.
-        Dim inst As BoardElement = CType(Activator.CreateInstance(Me.ElementType), BoardElement)
-        Return inst
+        Return CType(Activator.CreateInstance(Me.ElementType), BoardElement)
     End Function
 
     Public Overrides Function ToString() As String

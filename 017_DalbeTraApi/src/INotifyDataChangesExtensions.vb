@@ -14,7 +14,7 @@ Namespace DalbeTra.Api
         <Runtime.CompilerServices.Extension()> Public Function Notifier(View As SensDataView) As INotifyDataChanges
             If View Is Nothing Then Return Nothing
             If NotifyChanges(View) = False Then Return Nothing
-            Return DirectCast(DirectCast(View, Object), INotifyDataChanges)
+            Return DirectCast(View, INotifyDataChanges)
         End Function
 
         '/// Data has changed since last refresh

@@ -602,8 +602,7 @@ Namespace DalbeTra.Api
         Private Function GetBackupElement() As XmlElement
 
             Dim XmlDoc As New XmlDocumentEx
-            Dim BackupElement = ToXmlNamedElement(XmlDoc, "EditState")
-            Return BackupElement
+            Return ToXmlNamedElement(XmlDoc, "EditState")
         End Function
 
         Private _BackupElement As XmlElement
