@@ -410,20 +410,20 @@ Public Class SqlDataView
     Public Shared Function InferSqlParametersNames(tsql As String, includeDeclared As Boolean) As String()
         ' The first pass collects declared names. The result is de-duplicated case-insensitively,
         ' keeping the first spelling and the order of appearance.
-        Dim names As New List(Of String)
+        Dim declaredNames As New List(Of String)
 
         If Not includeDeclared Then
             For Each m As Match In SQL_PARAM_DECLARED_RGX.Matches(tsql)
-                If Not names.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase) Then names.Add(m.Value)
+                If Not declaredNames.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase) Then declaredNames.Add(m.Value)
             Next
         End If
 
-        Dim n2 As New List(Of String)
+        Dim parameterNames As New List(Of String)
         For Each m As Match In SQL_PARAM_RGX.Matches(tsql)
-            If (includeDeclared OrElse Not names.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase)) _
-                AndAlso Not n2.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase) Then n2.Add(m.Value)
+            If (includeDeclared OrElse Not declaredNames.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase)) _
+                AndAlso Not parameterNames.Contains(m.Value, StringComparer.InvariantCultureIgnoreCase) Then parameterNames.Add(m.Value)
         Next
-        Return n2.ToArray()
+        Return parameterNames.ToArray()
     End Function
 
     Protected Overrides Sub OnParameterValueChanged(sender As Object, e As ParameterValueChangedEventArgs)

@@ -59,9 +59,9 @@ Public Class SqlViewControl
     Private Sub ObjectBrowserBtn_Click() Handles OpenInSqlEditorLlbl.LinkClicked
         Try
             Cursor = Cursors.WaitCursor
-            Using owner As New SqlTextEditorUF(_View, _View.SelectQuery)
-                If owner.ShowDialog() = DialogResult.OK Then
-                    _View.SelectQuery = owner.SQL
+            Using dialog As New SqlTextEditorUF(_View, _View.SelectQuery)
+                If dialog.ShowDialog() = DialogResult.OK Then
+                    _View.SelectQuery = dialog.SQL
                 End If
             End Using
         Catch ex As Exception
@@ -77,9 +77,9 @@ Public Class SqlViewControl
     Private Sub PermissionsBtn_Click() Handles PermissionsBtn.Click, ObjectBrowserLlbl.LinkClicked
         Try
             Cursor = Cursors.WaitCursor
-            Using owner As New SqlObjectsBrowserUF(_View.ParentSource)
-                If owner.ShowDialog() = DialogResult.OK Then
-                    Dim columns = owner.GetSelectedColumnsInfo()
+            Using dialog As New SqlObjectsBrowserUF(_View.ParentSource)
+                If dialog.ShowDialog() = DialogResult.OK Then
+                    Dim columns = dialog.GetSelectedColumnsInfo()
                     If columns IsNot Nothing AndAlso columns.Count > 0 Then
                         _View.ColumnsInfo.AddRange(columns, True)
                     End If
@@ -95,8 +95,8 @@ Public Class SqlViewControl
     Private Sub TestQueryBtn_Click(sender As Object, e As EventArgs) Handles TestQueryBtn.Click
         Try
             Cursor = Cursors.WaitCursor
-            Using owner As New SampleDataUF(_View)
-                owner.ShowDialog()
+            Using dialog As New SampleDataUF(_View)
+                dialog.ShowDialog()
             End Using
         Catch ex As Exception
             MessageBox.Show("Sample data could not be loaded: " + ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -111,18 +111,18 @@ Public Class SqlViewControl
             If e.RowIndex < 0 Then Exit Sub
 
             If e.ColumnIndex = AllowedValuesDGC.Index Then
-                Using owner As New AllowedValuesUF(_View, _View.ColumnsInfo(e.RowIndex))
-                    owner.ShowDialog()
+                Using dialog As New AllowedValuesUF(_View, _View.ColumnsInfo(e.RowIndex))
+                    dialog.ShowDialog()
                 End Using
             End If
 
             If e.ColumnIndex = CustomQueryDGC.Index Then
                 Dim uci = _View.ColumnsInfo(e.RowIndex)
-                Using owner As New CustomQueryUF(_View, uci.CustomUpdateQuery)
-                    If owner.ShowDialog() = DialogResult.OK Then
+                Using dialog As New CustomQueryUF(_View, uci.CustomUpdateQuery)
+                    If dialog.ShowDialog() = DialogResult.OK Then
                         ' The script is replaced only on OK, and a cancelled dialog keeps the
                         ' previous one.
-                        uci.CustomUpdateQuery = owner.SQL
+                        uci.CustomUpdateQuery = dialog.SQL
                     End If
                 End Using
             End If
@@ -225,8 +225,8 @@ Public Class SqlViewControl
                 cmd = New SqlActionable(_View, "New Action") With {.ActionType = ActionableType.SqlCommand}
             End If
 
-            Using owner As New SqlActionUF(cmd)
-                If owner.ShowDialog() = DialogResult.OK Then
+            Using dialog As New SqlActionUF(cmd)
+                If dialog.ShowDialog() = DialogResult.OK Then
                     ' The action joins Actionables only when the dialog returns OK, so cancelling
                     ' discards the new or copied item.
                     _View.Actionables.Add(cmd)
@@ -241,8 +241,8 @@ Public Class SqlViewControl
             If ActionsDG.SelectedRows.Count = 0 Then Exit Sub
             Dim cmd As SqlActionable = DirectCast(ActionsDG.SelectedRows(0).DataBoundItem, SqlActionable)
             ' The dialog edits the bound item itself, and its result is not checked here.
-            Using owner As New SqlActionUF(cmd)
-                owner.ShowDialog()
+            Using dialog As New SqlActionUF(cmd)
+                dialog.ShowDialog()
             End Using
         Catch ex As Exception
             MessageBox.Show("Action editing failed." + vbNewLine + ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)

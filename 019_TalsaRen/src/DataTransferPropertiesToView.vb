@@ -93,9 +93,9 @@ Public Class DataTransferPropertiesToView
         Dim idMatchTargetProperties As New DataTable
         ' The condition names are looked up as columns of the target view. Distinct avoids adding
         ' the same column twice, because DataTable.Columns.Add throws on a duplicate name.
-        Dim utbMatchProperty() As String = idMatch.Conditions.Select(Function(c) CType(c.SourcePropertyName, String)).Distinct.ToArray
+        Dim matchPropertyNames() As String = idMatch.Conditions.Select(Function(c) CType(c.SourcePropertyName, String)).Distinct.ToArray
         Dim CurrentColumn As DataColumn
-        For Each item As String In utbMatchProperty
+        For Each item As String In matchPropertyNames
             CurrentColumn = TargetView.Columns(item)
             If CurrentColumn Is Nothing Then
                 LogFatalError(New ArgumentException(String.Format("An Id Match condition targets view column '{0}' that was not found in the view.", item)))

@@ -109,10 +109,10 @@ Public Class DataTransferTimelinerToView
                 If Pr.IsCanceled Then
                     Throw New ArgumentException("Operation Cancelled.")
                 End If
-                Dim Tasknavis As ModelItemCollection = Task.Selection.GetSelectedItems(Autodesk.Navisworks.Api.Application.ActiveDocument)
-                Dim Tasknavis2 As InwOpSelection2 = ComApiBridge.ToInwOpSelection(Tasknavis)
+                Dim taskItems As ModelItemCollection = Task.Selection.GetSelectedItems(Autodesk.Navisworks.Api.Application.ActiveDocument)
+                Dim taskSelection As InwOpSelection2 = ComApiBridge.ToInwOpSelection(taskItems)
 
-                Dim TasksData = myViewer.GetRows(IdMatch, Tasknavis2,
+                Dim TasksData = myViewer.GetRows(IdMatch, taskSelection,
                                                                   myViewer.MatchInheritance, myViewer.MatchDescendance).ToArray
 
                 ' Tasks whose items match no rows write nothing but still count toward progress.

@@ -917,9 +917,9 @@ Public Partial Class NavisworksDalbeTraViewer
                 ' The ModelItem made from the COM path is disposed once the value is read.
                 Using item
                     If item.HasGeometry Then
-                        Dim escapedv = GetPropertyXValue(prop, item, inherit, False)
-                        If escapedv IsNot Nothing Then
-                            Return {escapedv}
+                        Dim value = GetPropertyXValue(prop, item, inherit, False)
+                        If value IsNot Nothing Then
+                            Return {value}
                         End If
                     End If
                 End Using

@@ -23,10 +23,10 @@ Public Class ViewerItemIndex
         ' add the COM object to the index
         ' also add it to the cached selection
 
-        Dim _TreePath = Utilities.TreePath(path)
+        Dim treePath = Utilities.TreePath(path)
         ' A repeated tree path is skipped, but its key is still returned.
-        If _Index.ContainsKey(_TreePath) = False Then
-            _Index.Add(_TreePath, path)
+        If _Index.ContainsKey(treePath) = False Then
+            _Index.Add(treePath, path)
             ' Once the cache exists, keep it in step with the index; otherwise the next
             ' AsSelection call builds it from all paths.
             If _CachedSelection IsNot Nothing Then
@@ -35,7 +35,7 @@ Public Class ViewerItemIndex
         Else
             ' do nothing
         End If
-        Return _TreePath
+        Return treePath
 
     End Function
 

@@ -56,7 +56,7 @@ Public Class P6WSDataSource
 #End Region 'End Region Attributes
 
     Public Const XML_P6LDS_SERVER As String = "ServerUrl"
-    Public Const XML_P6DLS_TIMEOUT As String = "TimeOutDelay"
+    Public Const XML_P6LDS_TIMEOUT As String = "TimeOutDelay"
     Public Const XML_P6LDS_DATABASE As String = "DatabaseName"
     Public Const XML_P6LDS_DATABASE_ID As String = "DatabaseId"
 
@@ -232,7 +232,7 @@ Public Class P6WSDataSource
             ' Proxies that already exist keep the timeout they were built with; only proxies built
             ' afterwards read the new value.
             _TimeOutDelay = value
-            OnPropertyChanged(XML_P6DLS_TIMEOUT)
+            OnPropertyChanged(XML_P6LDS_TIMEOUT)
             OnPropertyChanged("TimeOutDelayMilliseconds")
         End Set
     End Property
@@ -523,7 +523,7 @@ Public Class P6WSDataSource
         ' The attribute names are the public constants, and LoadXmlElementData matches on the same
         ' names, so renaming one affects both saving and loading.
         root.SetAttribute(XML_P6LDS_SERVER, ServerUrl)
-        root.SetAttribute(XML_P6DLS_TIMEOUT, CStr(TimeOutDelay))
+        root.SetAttribute(XML_P6LDS_TIMEOUT, CStr(TimeOutDelay))
         root.SetAttribute(XML_P6LDS_DATABASE, DatabaseName)
         ' The id is written as it stands, including the initial -1 when none was set.
         root.SetAttribute(XML_P6LDS_DATABASE_ID, CStr(DatabaseId))
@@ -539,7 +539,7 @@ Public Class P6WSDataSource
             Select Case at.Name
                 Case XML_P6LDS_SERVER
                     ServerUrl = at.Value
-                Case XML_P6DLS_TIMEOUT
+                Case XML_P6LDS_TIMEOUT
                     ' Integer.Parse throws on a non-numeric or empty value, so a bad timeout
                     ' attribute stops the load.
                     TimeOutDelay = Integer.Parse(at.Value)
