@@ -214,13 +214,11 @@ Public Class SqlActionUF
         ' Once a refresh has failed, matching is skipped for the rest of this dialog's life, so
         ' the server is not retried for every parameter.
         If _ConnectionFailed Then Return Nothing
-        ' This cast throws if Parent is not a SensDataView. Callers catch it in their own
-        ' handlers.
-        If Not CType(_Action.Parent, SensDataView).DataLoaded Then
+        If Not _Action.Parent.DataLoaded Then
             'refresh the view to get at least the structure up to date
             Try
                 Me.Cursor = Cursors.WaitCursor
-                CType(_Action.Parent, SensDataView).Refresh(RefreshReason.Manual)
+                _Action.Parent.Refresh(RefreshReason.Manual)
             Catch
                 _ConnectionFailed = True
                 Return Nothing
@@ -229,10 +227,10 @@ Public Class SqlActionUF
                 Me.Cursor = Cursors.Default
             End Try
         End If
-        Dim closestName As String = CType(_Action.Parent, SensDataView).ColumnsNames.FuzzyMatch(Name)
+        Dim closestName As String = _Action.Parent.ColumnsNames.FuzzyMatch(Name)
         ' An empty fuzzy match means no column is close enough.
         If Not String.IsNullOrEmpty(closestName) Then
-            Return CType(_Action.Parent, SensDataView).Columns(closestName)
+            Return _Action.Parent.Columns(closestName)
         Else
             Return Nothing
         End If
@@ -290,7 +288,7 @@ Public Class SqlActionUF
                 ElseIf p.DefaultMode = ActionArgumentDefaultMode.Datagrid AndAlso String.IsNullOrEmpty(p.DefaultValueSource) Then
                     'try to infer
                     Dim tryName As String = IIf(String.IsNullOrEmpty(p.Name), p.DisplayName, p.Name?.Replace("@", ""))
-                    p.DefaultValueSource = CType(_Action.Parent, SensDataView).ColumnsNames.FuzzyMatch(tryName)
+                    p.DefaultValueSource = _Action.Parent.ColumnsNames.FuzzyMatch(tryName)
                 End If
             End If
         Catch ex As Exception

@@ -101,7 +101,7 @@ Public Class SqlActionable
                     Continue For
                 End If
                 Dim param = New SqlParameter(Arg.Name, Value)
-                Dim specificParameterType = CType(Arg.DataType.ToDbType, SqlDbType)
+                Dim specificParameterType = Arg.DataType.ToDbType
                 If param.SqlDbType <> specificParameterType Then
                     param.SqlDbType = specificParameterType
                 End If

@@ -93,7 +93,7 @@ Public Class DataTransferPropertiesToView
         Dim idMatchTargetProperties As New DataTable
         ' The condition names are looked up as columns of the target view. Distinct avoids adding
         ' the same column twice, because DataTable.Columns.Add throws on a duplicate name.
-        Dim matchPropertyNames() As String = idMatch.Conditions.Select(Function(c) CType(c.SourcePropertyName, String)).Distinct.ToArray
+        Dim matchPropertyNames() As String = idMatch.Conditions.Select(Function(c) c.SourcePropertyName).Distinct.ToArray
         Dim CurrentColumn As DataColumn
         For Each item As String In matchPropertyNames
             CurrentColumn = TargetView.Columns(item)
@@ -147,7 +147,7 @@ Public Class DataTransferPropertiesToView
                 pathIndex += 1
                 ' Items that already have records are not created again. Matching follows the
                 ' viewer's inheritance and descendance settings.
-                Dim matchingRows() As DataRow = nvViewer.GetRows(idMatch, CurrentPath, CType(nvViewer, DalbeTraMatchViewer).MatchInheritance, CType(nvViewer, DalbeTraMatchViewer).MatchDescendance).ToArray 'view records associated to the item
+                Dim matchingRows() As DataRow = nvViewer.GetRows(idMatch, CurrentPath, nvViewer.MatchInheritance, nvViewer.MatchDescendance).ToArray 'view records associated to the item
                 If Not matchingRows.IsNullOrEmpty Then
                     Log(String.Format("{0}/{1} item already has match(es)", pathIndex, count), LogMessageLevel.Information)
                 Else
@@ -180,7 +180,7 @@ Public Class DataTransferPropertiesToView
         For Each CurrentPath As InwOaPath3 In selection.Paths
             Try
                 pathIndex += 1
-                Dim matchingRows() As DataRow = nvViewer.GetRows(idMatch, CurrentPath, CType(nvViewer, DalbeTraMatchViewer).MatchInheritance, CType(nvViewer, DalbeTraMatchViewer).MatchDescendance).ToArray 'view records associated to the item
+                Dim matchingRows() As DataRow = nvViewer.GetRows(idMatch, CurrentPath, nvViewer.MatchInheritance, nvViewer.MatchDescendance).ToArray 'view records associated to the item
                 ' Items without any record are left alone in the update pass.
                 If matchingRows.IsNullOrEmpty Then Continue For
                 Dim item As ModelItem = ComApiBridge.ToModelItem(CurrentPath)

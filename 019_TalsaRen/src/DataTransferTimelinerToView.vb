@@ -130,7 +130,7 @@ Public Class DataTransferTimelinerToView
                 TaskCounter += 1
                 ' This gives the fraction of tasks done, for example 3 of 12 tasks gives 0.25.
                 ' With no tasks the loop never runs, so there is no division by zero.
-                Pr.Update(CDbl(TaskCounter) / CDbl(TaskCount))
+                Pr.Update(TaskCounter / TaskCount)
             Next
 
         Finally

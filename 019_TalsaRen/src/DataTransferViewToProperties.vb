@@ -248,7 +248,7 @@ Public Class DataTransferViewToProperties
                             Exit Sub
                         End If
                         ' Only items where the category was actually found advance the progress.
-                        p.Update(CDbl(ProgressStep) / ProgressCount)
+                        p.Update(ProgressStep / ProgressCount)
                         ProgressStep += 1
                     End If
                 End If

@@ -111,7 +111,7 @@ Public Class DataTransferViewToSets
         End If
 
         Dim dalbeTraViewer = DirectCast(viewer, NavisworksDalbeTraViewer)
-        Dim m = DirectCast(dalbeTraViewer, DalbeTraMatchViewer).GetIdMatch(sourceView)
+        Dim m = dalbeTraViewer.GetIdMatch(sourceView)
         ' Without an IdMatch, rows cannot be mapped to model items.
         If m Is Nothing Then
             Throw New ArgumentNullException("No IdMatch found for Navisworks viewer on the view """ & sourceView.Name & """.")
@@ -180,7 +180,7 @@ Public Class DataTransferViewToSets
         Dim relFolder = root
         If Not groupingFields.IsNullOrEmpty Then
             For Each gf In groupingFields
-                Dim groupName = CStr(ConvertUtils.ToStringNullBlank(row(gf.NamingField), False))
+                Dim groupName = ConvertUtils.ToStringNullBlank(row(gf.NamingField), False)
 
                 ' Folders are reused by exact display name, so rows with equal grouping values
                 ' share one branch.
@@ -195,7 +195,7 @@ Public Class DataTransferViewToSets
 
         '' ready to generate the set.
         '' or items to existing set of same name
-        Dim setName = $"{namePrefix}{CStr(ConvertUtils.ToStringNullBlank(row(namingField), False))}{nameSuffix}"
+        Dim setName = $"{namePrefix}{ConvertUtils.ToStringNullBlank(row(namingField), False)}{nameSuffix}"
         ' Set name is prefix + naming value + suffix, e.g. "L-" + "101" + "_Doors" gives
         ' "L-101_Doors".
         Dim relSet = relFolder.Children.FirstOrDefault(Function(g) g.DisplayName = setName)

@@ -78,7 +78,7 @@ Public Class GenericTransferToTimeliner
         Dim vw = DirectCast(viewer, NavisworksDalbeTraViewer)
         If DirectTransfer Then
             ' This path needs no IdMatch. Rows are chosen only by the condition field.
-            ExecuteDirectTransfer(DirectCast(viewer, NavisworksDalbeTraViewer), sourceView)
+            ExecuteDirectTransfer(vw, sourceView)
         Else
             Dim match = vw.GetIdMatch(sourceView)
             If match Is Nothing Then Throw New ArgumentNullException("No IdMatch found for Navisworks viewer to execute the report on the view """ & sourceView.Name & """.")

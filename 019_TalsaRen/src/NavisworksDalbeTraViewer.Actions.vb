@@ -668,7 +668,7 @@ Partial Public Class NavisworksDalbeTraViewer
                 opCount += 1
                 ' For example, 50 of 100 items gives 0.45. When ItemsNumber is 0 the loop body
                 ' never runs, so there is no division by zero.
-                pb.Update(CDbl(0.9 * opCount / ItemsNumber))
+                pb.Update(0.9 * opCount / ItemsNumber)
             Next
 
             pb.EndSubOperation(True)
@@ -794,9 +794,9 @@ Partial Public Class NavisworksDalbeTraViewer
 
         ' Transfers are written as children of a single DataTransfers element, which
         ' LoadXmlElementData reads back by that name.
-        Dim TransfersElt = CType(xmlDoc, System.Xml.XmlDocument).CreateElement(XML_VW_TRANSFERS)
+        Dim TransfersElt = xmlDoc.CreateElement(XML_VW_TRANSFERS)
         For Each t In Transfers
-            TransfersElt.AppendChild(DirectCast(t, DalbeTra.Api.XmlSerializable).ToXmlDefaultElement(xmlDoc))
+            TransfersElt.AppendChild(t.ToXmlDefaultElement(xmlDoc))
         Next
 
         ViewerElt.AppendChild(TransfersElt)

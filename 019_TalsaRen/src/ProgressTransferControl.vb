@@ -92,7 +92,7 @@ Public Class ProgressTransferControl
         ' The list is a one-time array of the display names of the top-level tasks in the active
         ' document. Tasks added later do not appear until the control is rebuilt. Tasks with equal
         ' names cannot be told apart by the selection.
-        RootsCB.DataSource = CType(Autodesk.Navisworks.Api.Application.ActiveDocument.Timeliner, DocumentTimeliner).TasksRoot.Children.Select(Function(t) CType(t, TimelinerTask)).Select(Function(t) CType(t, SavedItem).DisplayName).ToArray
+        RootsCB.DataSource = CType(Autodesk.Navisworks.Api.Application.ActiveDocument.Timeliner, DocumentTimeliner).TasksRoot.Children.Select(Function(t) CType(t, TimelinerTask)).Select(Function(t) t.DisplayName).ToArray
         RootsCB.SelectedItem = _Transfer.PreferredRoot
         ' The handler is attached only after the initial selection, so seeding the combo does not
         ' fire it; the line after syncs the transfer explicitly instead.

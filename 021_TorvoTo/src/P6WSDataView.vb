@@ -39,7 +39,7 @@ Public Class P6WSDataView
     End Property
 
     Public Sub SetParent(source As P6WSDataSource)
-        MyBase.SetParent(CType(source, SensDataSource))
+        MyBase.SetParent(source)
     End Sub
 
     Public Overrides ReadOnly Property Info As String
