@@ -544,7 +544,7 @@ Public Class SqlDataView
     Public ReadOnly Property HasDataChanges As Boolean Implements INotifyDataChanges.HasDataChanges
         Get
             ' Only the enum value 0 counts as no change.
-            Return CInt(Changes) <> 0
+            Return Changes <> DataChangeType.NoChange
         End Get
     End Property
 

@@ -632,7 +632,7 @@ Partial Public Class NavisworksDalbeTraViewer
 
             pb.BeginSubOperation(0.9, "Applying Color Filter '" & filter.Name & "' of Property '" & filter.FilteredProperty & "' to " & ItemsNumber & " objects")
 
-            Dim values As List(Of ColorValue) = filter.GetColorValues(CType(19, ColorQueryOptions))
+            Dim values As List(Of ColorValue) = filter.GetColorValues(ColorQueryOptions.NonSpecialValues)
 
 
             Dim opCount As Integer = 0
