@@ -98,11 +98,10 @@ Public Class DalbeTraNWAddin
                 isChecked = False
             End If
 
-            Dim res As New CommandState() With {
+            Return New CommandState() With {
                     .IsEnabled = True,
                     .IsChecked = isChecked
                 }
-            Return res
         Catch e As Exception
             MessageBox.Show("The plugin cannot be loaded: " & e.Message, "DalbeTra Exception", MessageBoxButtons.OK)
             ' After any error the command is disabled.

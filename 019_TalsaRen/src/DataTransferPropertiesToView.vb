@@ -79,7 +79,6 @@ Public Class DataTransferPropertiesToView
     ''' <param name="TargetView"></param>
     ''' <remarks></remarks>
     Protected Overrides Sub OnExecute(node As SensDataNode, viewer As DalbeTraViewer, SourceView As SensDataView, TargetView As SensEditDataView)
-        Dim message As String = Nothing
         ' check that both the ID match viewer and the data view match
         If viewer Is Nothing OrElse Not viewer.IsMatchViewer Then _
             LogFatalError(New ArgumentException(String.Format("{0} '{1}' requires a valid viewer.", TypeDisplayName, TransferName)))

@@ -102,7 +102,6 @@ Public Class NavisworksCli
         ' The name needs at least three space-separated parts, with the year last; fewer parts
         ' throw IndexOutOfRangeException.
         Dim splitViewerName As String() = ViewerName.Split(New Char() {" "c})
-        Dim ViewerVendor As String = splitViewerName(0)
         Dim ViewerProduct As String = splitViewerName(1)
         Dim YearSuffix As String = Right(splitViewerName(2), 2)
         ' Example: "... 2021" gives suffix "21", 21 - 3 = 18, formatted "18.0". Integer.Parse

@@ -253,7 +253,6 @@ Partial Public Class NavisworksDalbeTraViewer
             End Select
 
             'BONUS
-            Dim maxRatioOrd As Double = 0
             If VinnerBiD >= VinnerBiB Then
                 newViewpointWidth2 = BiD.Z / ((MaxRatio - BiB.Y + BiD.Y / 2) * 2)
                 View_Center = (newViewpointWidth2 * BiD.Y - BiD.Z) / 2 + BiB.Z
@@ -273,7 +272,6 @@ Partial Public Class NavisworksDalbeTraViewer
                 sb.Append("V-BiB")
             End If
 
-            Dim maxRatioAbs As Double = 0
             Dim MaxRatioAbOff As Double = Hinner
             Select Case MaxRatioAbOff
                 Case HinnerAC

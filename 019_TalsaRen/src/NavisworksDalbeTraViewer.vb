@@ -285,8 +285,6 @@ Public Partial Class NavisworksDalbeTraViewer
         Dim FilePath = Utilities.SafeFileName(Autodesk.Navisworks.Api.Application.ActiveDocument, True)
         If String.IsNullOrEmpty(FilePath) Then Return Nothing
 
-        Dim Paths As New List(Of String)
-
         ' The extension comparison is case-sensitive. Any extension other than exactly ".nwf" is
         ' treated as a single-file document.
         If IO.Path.GetExtension(FilePath) = NAVIS_FEDERATED_EXTENSION Then

@@ -320,7 +320,6 @@ Public Class ProgressTransferToTimeliner
         Dim tasklist As List(Of TimelinerTask) = New List(Of TimelinerTask)
         Utilities.GetChildren(wbsRoot, tasklist, True)
 
-        Dim processed As Integer = 0
         Dim taskName As String = ""
         Dim sensItem As String = ""
         Dim action As String = ""
@@ -364,7 +363,6 @@ Public Class ProgressTransferToTimeliner
                     Dim sumWeightProgress As Double = 0
 
                     Dim sumPlannedDurations As Double = 0
-                    Dim sumWeightDurations As Double = 0
 
                     'Selection Viewer et or Selection Export et Match
                     Dim itemRows As DataRow() = Nothing           'Query by selection

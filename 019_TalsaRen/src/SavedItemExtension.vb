@@ -14,8 +14,7 @@ Public Module SavedItemExtension
         End If
         ' Segments join with "\" and the root gets no leading separator, e.g. parent path
         ' "Model\Level 1" plus "Wall" gives "Model\Level 1\Wall".
-        Dim currentPath As String = parentPath & If(parentPath = "", "", "\") & sitm.DisplayName
-        Return currentPath
+        Return parentPath & If(parentPath = "", "", "\") & sitm.DisplayName
     End Function
 
     <Runtime.CompilerServices.Extension()>

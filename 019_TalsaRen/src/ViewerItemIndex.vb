@@ -15,8 +15,7 @@ Public Class ViewerItemIndex
             ' do nothing
         End If
         ' Callers get the result of Copy, not the cached selection object itself.
-        Dim _SelectionCopy As InwOpSelection = _CachedSelection.Copy
-        Return _SelectionCopy
+        Return _CachedSelection.Copy
     End Function
 
     Public Function Add(path As InwOaPath) As String

@@ -449,8 +449,7 @@ Public Class P6WSDataSource
         ' The name comes from the number of views, for example with two views the next one is
         ' "Project 3".
         Dim ViewName As String = "Project " & (DataViews.Count + 1)
-        Dim v As New P6WSDataView(Me, ViewName)
-        Return v
+        Return New P6WSDataView(Me, ViewName)
     End Function
 
     ''' <summary>
@@ -511,8 +510,7 @@ Public Class P6WSDataSource
         If IsInitialized Then
             If _AuthenticationService IsNot Nothing Then
                 ' Logout is called with an empty string as its argument.
-                Dim senderUrl As String = ""
-                AuthenticationService().Logout(senderUrl)
+                AuthenticationService().Logout("")
             End If
         End If
 
