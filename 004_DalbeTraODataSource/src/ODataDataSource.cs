@@ -225,8 +225,8 @@ namespace DalbeTraODataSource
                 try
                 {
                     // load the Schema - we will need it to properly type the columns in the DataTable
-                    XmlDocument mdocsDoc = GetXmlDocumentFromAuthenticableUrl(metadataUrl);
-                    foreach (XmlNode prop in mdocsDoc.DocumentElement.SelectNodes("//*[local-name() = 'Property']"))
+                    XmlDocument metadataDoc = GetXmlDocumentFromAuthenticableUrl(metadataUrl);
+                    foreach (XmlNode prop in metadataDoc.DocumentElement.SelectNodes("//*[local-name() = 'Property']"))
                     {
                         // Key shape is Namespace.EntityName:PropertyName, e.g. "NS.Product:Price";
                         // a duplicate key throws, which lands in the catch and leaves the schema

@@ -26,7 +26,7 @@ Public Class AsiteDataSourceControl
         End Try
     End Sub
 
-    Private Sub SqlDataSourceControl_HelpRequested(sender As Object, hlpevent As HelpEventArgs) Handles MyBase.HelpRequested
+    Private Sub AsiteDataSourceControl_HelpRequested(sender As Object, hlpevent As HelpEventArgs) Handles MyBase.HelpRequested
         DalbeTra.Api.Gui.HelpMap.HelpMe(Me, HelpMap.HLP_CONFIG_SOURCE_ASITE)
     End Sub
 

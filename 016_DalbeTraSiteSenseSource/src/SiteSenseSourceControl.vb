@@ -73,7 +73,7 @@ Public Class SiteSenseSourceControl
 
 #End Region
 
-    Private Sub SqlDataSourceControl_HelpRequested(ByVal sender As System.Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
+    Private Sub SiteSenseSourceControl_HelpRequested(ByVal sender As System.Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
         HelpMap.HelpMe(Me, "SiteSenseWebAPI.html")
     End Sub
 

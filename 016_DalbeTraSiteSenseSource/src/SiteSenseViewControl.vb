@@ -14,8 +14,8 @@ Public Class SiteSenseViewControl
 
     End Sub
 
-    Private Sub BindView(Aadpter As SiteSenseDataView)
-        _View = Aadpter
+    Private Sub BindView(view As SiteSenseDataView)
+        _View = view
 
         DefaultRBtn.Checked = _View.UseDefaultProject
         ' Set explicitly because clearing DefaultRBtn does not check this button. Only DefaultRBtn
@@ -38,7 +38,7 @@ Public Class SiteSenseViewControl
 
     End Sub
 
-    Private Sub SqlDataSourceControl_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
+    Private Sub SiteSenseViewControl_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
         HelpMap.HelpMe(Me, "SiteSenseWebAPI.html")
     End Sub
 End Class

@@ -32,17 +32,17 @@ Public Class TextDataView
     End Property
     Private _SourceFilePath As String
     Private _SourceAbsoluteFilePath As String
-    Private _CachedSourceFiledPath As String
+    Private _CachedSourceFilePath As String
     Public ReadOnly Property SourceAbsoluteFilePath() As String
         Get
             ' The resolved path is cached only once a dispatcher exists. Without one the raw path
             ' is returned and resolution is tried again on the next read.
-            If Not Equals(_CachedSourceFiledPath, _SourceFilePath) Then
+            If Not Equals(_CachedSourceFilePath, _SourceFilePath) Then
                 If ParentDispatcher() Is Nothing Then
                     _SourceAbsoluteFilePath = _SourceFilePath
                 Else
                     _SourceAbsoluteFilePath = ParentDispatcher.ResolveRelativePath(_SourceFilePath, Nothing)
-                    _CachedSourceFiledPath = _SourceFilePath
+                    _CachedSourceFilePath = _SourceFilePath
                 End If
             End If
             Return _SourceAbsoluteFilePath

@@ -69,7 +69,7 @@ Public Class TextViewControl
         End Try
     End Sub
 
-    Private Sub SqlTableControl_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
+    Private Sub TextViewControl_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
         HelpMap.HelpMe(Me, "TextFiles.html")
     End Sub
 End Class

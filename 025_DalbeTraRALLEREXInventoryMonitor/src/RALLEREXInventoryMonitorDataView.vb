@@ -122,9 +122,9 @@ Public Class RALLEREXInventoryMonitorDataView
     End Property
 
     Protected Overrides Sub RefreshData(table As DataTable)
-        Dim dataCsv = Me.BuildUrl()
+        Dim requestUrl = Me.BuildUrl()
         Dim myWebRequest As WebRequest
-        myWebRequest = WebRequest.Create(dataCsv)
+        myWebRequest = WebRequest.Create(requestUrl)
         Dim header As String()       ' List of field names from the header
         Using reader As StreamReader = ParentSource.GetReader(myWebRequest)
             Dim line As String = reader.ReadLine()

@@ -36,14 +36,14 @@ Public Class ExcelColumnMapping
       cl = sheet.GetRow(StartRowIndex).GetCell(_SheetColumnIndex)
     End If
 
-    Dim sColuindName As String
+    Dim sColumnName As String
     ' A missing cell gets a generated name, so index 3 gives "Column3".
     If cl Is Nothing Then
-      sColuindName = "Column" & ColumnIndex.ToString
+      sColumnName = "Column" & ColumnIndex.ToString
     Else
-      sColuindName = Trim(cl.Text)
+      sColumnName = Trim(cl.Text)
     End If
-    MyBase.SetUnlockedProperty(_SheetColumnName, sColuindName, XML_XLCMAP_SHEET_COLUMN_NAME)
+    MyBase.SetUnlockedProperty(_SheetColumnName, sColumnName, XML_XLCMAP_SHEET_COLUMN_NAME)
 
     Dim typSugg As System.Type = GuessColumnType(sheet, _SheetColumnIndex, StartRowIndex, RowsToScan)
     MyBase.SetUnlockedProperty(_SuggestedType, typSugg, XML_XLCMAP_SUGGESTEDTYPE)

@@ -382,7 +382,7 @@ Public Class ExcelNPOIDataSource
 #Region "DataChanges"
 
 #Region "Data"
-    Public Const XML_MLNPOIDS_NOTIFY_CHANGES As String = "NotifyDataChanges"
+    Public Const XML_XLNPOIDS_NOTIFY_CHANGES As String = "NotifyDataChanges"
 
     Private _NotifyDataChanges As Boolean = False
     Private _FileListener As FileSystemWatcher
@@ -394,7 +394,7 @@ Public Class ExcelNPOIDataSource
             Return _NotifyDataChanges
         End Get
         Set(ByVal value As Boolean)
-            If SetProperty(_NotifyDataChanges, value, XML_MLNPOIDS_NOTIFY_CHANGES) Then
+            If SetProperty(_NotifyDataChanges, value, XML_XLNPOIDS_NOTIFY_CHANGES) Then
                 If value Then
                     StartChangeListener()
                 Else
@@ -477,7 +477,7 @@ Public Class ExcelNPOIDataSource
         Elt.SetAttribute(XML_XLNPOIDS_BACKUP, BackupFile.ToString)
         Elt.SetAttribute(XML_XLNPOIDS_EVALUATE, EvaluateFormulas.ToString)
 
-        Elt.SetAttribute(XML_MLNPOIDS_NOTIFY_CHANGES, NotifyDataChanges.ToString)
+        Elt.SetAttribute(XML_XLNPOIDS_NOTIFY_CHANGES, NotifyDataChanges.ToString)
 
         Return Elt
     End Function
@@ -497,7 +497,7 @@ Public Class ExcelNPOIDataSource
                     BackupFile = Boolean.Parse(XmlAttr.Value)
                 Case XML_XLNPOIDS_EVALUATE
                     EvaluateFormulas = Boolean.Parse(XmlAttr.Value)
-                Case XML_MLNPOIDS_NOTIFY_CHANGES
+                Case XML_XLNPOIDS_NOTIFY_CHANGES
                     NotifyDataChanges = Boolean.Parse(XmlAttr.Value)
             End Select
         Next
