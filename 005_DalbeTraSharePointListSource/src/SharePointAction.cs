@@ -45,7 +45,7 @@ namespace DalbeTraSharePointListSource
                 ((SharePointListDataView)Parent).CreateItem(Arguments);
             }
             else
-                throw new NotSupportedException($"'{ActionType}' actions are not supported on this version of {"DalbeTra"}");
+                throw new NotSupportedException($"'{ActionType}' actions are not supported on this version of DalbeTra");
         }
 
     }

@@ -18,14 +18,13 @@ Public Class FoldersUF
         nd.Tag = folder
         ' The node key is set so nodes can be found by folder name.
         nd.Name = folder.Name
-        Dim ParentFolderNode As TreeNode = nd
         If parentNode Is Nothing Then
-            FoldersTvw.Nodes.Add(ParentFolderNode)
+            FoldersTvw.Nodes.Add(nd)
         Else
-            parentNode.Nodes.Add(ParentFolderNode)
+            parentNode.Nodes.Add(nd)
         End If
         For Each subfolder As AsiteFolder In folder.Folders
-            AddFolderNode(subfolder, ParentFolderNode)
+            AddFolderNode(subfolder, nd)
         Next
     End Sub
 

@@ -86,8 +86,7 @@ Public Class OleDBExcelDataSource
   Public Overrides Function NewView() As SensDataView
     ' Numbering follows the current view count, e.g. with 2 existing views the new one is "Sheet
     ' 3".
-    Dim NewName As String = "Sheet " + (Me.DataViews.Count + 1).ToString
-    Return New OleDBExcelDataView(Me, NewName)
+    Return New OleDBExcelDataView(Me, "Sheet " + (Me.DataViews.Count + 1).ToString)
   End Function
 #End Region
 
@@ -143,8 +142,7 @@ Public Class OleDBExcelDataSource
     Dim ext As String = IO.Path.GetExtension(FilePath)
     If Not Me.SupportsConfigurationFromFile(ext) Then Throw New IO.IOException("OleDB Excel Sources cannot be configured automatically from this file type: " + ext)
 
-    Dim Name As String = IO.Path.GetFileNameWithoutExtension(FilePath)
-    Me.Name = Name
+    Me.Name = IO.Path.GetFileNameWithoutExtension(FilePath)
     WorkbookPath = FilePath
 
     ' Any existing views are replaced, not merged. Re-running this on a source drops earlier

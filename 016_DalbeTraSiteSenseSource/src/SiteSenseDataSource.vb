@@ -91,8 +91,7 @@ Public Class SiteSenseDataSource
   '''   from the configuration file.
   ''' </summary>
   Public Overrides Function NewView() As SensDataView
-    Dim t As String = "ResourceProgress"
-    Return New SiteSenseDataView(Me, t)
+    Return New SiteSenseDataView(Me, "ResourceProgress")
   End Function
 
   ''' <summary>

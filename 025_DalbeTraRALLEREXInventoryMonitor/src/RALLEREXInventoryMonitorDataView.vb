@@ -114,8 +114,8 @@ Public Class RALLEREXInventoryMonitorDataView
             Dim typeString As String
 
             ' An empty list means no filter, and BuildUrl then sends no projects[] keys.
-            If Projects.Count = 0 Then projectString = "All" Else projectString = String.Join(",", Projects.Select(Function(id) id).ToArray())
-            If Types.Count = 0 Then typeString = "All" Else typeString = String.Join(",", Types.Select(Function(t) t).ToArray())
+            If Projects.Count = 0 Then projectString = "All" Else projectString = String.Join(",", Projects)
+            If Types.Count = 0 Then typeString = "All" Else typeString = String.Join(",", Types)
 
             Return String.Format("Project: {0}, Types: {1}, Attributes: {2}", projectString, typeString, IncludeAttributes)
         End Get

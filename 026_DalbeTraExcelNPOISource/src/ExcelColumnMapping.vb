@@ -270,7 +270,6 @@ Public Class ExcelColumnMapping
   ''' </summary>
   Private Function GetDataValidation(sheet As ISheet, row As Integer, column As Integer) As IDataValidation
     Dim lstDataValidations As List(Of IDataValidation) = sheet.GetDataValidations
-    Dim dv As IDataValidation = Nothing
     For Each DVld As IDataValidation In lstDataValidations
       Dim regions As CellRangeAddress() = DVld.Regions.CellRangeAddresses
       For Each rg As CellRangeAddress In regions

@@ -216,7 +216,7 @@ Public Class ExcelNPOIDataSource
 
         ' Example: FileReadTimeout 5 gives 5 seconds. WaitForFile retries every 50 ms, so that is
         ' about 100 attempts before giving up.
-        Dim timeout As System.TimeSpan = System.TimeSpan.FromSeconds(CDbl(Me.FileReadTimeout))
+        Dim timeout As System.TimeSpan = System.TimeSpan.FromSeconds(Me.FileReadTimeout)
         Using stream = WaitForFile(path, Io.FileMode.Open, Io.FileAccess.Read, Io.FileShare.Read, timeout)
             ' WaitForFile returns Nothing when the timeout expires.
             If stream Is Nothing Then Throw New Io.IOException("The file is being used by another process.")
@@ -360,10 +360,9 @@ Public Class ExcelNPOIDataSource
         Dim Extension = Io.Path.GetExtension(FilePath)
 
         ' Only the extensions listed in ConfigureFromFile are accepted.
-        If Not DirectCast(Me, IConfigureFromFile).SupportsConfigurationFromFile(Extension) Then Throw New Io.IOException("NPOI Excel Sources cannot be configured automatically from this file type: " & Extension)
+        If Not Me.SupportsConfigurationFromFile(Extension) Then Throw New Io.IOException("NPOI Excel Sources cannot be configured automatically from this file type: " & Extension)
 
-        Dim Name = Io.Path.GetFileNameWithoutExtension(FilePath)
-        Me.Name = Name
+        Me.Name = Io.Path.GetFileNameWithoutExtension(FilePath)
 
         WorkbookPath = FilePath
         ' Sources configured from a file always keep backups.

@@ -59,8 +59,7 @@ Public Class ExcelNPOIDataSourceControl
             If ofd.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 ' The chosen file name goes through FileUtils.GetUNCPath before it reaches the
                 ' text box, so the binding stores that form in WorkbookPath.
-                Dim p As String = FileUtils.GetUNCPath(ofd.FileName)
-                WorkbookTB.Text = p
+                WorkbookTB.Text = FileUtils.GetUNCPath(ofd.FileName)
             End If
         End Using
     End Sub

@@ -141,8 +141,7 @@ Public Class ExcelNPOIDataView
             ' cell, all later ones do too.
             columnsToLoad = ColumnsMappings.
                 Where(Function(cmp) cmp.LoadData).
-                OrderBy(Function(cmp) cmp.SheetColumnIndex).
-                Select(Function(cmp) cmp)
+                OrderBy(Function(cmp) cmp.SheetColumnIndex)
             For Each cm In columnsToLoad
                 Dim dc As New DataColumn(cm.SheetColumnName, cm.DataType)
                 TableUtils.AddUnique(table.Columns, dc)
@@ -324,8 +323,7 @@ Public Class ExcelNPOIDataView
     Public Function ColumnMapping(ColumnName As String) As ExcelColumnMapping
         ' This match is exact and case-sensitive, unlike the header match in Initialize. It throws
         ' if no mapping has that name.
-        Dim ColumnMap = ColumnsMappings.Where(Function(cmp) cmp.SheetColumnName = ColumnName).
-           Select(Function(cmp) cmp).FirstOrDefault
+        Dim ColumnMap = ColumnsMappings.Where(Function(cmp) cmp.SheetColumnName = ColumnName).FirstOrDefault
 
         If ColumnMap Is Nothing Then Throw New ArgumentException("No column found with name " & ColumnName)
         Return ColumnMap
