@@ -35,27 +35,27 @@ namespace Pango.Geometry
             var ord = chainages.OrderBy(c => c.Chainage).ToList();
             this.From = ord.First();
             this.To = ord.Last();
-            var op = double.MaxValue;
-            var edp = double.MinValue;
-            var tD = 0d;
+            var minOffset = double.MaxValue;
+            var maxOffset = double.MinValue;
+            var totalDistance = 0d;
             foreach (var pt in chainages)
             {
                 // Strict comparisons keep the first point met when several share the same extreme
                 // offset.
-                if (pt.Offset < op)
+                if (pt.Offset < minOffset)
                 {
                     this.OffsetMinPt = pt;
-                    op = pt.Offset;
+                    minOffset = pt.Offset;
                 }
-                if (pt.Offset > edp)
+                if (pt.Offset > maxOffset)
                 {
                     this.OffsetMaxPt = pt;
-                    edp = pt.Offset;
+                    maxOffset = pt.Offset;
                 }
-                tD += pt.Distance;
+                totalDistance += pt.Distance;
             }
             // Example: distances 2, 4 and 6 give an average of 4.
-            this.AverageDistance = tD / chainages.Count();
+            this.AverageDistance = totalDistance / chainages.Count();
         }
 
         #endregion

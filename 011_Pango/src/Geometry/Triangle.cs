@@ -449,14 +449,14 @@ namespace Pango.Geometry
             if (Math.Abs(rel_Pt.Dot(Normal)) > tolerance)
                 return false;
 
-            Point V23 = V2.Position - V1.Position;
-            Point V31 = V3.Position - V1.Position;
+            Point edge12 = V2.Position - V1.Position;
+            Point edge13 = V3.Position - V1.Position;
 
-            double dot11 = V23.Dot(V23);
-            double dot12 = V23.Dot(rel_Pt);
-            double dot22 = V31.Dot(V31);
-            double dot23 = V31.Dot(rel_Pt);
-            double dot13 = V23.Dot(V31);
+            double dot11 = edge12.Dot(edge12);
+            double dot12 = edge12.Dot(rel_Pt);
+            double dot22 = edge13.Dot(edge13);
+            double dot23 = edge13.Dot(rel_Pt);
+            double dot13 = edge12.Dot(edge13);
 
             // A zero determinant, from a degenerate triangle, makes this infinity or NaN instead
             // of throwing.
