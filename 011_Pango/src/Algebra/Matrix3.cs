@@ -27,7 +27,7 @@ namespace Pango.Algebra
         /// </summary>
         public static Matrix3 operator *(Matrix3 L, Matrix3 R)
         {
-            Matrix3 r = new Matrix3
+            return new Matrix3
             {
                 R11 = L.R11 * R.R11 + L.R12 * R.R21 + L.R13 * R.R31,
                 R21 = L.R21 * R.R11 + L.R22 * R.R21 + L.R23 * R.R31,
@@ -41,7 +41,6 @@ namespace Pango.Algebra
                 R23 = L.R21 * R.R13 + L.R22 * R.R23 + L.R23 * R.R33,
                 R33 = L.R31 * R.R13 + L.R32 * R.R23 + L.R33 * R.R33
             };
-            return r;
         }
 
         /// <summary>

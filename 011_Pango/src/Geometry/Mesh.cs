@@ -314,13 +314,13 @@ namespace Pango.Geometry
 				case "Delta RL":
 					return DeltaRL * scale;
 				case "Outline":
-					return !HasFaces ? null : (object)Faces.Outline(ValidFormatter(formatter, propertyName));
+					return !HasFaces ? null : Faces.Outline(ValidFormatter(formatter, propertyName));
 				case "Outlines":
-					return !HasFaces ? null : (object)Outlines(ValidFormatter(formatter, propertyName));
+					return !HasFaces ? null : Outlines(ValidFormatter(formatter, propertyName));
 				case "Dimensions":
 					// Unlike Outline, Dimensions passes the formatter through unchecked, so it may
 					// be null.
-					return !HasFaces ? null : (object)Faces.MainDimensions(formatter);
+					return !HasFaces ? null : Faces.MainDimensions(formatter);
 				case "Chainage":
 					// Chainage values come from the network and are only multiplied by the display
 					// scale here.

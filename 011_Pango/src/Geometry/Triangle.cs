@@ -107,8 +107,7 @@ namespace Pango.Geometry
                 {
                     Point pla2 = (V2.ProjectZ().Position - V1.ProjectZ().Position);
                     Point pla3 = (V3.ProjectZ().Position - V1.ProjectZ().Position);
-                    Point crs = pla2.Cross(pla3);                  
-                    _PlanarArea = crs.Norm / 2;
+                    _PlanarArea = pla2.Cross(pla3).Norm / 2;
                 }
               
                 return _PlanarArea;

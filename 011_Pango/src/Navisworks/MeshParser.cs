@@ -46,8 +46,7 @@ namespace Pango.Navisworks
         {
             ModelItemCollection selection = Application.ActiveDocument.CurrentSelection.SelectedItems;
 
-            var geomItems = selection.DescendantsAndSelf.Where(x => x.HasGeometry).ToList();
-            return Parse(geomItems);
+            return Parse(selection.DescendantsAndSelf.Where(x => x.HasGeometry).ToList());
         }
 
         public static Mesh Parse(ModelItem item)

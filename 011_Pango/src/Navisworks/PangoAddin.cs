@@ -79,13 +79,11 @@ namespace Pango.Navisworks
 
                 // The command stays enabled so the panel can be toggled even when no document is
                 // open.
-                var uiState = new CommandState()
+                return new CommandState()
                 {
                     IsEnabled = true, // Enable when no document is active.
                     IsChecked = visible   // Checked when UI is VISIBLE
                 };
-
-                return uiState;
             }
             catch (Exception ex)
             {

@@ -202,7 +202,7 @@ namespace Pango.UI
         var answer = InputBox.GetInput("Chainage Match", "Chainage at clicked location (m)",
           (decimal)(i.Chainage * _Alignment.Scale));
         if (answer != null)
-          _Alignment.StartChainageMeters += (double)(double)answer - i.Chainage * _Alignment.Scale;
+          _Alignment.StartChainageMeters += (double)answer - i.Chainage * _Alignment.Scale;
       }
       }
       catch (Exception ex)

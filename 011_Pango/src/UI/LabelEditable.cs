@@ -125,7 +125,7 @@ namespace Pango.UI
 
         private void SetEditButtonVisible()
         {
-            this.EditBtn.Visible = (object)this.EditTB == (object)this.ActiveControl
+            this.EditBtn.Visible = this.EditTB == this.ActiveControl
                                     || this.ClientRectangle.Contains(this.PointToClient(MousePosition));
         }
 
