@@ -264,13 +264,12 @@ namespace TallaNex
 
         private void AddMeshAttribute(Pango.Geometry.Mesh mesh, Pango.Geometry.MeshPropertyDefinition def, InclusionStatuses Status)
         {
-            // Despite its name, isValid is true when the value should not be computed: no mesh, or
-            // a non-Valid status.
-            var isValid = mesh == null || Status != InclusionStatuses.Valid;
-            object value = isValid ? ATT_NOT_COMPUTED : GetMeshPropertyValue(mesh, def);
+            // The value is not computed with no mesh, or for a non-Valid status.
+            var notComputed = mesh == null || Status != InclusionStatuses.Valid;
+            object value = notComputed ? ATT_NOT_COMPUTED : GetMeshPropertyValue(mesh, def);
             // Only a computed value can drop the attribute, when it is null or a NaN double.
             // ATT_NOT_COMPUTED entries are always kept.
-            if (value == null || (!isValid && def.Type == typeof(double) && double.IsNaN((double)value))) return;
+            if (value == null || (!notComputed && def.Type == typeof(double) && double.IsNaN((double)value))) return;
 
             var att = new Attribute(this, MESH_CAT_NAME, def.Name, value,
                 def.Type, def.BaseUnit, Status);

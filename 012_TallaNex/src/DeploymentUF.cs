@@ -59,7 +59,7 @@ namespace TallaNex
         {
             try
             {
-                var SchemaPrefix = SafeSchema();
+                var schemaName = SafeSchema();
                 // Holding Ctrl while clicking writes the script to a file instead of deploying to
                 // the database.
                 var ctrl = (Control.ModifierKeys & Keys.Control) == Keys.Control;
@@ -80,11 +80,11 @@ namespace TallaNex
                 if (!IsUpgrade && _Store != null)
                 {
                     var dumpsters = _Store.GetDumpsters();
-                    if (dumpsters.Contains(SchemaPrefix))
+                    if (dumpsters.Contains(schemaName))
                     {
                         if (ctrl)
                         {
-                            MessageBox.Show($"Dumpster '{SchemaPrefix}' already exists in the target database." +
+                            MessageBox.Show($"Dumpster '{schemaName}' already exists in the target database." +
                                 $"\r\n\r\nEither deploy to a different database or " +
                                 $"double check that the Schema is empty and remove the Schema creation statements from " +
                                 $"the script before running it."
@@ -92,7 +92,7 @@ namespace TallaNex
                         }
                         else
                         {
-                            MessageBox.Show($"Dumpster '{SchemaPrefix}' already exists in the target database." +
+                            MessageBox.Show($"Dumpster '{schemaName}' already exists in the target database." +
                                 $"\r\n\r\nDumpsters cannot be deployed automatically when a Schema with the same name already " +
                                 $"exists."
                             , "TallaNex - Dumpster Already Exists!", MessageBoxButtons.OK, MessageBoxIcon.Stop);

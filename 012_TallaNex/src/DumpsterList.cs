@@ -134,7 +134,7 @@ namespace TallaNex
     /// <summary>
     /// Loads a fresh list from settings on every call; nothing is kept between calls.
     /// </summary>
-    public static Dumpster CachedPreferredStore()
+    public static Dumpster LoadPreferredStore()
     {
       DumpsterList dl = new DumpsterList();
       dl.LoadSettings();

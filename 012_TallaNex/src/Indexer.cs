@@ -503,7 +503,7 @@ namespace TallaNex
             int imod = 0;
             string errors = null;
             string iIndex = null;
-            foreach (TallaNexFile moqFile in fileList)
+            foreach (TallaNexFile modelFile in fileList)
             {
                 if (p.IsCanceled) break;
 
@@ -512,7 +512,7 @@ namespace TallaNex
                 // the first column of the pipe-delimited progress log. Its second column is 0 for
                 // added, 1 for info or skipped, 2 for failed.
                 iIndex = imod.ToString("0000") + "/" + count.ToString("0000");
-                string file = moqFile.ResourceAddress;
+                string file = modelFile.ResourceAddress;
 
                 Logger.WriteLine(iIndex + "|" + "1" + "|" + file + "|" + "Started");
 
@@ -526,11 +526,11 @@ namespace TallaNex
                     p.BeginSubOperation(1.0 / count, Path.GetFileName(file));
                     monitor.StartOperation(OperationType.Processing, "Parsing Hierarchies");
                     Model mod = new Model(Options.ProjectId);
-                    mod.LoadFile(moqFile);
+                    mod.LoadFile(modelFile);
                     monitor.FileSize = mod.FileSize;
 
                     ModelHistorySet versions;
-                    string key = moqFile.ModelKey;
+                    string key = modelFile.ModelKey;
                     if (!history.ContainsKey(key))
                     {
                         versions = new ModelHistorySet(sorter);
@@ -594,7 +594,7 @@ namespace TallaNex
                     // retained are never indexed.
                     if (!exists && Options.IndexHistory && isOutdated && Options.HistoryRetentionPolicy == "Delete")
                     {
-                        string log = string.Format("Skip {0:#} days old model under retention policy 'Delete after {1} day(s)'", moqFile.Age(), Options.RetainDays);
+                        string log = string.Format("Skip {0:#} days old model under retention policy 'Delete after {1} day(s)'", modelFile.Age(), Options.RetainDays);
                         Logger.WriteLine(iIndex + "|" + "1" + "|" + file + "|" + log);
                         monitor.WriteLogLine(log);
                         monitor.Status = IndexStatus.Skipped;

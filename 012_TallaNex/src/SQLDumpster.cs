@@ -757,7 +757,7 @@ namespace TallaNex
         {
             // Migrations are the embedded resources whose names start with "TallaNex.DSS" and end in
             // ".sql". Migration reads its version, step and module from that name.
-            string[] xTables = Assembly
+            string[] migrationResources = Assembly
                 .GetExecutingAssembly()
                 .GetManifestResourceNames()
                 .Where(r => r.StartsWith("TallaNex.DSS") && r.EndsWith(".sql"))
@@ -765,7 +765,7 @@ namespace TallaNex
             // Only the "Main" module is kept, and only versions strictly newer than fromVersion.
             // Results are ordered by version and then step, so the scripts run in upgrade order.
             return
-                xTables.Select(r => new Migration(r))
+                migrationResources.Select(r => new Migration(r))
                     .Where(r => r.Version > fromVersion && r.Module == "Main")
                     .OrderBy(m => m.Version)
                     .ThenBy(m => m.Step).ToArray();

@@ -45,7 +45,7 @@ namespace TallaNex
     /// </summary>
     private static string GetSystemFilePath(File file)
     {
-      ClientResult<System.IO.Stream> fileInfo = null;
+      ClientResult<System.IO.Stream> stream = null;
       try
       {
         string FileName = System.IO.Path.GetFileName(file.ServerRelativeUrl);
@@ -57,9 +57,9 @@ namespace TallaNex
         // or partial file behind.
         using (System.IO.FileStream fs = System.IO.File.Create(resultFilePath))
         {
-          fileInfo = file.OpenBinaryStream();
+          stream = file.OpenBinaryStream();
           file.Context.ExecuteQuery();
-          fileInfo.Value.CopyTo(fs);
+          stream.Value.CopyTo(fs);
         }
         return resultFilePath;
       }
@@ -67,8 +67,8 @@ namespace TallaNex
       {
         // The server stream is disposed here even when the copy throws; the local FileStream is
         // closed by the using block.
-        if (fileInfo != null && fileInfo.Value != null)
-          fileInfo.Value.Dispose();
+        if (stream != null && stream.Value != null)
+          stream.Value.Dispose();
       }
     }
   }
@@ -274,7 +274,7 @@ namespace TallaNex
 
     private static string GetSystemFilePath(FileVersion version)
     {
-      ClientResult<System.IO.Stream> fileInfo = null;
+      ClientResult<System.IO.Stream> stream = null;
       try
       {
         string FileName = System.IO.Path.GetFileName(version.Url);
@@ -284,16 +284,16 @@ namespace TallaNex
 
         using (System.IO.FileStream fs = System.IO.File.Create(resultFilePath))
         {
-          fileInfo = version.OpenBinaryStream();
+          stream = version.OpenBinaryStream();
           version.Context.ExecuteQuery();
-          fileInfo.Value.CopyTo(fs);
+          stream.Value.CopyTo(fs);
         }
         return resultFilePath;
       }
       finally
       {
-        if (fileInfo != null && fileInfo.Value != null)
-          fileInfo.Value.Dispose();
+        if (stream != null && stream.Value != null)
+          stream.Value.Dispose();
       }
     }
   }

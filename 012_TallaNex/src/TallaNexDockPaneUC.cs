@@ -26,7 +26,7 @@ namespace TallaNex
         {
             try
             {
-                Dumpster store = DumpsterList.CachedPreferredStore();
+                Dumpster store = DumpsterList.LoadPreferredStore();
                 if (store == null) throw new Exception("No preferred store: choose one in the Stores window first.");
                 var repository = new Repository { ProjectId = Properties.Settings.Default.PREFFERED_PROJ };
                 string[] args = new[] { Indexer.SWITCH_CONNECTION + "=" + store.ConnectionString, Indexer.SWITCH_SCHEMA + "=" + store.Schema, Indexer.SWITCH_TIMEOUT + "=" + store.TimeoutSeconds }
