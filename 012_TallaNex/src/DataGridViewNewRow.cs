@@ -181,8 +181,7 @@ namespace TallaNex
                 dynamic ds = DataSource;
 
                 // The new row and positions past the last list item are not drop targets.
-                var failre = targetIndex == NewRowIndex || targetIndex < 0 || targetIndex > ds.Count - 1;
-                if (failre) return; // outside or at new row
+                if (targetIndex == NewRowIndex || targetIndex < 0 || targetIndex > ds.Count - 1) return; // outside or at new row
 
                 e.Effect = DragDropEffects.Move;
 

@@ -66,10 +66,9 @@ namespace TallaNex
     public static bool IsNamedConstant(this ComponentRule cic)
     {
       if (string.IsNullOrEmpty(cic.Value)) return false;
-      var id = 0;
       // A named constant is written "::" followed by an integer, e.g. "::5" gives 5; ConstantValue
       // assumes this check already passed and throws otherwise.
-      return cic.Value.StartsWith("::") && int.TryParse(cic.Value.Substring(2, cic.Value.Length - 2), out id);
+      return cic.Value.StartsWith("::") && int.TryParse(cic.Value.Substring(2, cic.Value.Length - 2), out _);
     }
 
     public static int ConstantValue(this ComponentRule cic)

@@ -150,13 +150,11 @@ namespace TallaNex
     {
       Indexer.Logger.WriteLine("Starting Navisworks without UI... (further login may not show in the console and only be available in the log file)");
 
-      var paDLL = ArgumentString(args);
-
       var proc = new Process();
       proc.ErrorDataReceived += Process_Message;
       proc.OutputDataReceived += Process_Message;
       proc.StartInfo.FileName = GetRoamerExe();
-      proc.StartInfo.Arguments = string.Format(PLUGIN_CALL_ARGS, pluginId, paDLL);
+      proc.StartInfo.Arguments = string.Format(PLUGIN_CALL_ARGS, pluginId, ArgumentString(args));
       proc.StartInfo.UseShellExecute = false;
       proc.StartInfo.RedirectStandardError = true;
       proc.StartInfo.RedirectStandardOutput = true;

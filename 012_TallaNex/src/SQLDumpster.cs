@@ -745,8 +745,7 @@ namespace TallaNex
                 var rdr = cmd.ExecuteReader();
                 while (rdr.Read())
                     tasks.Add(new SQLDumpster.PostIndexingSQLTask(rdr.GetFieldValue<string>(0), Schema, ConnectionString, timeOut));
-                var r = tasks.ToArray();
-                return r;
+                return tasks.ToArray();
             }
         }
 
