@@ -21,8 +21,8 @@ namespace TallaNex
         /// </summary>
         public bool AppUpdateRequired() => MinAppVersion > Program.AppVersion();
 
-        public bool SchemaUpdateRequired() => new Version("1.4") > SchemaVersion;
+        public bool SchemaUpdateRequired() => new Version(Program.MIN_SCHEMA_APP_VERSION) > SchemaVersion;
 
-        public bool IsBreakingUpdate() => new Version("1.1") > MinAppVersion;
+        public bool IsBreakingUpdate() => new Version(Program.MIN_APP_VERSION) > MinAppVersion;
     }
 }
