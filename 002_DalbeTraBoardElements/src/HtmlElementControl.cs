@@ -190,16 +190,16 @@ namespace DalbeTra.BoardElements
             rows = rows.Take(1).ToArray();
             if (!CanEditColumnOfRows(_View, FieldName, rows)) return;
 
-            SensEditDataView _EditView = _View.AsEditView();
+            SensEditDataView editView = _View.AsEditView();
 
-            SensForm _Form = _EditView.GetCachedEditingForm(_EditView.GetBaseColumnName(FieldName));
+            SensForm form = editView.GetCachedEditingForm(editView.GetBaseColumnName(FieldName));
 
-            using (EditFormUF frm = new EditFormUF(rows, _Form, _Element.Layout))
+            using (EditFormUF frm = new EditFormUF(rows, form, _Element.Layout))
             {
                 if (frm.ShowDialog() == DialogResult.OK)
                 {
-                    _EditView.EditRows(rows, _Form);
-                    _EditView.Refresh(RefreshReason.ViewChanged);
+                    editView.EditRows(rows, form);
+                    editView.Refresh(RefreshReason.ViewChanged);
                 }
             }
         }

@@ -309,13 +309,13 @@ namespace PrireZo
 		{
 			// The mapping grid is shown only when the view takes actions, an action is selected
 			// and new records are enabled.
-			var v = this._View != null
+			var showActionConfig = this._View != null
 				&& this._View.IsActionable()
 				&& this._Transfer != null
 				&& CreateActionCB.SelectedItem != null
 				&& CreateNewRecordsCBx.Checked;
 
-			if (v)
+			if (showActionConfig)
 			{
 				ActionConfigTLyt.Visible = true;
 				AutoMap2Btn.Visible = true;

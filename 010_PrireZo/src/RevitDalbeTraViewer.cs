@@ -175,7 +175,7 @@ namespace PrireZo
                 // The last id plus the count are used as a cheap change signal: a selection with
                 // the same count and the same last element is treated as unchanged even if other
                 // members differ.
-                long id = SelectedIds.Last().vsValue();
+                long id = SelectedIds.Last().IdValue();
 
                 if (HasSelection)
                 {
@@ -399,12 +399,12 @@ namespace PrireZo
             // Type properties come from family symbols and host object types; instance properties
             // come from one sample element per type id, which keeps indexing cost down but misses
             // parameters present only on other instances.
-            using (FilteredElementCollector rtc = new FilteredElementCollector(__CachedDocument).OfClass(typeof(FamilySymbol)).UnionWith(new FilteredElementCollector(__CachedDocument).OfClass(typeof(HostObjAttributes))))
-                FetchElementProperties(rtc);
+            using (FilteredElementCollector typeCollector = new FilteredElementCollector(__CachedDocument).OfClass(typeof(FamilySymbol)).UnionWith(new FilteredElementCollector(__CachedDocument).OfClass(typeof(HostObjAttributes))))
+                FetchElementProperties(typeCollector);
 
-            using (FilteredElementCollector rct = new FilteredElementCollector(__CachedDocument).WhereElementIsNotElementType())
+            using (FilteredElementCollector instanceCollector = new FilteredElementCollector(__CachedDocument).WhereElementIsNotElementType())
             {
-                IEnumerable<Element> ielts = rct.Cast<Element>().GroupBy(e => e.GetTypeId()).Select(g => g.First()); // Select 1 per type
+                IEnumerable<Element> ielts = instanceCollector.Cast<Element>().GroupBy(e => e.GetTypeId()).Select(g => g.First()); // Select 1 per type
                 FetchElementProperties(ielts);
             }
 
@@ -682,12 +682,12 @@ namespace PrireZo
                 string filter = GetElementRowFilter(Id, match);
                 // An element with no filter still goes to GetColorValue with null rows, so the
                 // filter can give a default color for unmatched elements.
-                DataRow[] verZuStel = null;
+                DataRow[] rows = null;
                 if (!string.IsNullOrEmpty(filter))
                 {
-                    verZuStel = Filter.View.BaseView.Table.Select(filter);
+                    rows = Filter.View.BaseView.Table.Select(filter);
                 }
-                ColorValue cv = Filter.GetColorValue(verZuStel, acvs);
+                ColorValue cv = Filter.GetColorValue(rows, acvs);
                 if (cv != null)
                     uidoc.ActiveView.SetElementOverrides(Id, GetGraphicSettings(uidoc, cv.Color));
             }

@@ -63,9 +63,9 @@ namespace PrireZo
                         case ParameterValueFormat.Name:
                             return p.AsValueString();
                         case ParameterValueFormat.NameAndValue:
-                            return $"{p.AsValueString()}:{p.AsElementId().vsValue()}";
+                            return $"{p.AsValueString()}:{p.AsElementId().IdValue()}";
                         default:
-                            return p.AsElementId().vsValue();
+                            return p.AsElementId().IdValue();
                     }
             }
 

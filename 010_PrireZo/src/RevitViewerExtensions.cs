@@ -75,10 +75,10 @@ namespace PrireZo
             if (p.IsShared)
                 return new DalbeTra.Api.PropertyWrapper(p.CategoryName(), p.Definition.Name, p.StorageType.ToString(), 0, p.GUID);
 
-            return new DalbeTra.Api.PropertyWrapper(p.CategoryName(), p.Definition.Name, p.StorageType.ToString(), p.Id.vsValue());
+            return new DalbeTra.Api.PropertyWrapper(p.CategoryName(), p.Definition.Name, p.StorageType.ToString(), p.Id.IdValue());
         }
 
-        public static long vsValue(this ElementId id)
+        public static long IdValue(this ElementId id)
         {
             return id.IntegerValue;
         }

@@ -423,15 +423,15 @@ namespace DalbeTra.BoardElements.Tree
             var colorFilter = AppliedLayout.GetColumnColorFilter(tag.pathInfo.Field);
             if (colorFilter == null)
                 return null;
-            var valuePaintManagered = new ColorValue(tag.pathInfo.Key);
+            var colorValue = new ColorValue(tag.pathInfo.Key);
 
             // Values missing from the reference list get no marker unless the filter applies its
             // appearance to the rest.
-            if (!colorFilter.SetColorFromReferenceList(ref valuePaintManagered, colorFilter.GetColorValues()) &&
+            if (!colorFilter.SetColorFromReferenceList(ref colorValue, colorFilter.GetColorValues()) &&
                 !colorFilter.ApplyAppearanceToTheRest)
                 return null;
 
-            var thisColor = valuePaintManagered.Color;
+            var thisColor = colorValue.Color;
 
             // The key is the ARGB value as text, so one bitmap is shared by each distinct colour.
             // Color.Red gives "-65536".
@@ -439,7 +439,7 @@ namespace DalbeTra.BoardElements.Tree
 
 
             if (!TreeIL.Images.ContainsKey(key))
-                TreeIL.Images.Add(key, TreeIcon(valuePaintManagered.Color));
+                TreeIL.Images.Add(key, TreeIcon(colorValue.Color));
 
             return key;
         }
@@ -902,10 +902,10 @@ namespace DalbeTra.BoardElements.Tree
                 var node = MainTvw.RightClickedNode;
                 if (node == null) return;
 
-                var vew = DataView.AsEditView();
-                if (vew == null) return;
+                var editView = DataView.AsEditView();
+                if (editView == null) return;
 
-                SensForm frm = new SensForm(vew);
+                SensForm frm = new SensForm(editView);
                 var rows = FetchNodeRows(node, branch);
 
                 if (rows.IsNullOrEmpty())
@@ -919,10 +919,10 @@ namespace DalbeTra.BoardElements.Tree
                 {
                     if (uf.ShowDialog() == DialogResult.OK)
                     {
-                        vew.EditRows(rows.ToArray(), frm);
+                        editView.EditRows(rows.ToArray(), frm);
                         // The refresh raises ViewRefreshed, which rebuilds the tree with the
                         // edited values.
-                        vew.Refresh(RefreshReason.Edit);
+                        editView.Refresh(RefreshReason.Edit);
                     }
                 }
 
