@@ -164,8 +164,7 @@ namespace DalbeTra.BoardElements
             ColumnCB.SelectedItem = null;
             ColumnCB.Enabled = (ColumnCB.Items.Count > 0);
 
-            var columnBinding = GuiUtils.Bind(ColumnCB, "SelectedItem", _Element, "ColumnName");
-            columnBinding.FormattingEnabled = true;
+            GuiUtils.Bind(ColumnCB, "SelectedItem", _Element, "ColumnName").FormattingEnabled = true;
 
 
         }

@@ -95,8 +95,7 @@ namespace DalbeTra.BoardElements
             ViewCB.DisplayMember = "FullPath";
             // An empty view list leaves the box disabled.
             ViewCB.Enabled = ViewCB.Items.Count > 0;
-            var b = GuiUtils.Bind(ViewCB, "SelectedItem", _Element, "View", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
-            b.FormattingEnabled = true;
+            GuiUtils.Bind(ViewCB, "SelectedItem", _Element, "View", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = true;
 
             BindLayout();
             // The handler is attached only after BindLayout has run. Otherwise filling and binding
@@ -125,8 +124,7 @@ namespace DalbeTra.BoardElements
             LayoutCB.SelectedItem = null;
             LayoutCB.DisplayMember = "Name";
             LayoutCB.Enabled = LayoutCB.Items.Count > 0;
-            var b = GuiUtils.Bind(LayoutCB, "SelectedItem", _Element, "Layout", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
-            b.FormattingEnabled = true;
+            GuiUtils.Bind(LayoutCB, "SelectedItem", _Element, "Layout", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = true;
 
             AddLayoutBtn.Enabled = ViewCB.SelectedItem != null;
             EditLayoutBtn.Enabled = LayoutCB.SelectedItem != null;

@@ -153,7 +153,6 @@ namespace PrireZo
             if (_IsProcessingEditMode) return;
 
             var grid = (DataGridView)sender;
-            var mprop_colidx = ModelPropertyDGC.Index;
 
             try
             {
@@ -163,7 +162,7 @@ namespace PrireZo
 
                 if (c == null) return;
                 if (c.RowIndex < 0) return;
-                if (c.ColumnIndex != mprop_colidx) return;
+                if (c.ColumnIndex != ModelPropertyDGC.Index) return;
 
                 if (c.EditedFormattedValue.ToString() == "Load More...")
                 {

@@ -304,11 +304,10 @@ namespace PrireZo
 
         public List<string> GetDistinctParamtersValues(ICollection<ElementId> selection, PropertyWrapper prop, IEqualityComparer<string> comparer)
         {
-            List<string> distinctVals = selection
+            return selection
                 .Select(id => GetElementParameterValue(id, prop, true)?.ToString())
                 .Distinct(comparer)
                 .ToList();
-            return distinctVals;
         }
 
         public Element GetElement(ElementId Id) => __CachedDocument?.GetElement(Id);
@@ -723,8 +722,7 @@ namespace PrireZo
             ogs.SetSurfaceBackgroundPatternColor(rc);
             ogs.SetSurfaceForegroundPatternId(uidoc.SolidFillPatternId());
             ogs.SetSurfaceBackgroundPatternId(uidoc.SolidFillPatternId());
-            int ty = c.ToRevitTransparency();
-            ogs.SetSurfaceTransparency(ty);
+            ogs.SetSurfaceTransparency(c.ToRevitTransparency());
 
             _GraphicSettings.Add(argb, ogs);
             return ogs;

@@ -55,8 +55,7 @@ namespace PrireZo
                             return p.AsInteger();
                     }
                 case StorageType.Double:
-                    double d = p.AsDouble();
-                    return d;
+                    return p.AsDouble();
                 case StorageType.ElementId:
                     switch (elementsFormat)
                     {
@@ -150,12 +149,8 @@ namespace PrireZo
 
         public static ICollection<ElementId> GetAllElementIds(this UIDocument uidoc)
         {
-            var doc = uidoc.Document;
-            var collector = new FilteredElementCollector(doc);
-            var results = collector
+            return new FilteredElementCollector(uidoc.Document)
                 .WhereElementIsNotElementType().ToElementIds();
-
-            return results;
         }
 
         public static DataTable ParametersInfo(this Element e, string filter = null)

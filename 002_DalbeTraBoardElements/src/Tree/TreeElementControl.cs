@@ -644,7 +644,7 @@ namespace DalbeTra.BoardElements.Tree
                 foreach (TreeNode c in n.Nodes)
                     ret.AddRange(FetchNodeRows(c, recursive));
 
-                (n.Tag as NodeTag).branchRows = ret;
+                dta.branchRows = ret;
             }
 
             return ret;

@@ -130,16 +130,14 @@ namespace DalbeTra.BoardElements.Tree
             ColumnCB.DataSource = colNames;
             ColumnCB.SelectedItem = null;
             ColumnCB.Enabled = hasCols;
-            var colBinding = ColumnCB.Bind("SelectedItem", level, "Field", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
-            colBinding.FormattingEnabled = true;
+            ColumnCB.Bind("SelectedItem", level, "Field", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = true;
 
             // Each box gets its own BindingSource; sharing the plain list would share one currency
             // manager and make the boxes move together.
             ParentColumnCB.DataSource = new BindingSource() { DataSource = colNames };
             ParentColumnCB.SelectedItem = null;
             ParentColumnCB.Enabled = hasCols;
-            var parentColumnBinding = ParentColumnCB.Bind("SelectedItem", level, "ParentField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
-            parentColumnBinding.FormattingEnabled = true;
+            ParentColumnCB.Bind("SelectedItem", level, "ParentField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = true;
 
             SplitTB.Bind("Text", level, "HierarchySeparators", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
             ConcatenateCbx.Bind("Checked", level, "ConcatenateHierarchy", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
@@ -150,8 +148,7 @@ namespace DalbeTra.BoardElements.Tree
             DisplayNameCB.DataSource = new BindingSource() { DataSource = colNames };
             DisplayNameCB.SelectedItem = null;
             DisplayNameCB.Enabled = hasCols;
-            var displayNameBinding = DisplayNameCB.Bind("SelectedItem", level, "DisplayNameField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged);
-            displayNameBinding.FormattingEnabled = true;
+            DisplayNameCB.Bind("SelectedItem", level, "DisplayNameField", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged).FormattingEnabled = true;
         }
 
         public void ClearBinding()
