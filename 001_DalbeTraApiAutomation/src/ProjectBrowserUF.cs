@@ -67,7 +67,7 @@ namespace DalbeTra.Api.Automation
 
 		private ParsedCommand[] _SelectedCommands = null;
 
-		private int _CommmandIndex = 0;
+		private int _CommandIndex = 0;
 
 		private IContainer components = null;
 
@@ -323,7 +323,7 @@ namespace DalbeTra.Api.Automation
 			{
 				return;
 			}
-			SetCommand(_CommmandIndex - 1);
+			SetCommand(_CommandIndex - 1);
 		}
 
 		private void NextBtn_Click(object sender, EventArgs e)
@@ -332,7 +332,7 @@ namespace DalbeTra.Api.Automation
 			{
 				return;
 			}
-			SetCommand(_CommmandIndex + 1);
+			SetCommand(_CommandIndex + 1);
 		}
 
 		private void SetCommand(int index)
@@ -343,8 +343,8 @@ namespace DalbeTra.Api.Automation
 			{
 				return;
 			}
-			_CommmandIndex = index;
-			ParsedCommand command = _SelectedCommands[_CommmandIndex];
+			_CommandIndex = index;
+			ParsedCommand command = _SelectedCommands[_CommandIndex];
 			Command docCommand = SystemCommands.GetCommand(command, false);
 			// With no documentation for the command, the raw name is shown and the title is
 			// cleared, which keeps titleLbl hidden.
@@ -361,7 +361,7 @@ namespace DalbeTra.Api.Automation
 				DescriptionLbl.Text = command.ToString();
 			}
 			// The counter is one-based: index 0 of 3 commands shows "1/3".
-			CommandcounterLbl.Text = $"{_CommmandIndex + 1}/{_SelectedCommands.Count()}";
+			CommandcounterLbl.Text = $"{_CommandIndex + 1}/{_SelectedCommands.Count()}";
 		}
 
 		public event AddCommantEventHanlder AddCommand;
@@ -369,7 +369,7 @@ namespace DalbeTra.Api.Automation
 		private void AddBtn_Click(object sender, EventArgs e)
 		{
 			// Subscribers receive the command currently shown, not the whole set for the node.
-			AddCommand?.Invoke(this, new AddCommantEventArgs(_SelectedCommands[_CommmandIndex]));
+			AddCommand?.Invoke(this, new AddCommantEventArgs(_SelectedCommands[_CommandIndex]));
 		}
 
 		protected override void Dispose(bool disposing)

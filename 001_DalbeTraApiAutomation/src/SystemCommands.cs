@@ -547,15 +547,15 @@ namespace DalbeTra.Api.Automation
             CLI.Log("Creating source...", LogSeverity.Info);
             CheckHasContextProject(context, true);
             var typeName = cmd.Value;
-            var scr = SensDataSourcesProvider.Provider.GetSourceInstantiator(typeName);
-            if (scr == null)
+            var instantiator = SensDataSourcesProvider.Provider.GetSourceInstantiator(typeName);
+            if (instantiator == null)
             {
                 throw new AutomationException($"No Data Source library found to instantiate type '{typeName}'. "
                     + "For reference, types currently available on this machine:\r\n  - "
                     + string.Join("\r\n  - ", SensDataSourcesProvider.Provider.LoadedSources.Select(s => s.SourceType.FullName)));
             }
 
-            _ContextSource = scr.CreateInstance();
+            _ContextSource = instantiator.CreateInstance();
             _ContextProject.DataNode.DataSources.Add(_ContextSource);
             _ContextSource.SetFieldsFromArgs(cmd.GetDynamicArgs());
             _ContextProject.Save();

@@ -109,11 +109,11 @@ namespace DalbeTraAIMSDataSource
 
           var i = 1;
           // Add the elementId of the cell element in the folder to the parent asset's attributes, used to match back to AIMS tree
-          foreach (XmlNode nChild2 in nChild.ChildNodes)
+          foreach (XmlNode cadElement in nChild.ChildNodes)
           {
             // Add the name
             asset.Attributes.Add(new AssetAttribute(AssetAttributeDefinition.MODEL_ELEMENT_ID_DISP + (i == 1 ? "" : ("-" + i)))
-              { Value = nChild2.Attributes["elementID"]?.Value });
+              { Value = cadElement.Attributes["elementID"]?.Value });
 
             i++;
           }

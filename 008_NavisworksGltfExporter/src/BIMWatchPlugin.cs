@@ -35,11 +35,11 @@ namespace NavisworksGltfExporter
                 };
                 // The default target is a BIMWatch\Export folder under the user's Documents
                 // folder, which is created when missing.
-                var appDataDirectory = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "BIMWatch\\Export\\");
-                if (!Directory.Exists(appDataDirectory)) Directory.CreateDirectory(appDataDirectory);
+                var exportDirectory = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "BIMWatch\\Export\\");
+                if (!Directory.Exists(exportDirectory)) Directory.CreateDirectory(exportDirectory);
                 // The default file name comes from the document's suggested name with a .gltf
                 // extension.
-                options.FilePath = Path.Combine(appDataDirectory, Path.GetFileNameWithoutExtension(Application.ActiveDocument.SuggestedFileName) + ".gltf");
+                options.FilePath = Path.Combine(exportDirectory, Path.GetFileNameWithoutExtension(Application.ActiveDocument.SuggestedFileName) + ".gltf");
                 using (var SaveFileDialog = new SaveFileDialog())
                 {
                     SaveFileDialog.AddExtension = true;

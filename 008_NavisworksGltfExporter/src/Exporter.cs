@@ -86,20 +86,20 @@ namespace NavisworksGltfExporter
                 scaleFactor * BoxOfInterest.Center.Z
             };
 
-            var agregationNode = new Node() { Name = Path.GetFileName(Application.ActiveDocument.FileName) };
-            var nodes = new List<Node> { agregationNode };
+            var aggregationNode = new Node() { Name = Path.GetFileName(Application.ActiveDocument.FileName) };
+            var nodes = new List<Node> { aggregationNode };
             var meshList = new List<MeshNode>();
             var props = Options.IncludedModelProperties.ToList();
-            List<int> descendents = new List<int>();
+            List<int> children = new List<int>();
             foreach (Model model in Application.ActiveDocument.Models)
             {
                 // Each call returns the indices of the top-level nodes it added, and these become
                 // the children of the aggregation node.
-                descendents.AddRange(FetchTreeLists(new[] { model.RootItem }, nodes, meshList, Filter, props));
+                children.AddRange(FetchTreeLists(new[] { model.RootItem }, nodes, meshList, Filter, props));
             }
             // An empty list means no item matched the filter.
-            if (descendents.Count == 0) throw new Exception("No mesh to export in model or selection");
-            agregationNode.Children = descendents.ToArray();
+            if (children.Count == 0) throw new Exception("No mesh to export in model or selection");
+            aggregationNode.Children = children.ToArray();
             g.Nodes = nodes.ToArray();
 
             progress?.EndSubOperation(true);
@@ -200,7 +200,7 @@ namespace NavisworksGltfExporter
                 {
                     var translationVector = meshFactory.TranslationToOrigin.Select(d => (float)d).ToArray();
                     if (Options.SwapYZ) translationVector = Gltf.Utils.SwapVectorYZ(translationVector);
-                    agregationNode.Translation = translationVector;
+                    aggregationNode.Translation = translationVector;
                 }
 
                 g.Meshes = meshes.ToArray();
@@ -243,7 +243,7 @@ namespace NavisworksGltfExporter
         /// </summary>
         private List<int> FetchTreeLists(IEnumerable<ModelItem> Items, List<Node> Nodes, List<MeshNode> MeshItems, ModelItemCollection Filter = null, List<ModelProperty> Properties = null)
         {
-            var childrens = new List<int>();
+            var indices = new List<int>();
 
             Node node;
             foreach (var item in Items)
@@ -265,13 +265,13 @@ namespace NavisworksGltfExporter
 
                     // The parent is added before the recursion, so its index is always lower than
                     // its children's indices.
-                    childrens.Add(Nodes.Count);
+                    indices.Add(Nodes.Count);
                     Nodes.Add(node);
-                    var childrensChildrens = FetchTreeLists(item.Children, Nodes, MeshItems, Filter, Properties);
-                    if (childrensChildrens.Count > 0) node.Children = childrensChildrens.ToArray();
+                    var childIndices = FetchTreeLists(item.Children, Nodes, MeshItems, Filter, Properties);
+                    if (childIndices.Count > 0) node.Children = childIndices.ToArray();
                 }
             }
-            return childrens;
+            return indices;
         }
 
         /// <summary>

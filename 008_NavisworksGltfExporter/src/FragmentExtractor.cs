@@ -192,20 +192,20 @@ namespace NavisworksGltfExporter
         /// </summary>
         bool IsInstanciable(ModelItem item)
         {
-            var op = ComApiBridge.ToInwOaPath(item);
+            var path = ComApiBridge.ToInwOaPath(item);
             string firstInstanceKey = null;
-            string firstFragmentKey = null;
-            foreach (InwOaFragment3 fragment in op.Fragments())
+            string firstMatrixKey = null;
+            foreach (InwOaFragment3 fragment in path.Fragments())
             {
                 var instanceKey = ((Array)fragment.path.ArrayData).ConcatenateBase1();
-                var fragmentKey = ((Array)fragment.GetLocalToWorldMatrix().Matrix).ConcatenateBase1();
+                var matrixKey = ((Array)fragment.GetLocalToWorldMatrix().Matrix).ConcatenateBase1();
                 if (string.IsNullOrEmpty(firstInstanceKey))
                 {
                     firstInstanceKey = instanceKey;
-                    firstFragmentKey = fragmentKey;
+                    firstMatrixKey = matrixKey;
                 }
                 if (instanceKey != firstInstanceKey) return true;
-                if (firstFragmentKey != fragmentKey) return false;
+                if (firstMatrixKey != matrixKey) return false;
             }
             return true;
         }
