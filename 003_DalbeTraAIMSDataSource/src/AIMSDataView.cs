@@ -208,8 +208,7 @@ namespace DalbeTraAIMSDataSource
         {
             XmlDocument xml = new XmlDocument();
 
-            XmlNode declaration = xml.CreateXmlDeclaration("1.0", "UTF-8", null);
-            xml.AppendChild(declaration);
+            xml.AppendChild(xml.CreateXmlDeclaration("1.0", "UTF-8", null));
 
             XmlElement root = xml.CreateElement("dalbeTraLoad");
             root.SetAttribute("xmlns", "http://assetdb.example/dalbetra");

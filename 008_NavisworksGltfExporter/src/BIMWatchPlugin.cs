@@ -49,8 +49,7 @@ namespace NavisworksGltfExporter
                     SaveFileDialog.InitialDirectory = options.SavingDirectory;
                     SaveFileDialog.FileName = options.FilePath;
                     SaveFileDialog.Filter = "Gltf Models (*.gltf)|*.gltf";
-                    var result = SaveFileDialog.ShowDialog();
-                    if (result != DialogResult.OK) return -1;
+                    if (SaveFileDialog.ShowDialog() != DialogResult.OK) return -1;
                     options.FilePath = SaveFileDialog.FileName;
                 }
 
