@@ -92,8 +92,9 @@ namespace TallaNex
             //Create file if not exists
             try
             {
-              if (!String.IsNullOrEmpty(Path.GetDirectoryName(value)))
-                System.IO.Directory.CreateDirectory(Path.GetDirectoryName(value));
+              var folder = Path.GetDirectoryName(value);
+              if (!String.IsNullOrEmpty(folder))
+                System.IO.Directory.CreateDirectory(folder);
               using (var file = File.OpenWrite(_LogFilePath))
                 file.Close();
               File.SetAttributes(_LogFilePath, File.GetAttributes(_LogFilePath) | System.IO.FileAttributes.Hidden);
