@@ -34,7 +34,7 @@ Public Class StringValue
    ''' </summary>
    Public Overrides Function Equals(obj As Object) As Boolean
       If IsNothing(obj) Then Return False
-      If TypeOf obj Is String Then Return _Value.Equals(obj)
+      If TypeOf obj Is String Then Return Object.Equals(_Value, obj)
       If TypeOf obj Is StringValue Then Return _Value = obj.value
       Return False
    End Function
@@ -159,7 +159,7 @@ Public Class UpdatableColumnInfo
 
          ' The dependent notifications fire only when the query changes between present and
          ' absent, not on every edit of its text.
-         Dim bPrevEmpty = String.IsNullOrEmpty(_CustomUpdateQuery)
+         Dim bPrevEmpty = String.IsNullOrWhiteSpace(_CustomUpdateQuery)
          If SetProperty(_CustomUpdateQuery, value, XML_UCI_CUSTOM_UPDATE_QUERY) Then
             If (Not bPrevEmpty) <> HasCustomQuery Then
                OnPropertyChanged("HasCustomQuery")
