@@ -51,8 +51,14 @@ Public Class SqlDataSourceControl
             My.Settings.SERVERS.Split(";"c).Distinct(StringComparer.InvariantCultureIgnoreCase).ToList().ForEach(Sub(s) _Servers.Add(s))
         End If
 
-        If _DataSource IsNot Nothing AndAlso Not String.IsNullOrEmpty(_DataSource.ServerAddress) AndAlso Not _Servers.Contains(_DataSource.ServerAddress, StringComparer.InvariantCultureIgnoreCase) Then
-            _Servers.Add(_DataSource.ServerAddress)
+        If _DataSource IsNot Nothing AndAlso Not String.IsNullOrEmpty(_DataSource.ServerAddress) Then
+            Dim i = _Servers.ToList().FindIndex(Function(s) String.Equals(s, _DataSource.ServerAddress, StringComparison.InvariantCultureIgnoreCase))
+            If i < 0 Then
+                _Servers.Add(_DataSource.ServerAddress)
+            Else
+                ' Use the source's own spelling so that SelectedItem can find it.
+                _Servers(i) = _DataSource.ServerAddress
+            End If
         End If
     End Sub
 
