@@ -175,7 +175,7 @@ Public Class SqlDataView
                         ' parameter is renamed per field and per row to stay unique. For the first
                         ' field (vn already 2) and two rows, @Id becomes @Id_2x0 and @Id_2x1.
                         Dim newParamName = $"{param}_{vn}x{rIndex}"
-                        customSql = customSql.Replace(param, newParamName)
+                        customSql = Regex.Replace(customSql, Regex.Escape(param) & "(?!\w)", newParamName)
 
                         Dim fieldName = param.Replace("@", "")
 
@@ -186,7 +186,7 @@ Public Class SqlDataView
                         Dim paramValue As Object, paramType As Type
                         If targetField IsNot Nothing Then
                             paramValue = targetField.Value
-                            paramType = f.DataType
+                            paramType = targetField.DataType
                         Else
                             If Not HasBaseColumn(fieldName) Then Throw New ArgumentException(String.Format("Custom update query of field '{0}' requires form or row field ", f.SafeName) & String.Format("'{0}' which wasn't found.", fieldName))
                             paramValue = baseRows(rIndex)(fieldName)
@@ -271,9 +271,12 @@ Public Class SqlDataView
     End Sub
 
     Protected Overrides Sub OnCommitTransaction()
-        _GlobalTransaction?.Commit()
-        ParentSource.Connection.Close()
-        _GlobalTransaction = Nothing
+        Try
+            _GlobalTransaction?.Commit()
+        Finally
+            ParentSource.Connection.Close()
+            _GlobalTransaction = Nothing
+        End Try
     End Sub
 
     Protected Overrides Sub OnRollbackTransaction()
@@ -551,65 +554,70 @@ Public Class SqlDataView
 
     Private _Dependency As SqlDependency
     Private _DependenciesCommands As List(Of SqlCommand)
+    Private ReadOnly _DependencyLock As New Object
 
     Private Sub ActivateDependencies()
-        ParentSource.StartDependencyService()
+        SyncLock _DependencyLock
+            ParentSource.StartDependencyService()
 
-        'Because OnDataChanged calls ActivateDependencies, deactivate dependencies before activating them will prevent double activation 
-        If _Dependency IsNot Nothing Then DeactivateDependencies()
+            'Because OnDataChanged calls ActivateDependencies, deactivate dependencies before activating them will prevent double activation 
+            If _Dependency IsNot Nothing Then DeactivateDependencies()
 
-        _Dependency = New SqlDependency
-        Using connection = ParentSource.GetSqlConnection("")
-            connection.OpenVerbose
+            _Dependency = New SqlDependency
+            Using connection = ParentSource.GetSqlConnection("")
+                connection.OpenVerbose
 
-            _DependenciesCommands = New List(Of SqlCommand)
+                _DependenciesCommands = New List(Of SqlCommand)
 
-            If Not UseCustomNotificationsQueries Then
-                Dim cmdd = New SqlCommand(GetResolvedSelectQuery(), connection)
-                _DependenciesCommands.Add(cmdd)
-                _Dependency.AddCommandDependency(cmdd)
-            Else
-                ' Custom queries are used as written, without parameter resolution. An empty list
-                ' subscribes nothing, so no notification will ever arrive.
-                For Each query In CustomNotificationsQueries
-                    Dim cmdd = New SqlCommand(query.Value, connection)
+                If Not UseCustomNotificationsQueries Then
+                    Dim cmdd = New SqlCommand(GetResolvedSelectQuery(), connection)
                     _DependenciesCommands.Add(cmdd)
                     _Dependency.AddCommandDependency(cmdd)
-                Next
-            End If
+                Else
+                    ' Custom queries are used as written, without parameter resolution. An empty list
+                    ' subscribes nothing, so no notification will ever arrive.
+                    For Each query In CustomNotificationsQueries
+                        Dim cmdd = New SqlCommand(query.Value, connection)
+                        _DependenciesCommands.Add(cmdd)
+                        _Dependency.AddCommandDependency(cmdd)
+                    Next
+                End If
 
 
-            AddHandler _Dependency.OnChange, AddressOf Dependency_OnChange
+                AddHandler _Dependency.OnChange, AddressOf Dependency_OnChange
 
-            Try
-                For Each cmdd In _DependenciesCommands
-                    ' Executing each command is what subscribes it to server notifications. The
-                    ' rows it returns are not read.
-                    cmdd.ExecuteNonQuery()
-                Next
-            Catch ex As Exception
-                ' On any failure the partly built subscription is dropped before the error is
-                ' reported.
-                DeactivateDependencies()
-                Throw New ArgumentException(String.Format("One of the notification queries could not be executed, {0}", ex.Message))
-            Finally
-                connection.Close()
-            End Try
+                Try
+                    For Each cmdd In _DependenciesCommands
+                        ' Executing each command is what subscribes it to server notifications. The
+                        ' rows it returns are not read.
+                        cmdd.ExecuteNonQuery()
+                    Next
+                Catch ex As Exception
+                    ' On any failure the partly built subscription is dropped before the error is
+                    ' reported.
+                    DeactivateDependencies()
+                    Throw New ArgumentException(String.Format("One of the notification queries could not be executed, {0}", ex.Message))
+                Finally
+                    connection.Close()
+                End Try
 
-        End Using
+            End Using
+        End SyncLock
 
     End Sub
 
     Private Sub DeactivateDependencies()
-        If _Dependency IsNot Nothing Then
-            RemoveHandler _Dependency.OnChange, AddressOf Dependency_OnChange
-            _Dependency = Nothing
-            For Each cmd In _DependenciesCommands
-                cmd.Notification = Nothing
-                cmd.Dispose()
-            Next
-            _DependenciesCommands = Nothing
-        End If
+        SyncLock _DependencyLock
+            If _Dependency IsNot Nothing Then
+                RemoveHandler _Dependency.OnChange, AddressOf Dependency_OnChange
+                _Dependency = Nothing
+                For Each cmd In _DependenciesCommands
+                    cmd.Notification = Nothing
+                    cmd.Dispose()
+                Next
+                _DependenciesCommands = Nothing
+            End If
+        End SyncLock
     End Sub
 
     Public Event DataChanged(sender As Object, e As DataChangedEventArgs) Implements INotifyDataChanges.DataChanged
@@ -795,6 +803,11 @@ Public Class SqlDataView
                 _DependenciesCommands.RemoveAt(i)
             Next
         End If
+        If disposing AndAlso _Dependency IsNot Nothing Then
+            RemoveHandler _Dependency.OnChange, AddressOf Dependency_OnChange
+            _Dependency = Nothing
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 #End Region
 
