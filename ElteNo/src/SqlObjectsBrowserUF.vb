@@ -56,35 +56,29 @@ Public Class SqlObjectsBrowserUF
                 Continue For
             End If
             ' Add parent node
-            Dim ParentTypeNode As TreeNode = Nothing
             ' The type node's key is the type name and its text adds "s", so a type named Table
             ' gets key "Table" and text "Tables".
-            Dim ParentTypeNodeList = ObjectsTree.Nodes.Find(objectDef.ParentType.ToString(), False)
-            If ParentTypeNodeList.Length = 0 Then
-                ParentTypeNode = AddNodeThreadSafe(ObjectsTree.Nodes, objectDef.ParentType.ToString(), objectDef.ParentType.ToString() & "s")
-            Else
-                ParentTypeNode = ParentTypeNodeList(0)
+            Dim ParentTypeNode As TreeNode = FindOrAddNodeThreadSafe(worker, Nothing, objectDef.ParentType.ToString(), objectDef.ParentType.ToString() & "s", Nothing)
+            If ParentTypeNode Is Nothing Then
+                e.Cancel = True
+                Return
             End If
             ' Add child node
-            Dim ParentNode As TreeNode = Nothing
-            Dim ParentNodeList = ParentTypeNode.Nodes.Find(objectDef.ParentFullName, False)
-            If ParentNodeList.Length = 0 Then
-                ParentNode = AddNodeThreadSafe(ParentTypeNode.Nodes, objectDef.ParentFullName, objectDef.ParentFullName)
-                ' Parent nodes carry the parent object as their tag; column nodes carry the
-                ' column's own definition.
-                SetNodeTagThreadSafe(ParentNode, objectDef.ParentObject())
-            Else
-                ParentNode = ParentNodeList(0)
+            ' Parent nodes carry the parent object as their tag; column nodes carry the
+            ' column's own definition.
+            Dim ParentNode As TreeNode = FindOrAddNodeThreadSafe(worker, ParentTypeNode, objectDef.ParentFullName, objectDef.ParentFullName, objectDef.ParentObject())
+            If ParentNode Is Nothing Then
+                e.Cancel = True
+                Return
             End If
             ' A definition without a column name yields only its parent node.
             If Not String.IsNullOrWhiteSpace(objectDef.ColumnName) Then
-                Dim ChildNode As TreeNode = Nothing
-                Dim ChildNodeList = ParentNode.Nodes.Find(objectDef.ColumnName, False)
                 ' A column name already under this parent is not added again; the first definition
                 ' keeps the node.
-                If ChildNodeList.Length = 0 Then
-                    ChildNode = AddNodeThreadSafe(ParentNode.Nodes, objectDef.ColumnName, objectDef.ColumnName)
-                    SetNodeTagThreadSafe(ChildNode, objectDef)
+                Dim ChildNode As TreeNode = FindOrAddNodeThreadSafe(worker, ParentNode, objectDef.ColumnName, objectDef.ColumnName, objectDef)
+                If ChildNode Is Nothing Then
+                    e.Cancel = True
+                    Return
                 End If
             End If
         Next
@@ -93,6 +87,9 @@ Public Class SqlObjectsBrowserUF
     Private Sub BuildObjectTreeCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim worker = DirectCast(sender, System.ComponentModel.BackgroundWorker)
         worker.Dispose()
+        If IsDisposed Then
+            Return
+        End If
         If e.Error IsNot Nothing Then
             MessageBox.Show(e.Error.Message)
         End If
@@ -121,6 +118,34 @@ Public Class SqlObjectsBrowserUF
             Return nodes.Add(key, text)
         End If
         ' Http://msdn.microsoft.com/en-us/subscriptions/bb518371.aspx
+    End Function
+
+    ''' <summary>
+    ''' Finds the node with the key under parent (the tree root when parent is Nothing) or adds it
+    ''' with the tag, on the UI thread once the form has its window. Returns Nothing when the worker
+    ''' is cancelled or the form is disposed.
+    ''' </summary>
+    Private Function FindOrAddNodeThreadSafe(worker As System.ComponentModel.BackgroundWorker, parent As TreeNode, key As String, text As String, tag As Object) As TreeNode
+        Dim findOrAdd As Func(Of TreeNode) =
+            Function() As TreeNode
+                If worker.CancellationPending Then
+                    Return Nothing
+                End If
+                Dim nodes = If(parent Is Nothing, ObjectsTree.Nodes, parent.Nodes)
+                Dim found = nodes.Find(key, False)
+                If found.Length > 0 Then
+                    Return found(0)
+                End If
+                Dim node = nodes.Add(key, text)
+                node.Tag = tag
+                Return node
+            End Function
+        If Not InvokeRequired Then Return findOrAdd()
+        Try
+            Return DirectCast(Invoke(findOrAdd), TreeNode)
+        Catch ex As ObjectDisposedException
+            Return Nothing
+        End Try
     End Function
 
     Private Sub SetNodeTagThreadSafe(node As TreeNode, tag As Object)
