@@ -34,6 +34,7 @@ Public Class SqlTextEditorUF
         _View = View
         SQL = sqlText
 
+        _NodeFont = New Font(ObjectsTree.Font, FontStyle.Regular)
         RefreshObjects(False)
         BuildObjectsTree()
 
@@ -127,6 +128,7 @@ Public Class SqlTextEditorUF
 #Region " Objects Tree and Filters "
 
     Private _TreeBuilder As BackgroundWorker
+    Private _NodeFont As Font
     Private _LastScriptedObject As SqlObjectDefinition
     Private Const ALL_SCHEMA As String = "<All>"
 
@@ -175,7 +177,7 @@ Public Class SqlTextEditorUF
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         Dim searchKey As String = e.Argument(0)
         Dim schema As String = e.Argument(1)
-        Dim boldFont As New Font(ObjectsTree.Font, FontStyle.Regular)
+        Dim boldFont As Font = _NodeFont
 
         For Each def As SqlObjectDefinition In _AllObjects
             If worker.CancellationPending Then
@@ -193,34 +195,38 @@ Public Class SqlTextEditorUF
             End If
 
             ' Root nodes are created if needed
-            Dim rootNode As TreeNode = Nothing
-            ' Root nodes are keyed by the enum name and labelled with an "s" added. For example,
-            ' Table gets key "Table" and text "Tables". Find by key keeps one node per type, per
-            ' parent and per column.
-            Dim rootColl() As TreeNode = ObjectsTree.Nodes.Find(def.ParentType.ToString, False)
-            If rootColl.Length = 0 Then
-                rootNode = AddNodeThreadSafe(ObjectsTree.Nodes, def.ParentType.ToString, def.ParentType.ToString & "s")
-            Else
-                rootNode = rootColl(0)
-            End If
-            ' Parent node
-            Dim tableColl() As TreeNode = rootNode.Nodes.Find(def.ParentFullName, False)
-            If tableColl.Length = 0 Then
-                rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ParentFullName, def.ParentFullName)
-                rootNode.NodeFont = boldFont
-                Me.SetNodeTagThreadSafe(rootNode, def.ParentObject)
-            Else
-                rootNode = tableColl(0)
-            End If
-            ' Column node if any
-            If Not String.IsNullOrWhiteSpace(def.ColumnName) Then
-                Dim colNode() As TreeNode = rootNode.Nodes.Find(def.ColumnName, False)
-                If colNode.Length = 0 Then
-                    rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ColumnName, def.ColumnName)
-                    rootNode.NodeFont = boldFont
-                    Me.SetNodeTagThreadSafe(rootNode, def)
+            Dim addNodes As New Action(Sub()
+                If worker.CancellationPending Then Return
+                Dim rootNode As TreeNode = Nothing
+                ' Root nodes are keyed by the enum name and labelled with an "s" added. For example,
+                ' Table gets key "Table" and text "Tables". Find by key keeps one node per type, per
+                ' parent and per column.
+                Dim rootColl() As TreeNode = ObjectsTree.Nodes.Find(def.ParentType.ToString, False)
+                If rootColl.Length = 0 Then
+                    rootNode = AddNodeThreadSafe(ObjectsTree.Nodes, def.ParentType.ToString, def.ParentType.ToString & "s")
+                Else
+                    rootNode = rootColl(0)
                 End If
-            End If
+                ' Parent node
+                Dim tableColl() As TreeNode = rootNode.Nodes.Find(def.ParentFullName, False)
+                If tableColl.Length = 0 Then
+                    rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ParentFullName, def.ParentFullName)
+                    rootNode.NodeFont = boldFont
+                    Me.SetNodeTagThreadSafe(rootNode, def.ParentObject)
+                Else
+                    rootNode = tableColl(0)
+                End If
+                ' Column node if any
+                If Not String.IsNullOrWhiteSpace(def.ColumnName) Then
+                    Dim colNode() As TreeNode = rootNode.Nodes.Find(def.ColumnName, False)
+                    If colNode.Length = 0 Then
+                        rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ColumnName, def.ColumnName)
+                        rootNode.NodeFont = boldFont
+                        Me.SetNodeTagThreadSafe(rootNode, def)
+                    End If
+                End If
+            End Sub)
+            If Me.InvokeRequired Then Me.Invoke(addNodes) Else addNodes()
         Next
 
     End Sub
