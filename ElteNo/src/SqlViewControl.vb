@@ -301,8 +301,10 @@ Public Class SqlViewControl
     Private Sub TestNotificationsBtn_Click(sender As Object, e As EventArgs) Handles TestNotificationsBtn.Click
         Try
             'Refresh the Subscription(s)
+            _SubscriptionException = Nothing
             AddHandler _View.DataChanged, AddressOf OnViewDataChanged
             _View.Refresh(RefreshReason.Config)
+            Application.DoEvents()
 
 
             Dim failure As Boolean = Not String.IsNullOrEmpty(_SubscriptionException)
