@@ -157,6 +157,7 @@ Public Class DalbeTraLicencesService
                 inst.Commit(state)
             Catch
                 inst.Rollback(state)
+                Throw
             End Try
         End Using
     End Sub
