@@ -66,7 +66,7 @@ Public Class OleDBExcelDataSource
         ext = "Excel 12.0"
     End Select
 
-    SetProperty(_ExtendedFormat, ext, "ExtendedProperties")
+    SetProperty(_ExtendedFormat, ext, "ExtendedFormat")
   End Sub
   Private _Driver As String = "Microsoft.ACE.OLEDB.12.0"
   Public ReadOnly Property Driver As String
