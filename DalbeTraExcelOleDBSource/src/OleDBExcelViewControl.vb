@@ -39,11 +39,12 @@ Public Class OleDBExcelViewControl
   Private Sub TestBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestBtn.Click
     Try
       Me.Cursor = Cursors.WaitCursor
-      Dim Frm As SampleDataUF = New SampleDataUF(_View)
+      Using Frm As SampleDataUF = New SampleDataUF(_View)
       ' The wait cursor covers only building the sample form and is reset before the modal dialog
       ' opens.
       Me.Cursor = Cursors.Default
       Frm.ShowDialog()
+      End Using
     Catch Err As Exception
       ' An exception can skip the earlier reset, so it is repeated here.
       Me.Cursor = Cursors.Default
