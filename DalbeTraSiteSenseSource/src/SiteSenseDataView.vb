@@ -143,6 +143,7 @@ Public Class SiteSenseDataView
           Throw New ArgumentException(msg)
 
         End If
+        Throw
 
       End Try
     End Using
@@ -156,7 +157,7 @@ Public Class SiteSenseDataView
   Private Sub AddCleanMarkColumn(table As DataTable)
     table.Columns.Add("clean assm", GetType(String))
     For Each r As DataRow In table.Rows
-      Dim s As String = CStr(r("assm"))
+      Dim s As String = r("assm").ToString()
       If Not String.IsNullOrWhiteSpace(s) Then r("clean assm") = CleanMark(s)
     Next
 
