@@ -64,9 +64,9 @@ Namespace DalbeTra.Api
             If Name.IsNullOrEmpty Then
                 Return Name
             ElseIf Name = "CommaDelimited" Then
-                Return AggregateFunction.List
+                Return AggregateFunction.List.ToString()
             ElseIf Name = "CommaDelimitedRank" Then
-                Return AggregateFunction.OrderedList
+                Return AggregateFunction.OrderedList.ToString()
             Else
                 Return Name
             End If
