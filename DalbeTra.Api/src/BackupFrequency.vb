@@ -9,7 +9,7 @@ Namespace DalbeTra.Api
         Hourly = 1
         Daily = 24
         Weekly = 168
-        Monthly = 5040
+        Monthly = 720
     End Enum
 
 End Namespace
