@@ -257,7 +257,7 @@ Public Class BimWatcher
     Public Shared Sub ReplaceSiteData(ReportUrl As String, PatchPayload As Dictionary(Of String, Object),
                                       Optional Agent As String = Nothing, Optional AuthToken As String = Nothing)
         WebUtils.AllowAllSecurityProcotols()
-        Dim ReportId As String = ""
+        Dim ReportId As String = GetReportIdFromUrl(ReportUrl)
         Dim Url As String = String.Format("{0}{1}", URL_API, String.Format(CMD_UPDATE_DATA, ReportId))
         Using request As New HttpRequestMessage(HttpMethod.Post, Url)
             request.Headers.Add("Accept", MIME_TYPE_APPJSON)
