@@ -98,7 +98,7 @@ Public MustInherit Class BoardDataElement
             ' The view object is not stored. Only its ViewId is kept, and the next read resolves
             ' it again through GetView with the current ExternalProjectPath. Assigning Nothing
             ' sets ViewId to Guid.Empty.
-            If Not Equals(_View, value) Then
+            If value Is Nothing OrElse Not Equals(_View, value) Then
                 If value Is Nothing Then
                     ViewId = Nothing
                 Else
@@ -189,7 +189,7 @@ Public MustInherit Class BoardDataElement
         Set(value As SensLayout)
             ' As with View, only the id is stored, and the layout is looked up again in the
             ' current View's layouts.
-            If Not Equals(_Layout, value) Then
+            If value Is Nothing OrElse Not Equals(_Layout, value) Then
                 If value Is Nothing Then
                     LayoutId = Nothing
                 Else
