@@ -34,6 +34,7 @@ Public Class BoardElementsList
         ' An element belongs to one board's list at a time, so it leaves its previous list first.
         ' That also releases that list's view references.
         If item.Board IsNot Nothing AndAlso item.Board.Elements.Contains(item) Then
+            If item.Board.Elements Is Me AndAlso Me.IndexOf(item) < index Then index -= 1
             item.Board.Elements.Remove(item)
         End If
         item.SetBoard(_Board)
@@ -51,6 +52,9 @@ Public Class BoardElementsList
     Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As BoardElement)
         'When an element is changing, we break the binding with the current board
         'and create a new binding with the new board
+        If item.Board IsNot Nothing AndAlso item.Board.Elements IsNot Me AndAlso item.Board.Elements.Contains(item) Then
+            item.Board.Elements.Remove(item)
+        End If
         Me.Items(index).SetBoard(Nothing)
         RemoveViewReference(Me.Items(index))
         item.SetBoard(_Board)
