@@ -47,9 +47,8 @@ Public Class CalculatedColumn
     ''' <param name="Parameters">If Nothing is provided, only constant expressions will work</param>
     ''' <returns></returns>
     Private Function PreProcessedExpression(ByVal Parameters As ParametersStore) As String
-        ' The evaluator is rebuilt only when Expression changes. While Expression stays the same,
-        ' the cached result is reused even if different Parameters are passed.
-        If _Evaluator Is Nothing OrElse _Evaluator.BaseExpression <> Expression Then _Evaluator = New ExpressionEvaluator(Expression, Parameters)
+        ' The evaluator is rebuilt on every call, so the result always reflects the given Parameters.
+        _Evaluator = New ExpressionEvaluator(Expression, Parameters)
         Return _Evaluator.ResultExpression
     End Function
 
@@ -106,7 +105,9 @@ Public Class CalculatedColumn
             ' In that case the message is not cleared.
             Table.Columns.Add(Name, FrameworkType, PreProcessedExpression(Parameters))
             ' A successful add clears any message left by an earlier failure.
-            SetUnlockedProperty(_ExceptionMessage, "", NameOf(ExceptionMessage))
+            If SetUnlockedProperty(_ExceptionMessage, "", NameOf(ExceptionMessage)) Then
+                OnPropertyChanged(NameOf(HasException))
+            End If
         Catch ex As Exception
             If CatchException Then
                 ' HasException is notified only when the message actually changed.
