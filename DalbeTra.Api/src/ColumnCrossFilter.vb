@@ -72,7 +72,7 @@ Public Class ColumnCrossFilter
 
 	Public Overrides Function ToString() As String
 		If Values.IsNullOrEmpty() Then
-			Return String.Format("'{0}', empty, from view '{1}')", ColumnName, SourceViewName)
+			Return String.Format("'{0}', empty, from view '{1}'", ColumnName, SourceViewName)
 		End If
 		Return String.Format("'{0}', {1} value(s), from view '{2}'", ColumnName, Values.Count, SourceViewName)
 	End Function
