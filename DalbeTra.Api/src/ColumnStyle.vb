@@ -169,6 +169,7 @@ Public Class ColumnStyle : Inherits XmlSerializable
         OnPropertyChanged(XML_cs_LINK_DISPLAY_TEXT)
         OnPropertyChanged(XML_cs_IS_IMAGE)
         OnPropertyChanged(XML_cs_USE_TOGGLE_EDITOR)
+        OnPropertyChanged(XML_cs_USE_SWITCH_EDITOR)
         OnPropertyChanged(XML_cs_SHOW)
         OnPropertyChanged(XML_cs_WRAP_TEXT)
         OnPropertyChanged(XML_cs_BOLDFONT)
@@ -189,6 +190,7 @@ Public Class ColumnStyle : Inherits XmlSerializable
       If Not Equals(_LinkDisplayText, ParentStyle.LinkDisplayText) Then OnPropertyChanged(XML_cs_LINK_DISPLAY_TEXT)
       If _IsImage <> ParentStyle.IsImage Then OnPropertyChanged(XML_cs_IS_IMAGE)
       If _UseToggleEditor <> ParentStyle.UseToggleEditor Then OnPropertyChanged(XML_cs_USE_TOGGLE_EDITOR)
+      If _UseSwitchEditor <> ParentStyle.UseSwitchEditor Then OnPropertyChanged(XML_cs_USE_SWITCH_EDITOR)
       If _Show <> ParentStyle.Show Then OnPropertyChanged(XML_cs_SHOW)
       If _WrapText <> ParentStyle.WrapText Then OnPropertyChanged(XML_cs_WRAP_TEXT)
       If _BoldFont <> ParentStyle.BoldFont Then OnPropertyChanged(XML_cs_BOLDFONT)
@@ -551,7 +553,7 @@ Public Class ColumnStyle : Inherits XmlSerializable
     Elt.SetAttribute(XML_cs_HIDE_TEXT_WHEN_COLORED, _HideTextWhenColored.ToString)
     Elt.SetAttribute(XML_cs_COLOR_LAYOUT, _ColorLayout.ToString)
 
-    If Not BackColor.IsEmpty Then
+    If Not _BackColor.IsEmpty Then
       Elt.AppendChild(xmlDoc.CreateColorElement(XML_cs_BACKCOLOR, _BackColor))
     End If
 
