@@ -101,7 +101,7 @@ Public Class ColumnValuesFilterBase
 
 				' Traitement standard (IN / NOT IN)
 				Dim listOfValues() As String = Values _
-				.Where(Function(s As String) Not String.IsNullOrEmpty(s) AndAlso s <> "(Null)") _
+				.Where(Function(s As String) s IsNot Nothing AndAlso s <> "(Null)") _
 				.Select(Function(s As String) s.EscapeFilterValue()) _
 				.ToArray()
 
