@@ -35,11 +35,11 @@ Public MustInherit Class DalbeTraViewer : Inherits XmlSerializable
 #Region "PreviewLimitedFileTypes"
     Public Function CanTryOpenLink(ByVal LinkPath As String) As Boolean
         If Not PreviewLimitedFileTypes Then Return True
-        ' Example: "*.ifc, *.nwd" becomes {"ifc","nwd"}. Matching is a case-sensitive EndsWith
-        ' without the dot, so "Model.IFC" fails and "specifc" passes.
-        Dim Filters = PreviewFileTypesFilter.Replace(".", "").Replace("*", "").Replace(" ", "").Split(","c)
+        ' Example: "*.ifc, *.nwd" becomes {"ifc","nwd"}. Matching is a case-insensitive EndsWith
+        ' without the dot, so "specifc" passes.
+        Dim Filters = If(PreviewFileTypesFilter, "").Replace(".", "").Replace("*", "").Replace(" ", "").Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
         If IsNullOrEmpty(Filters) Then Return False
-        Return Filters.Any(Function(ext As String) LinkPath.EndsWith(ext))
+        Return Filters.Any(Function(ext As String) LinkPath.EndsWith(ext, StringComparison.OrdinalIgnoreCase))
     End Function
 
     Private _PreviewLimitedFileTypes As Boolean = False
