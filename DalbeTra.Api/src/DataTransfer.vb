@@ -244,7 +244,7 @@ Namespace DalbeTra.Api
                 ' Trying to execute transfer
                 OnExecute(node, viewer, sourceView, targetView)
                 ' Refreshing view as necessary
-                If TransferDirectionExtension.CanEditView(Direction) Then
+                If TransferDirectionExtension.CanEditView(Direction) AndAlso targetView IsNot Nothing Then
                     Log("Refreshing view...")
                     targetView.Refresh(RefreshReason.Edit)
                     Log("View refreshed")
