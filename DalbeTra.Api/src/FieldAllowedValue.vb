@@ -63,7 +63,7 @@ Namespace DalbeTra.Api
             Catch ex As Exception
                 ' Every failure, including the round-trip check, surfaces as InvalidCastException
                 ' naming the value and data type.
-                Throw New InvalidCastException(String.Format("Value '{0}' is not valid for field of type '{1}', " & ex.Message, value.ToString(), Me.DataType.ToString()))
+                Throw New InvalidCastException(String.Format("Value '{0}' is not valid for field of type '{1}', {2}", value.ToString(), Me.DataType.ToString(), ex.Message))
             End Try
         End Sub
 
@@ -154,7 +154,7 @@ Namespace DalbeTra.Api
             For Each a As Xml.XmlAttribute In Elt.Attributes
                 Select Case a.Name
                     Case XML_FAV_DISPLAYNAME : DisplayName = a.Value
-                    Case XML_FAV_STRING_VALUE : StringValue = CTypeDynamic(a.Value, FrameworkType)
+                    Case XML_FAV_STRING_VALUE : StringValue = a.Value
                 End Select
             Next
         End Sub
