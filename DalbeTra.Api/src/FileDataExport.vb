@@ -152,9 +152,11 @@ Namespace DalbeTra.Api
                 Me.OnInputsNeeded(New TransferInputsNeededEventArgs(pInput))
                 ExportTargetPath = pInput.Value
             End If
+            If String.IsNullOrEmpty(ExportTargetPath) Then Return Nothing
             ' Creates any missing folders on the path so that writing the file does not fail. It
             ' does nothing if the folder already exists.
-            System.IO.Directory.CreateDirectory(Path.GetDirectoryName(ExportTargetPath))
+            Dim TargetFolder As String = Path.GetDirectoryName(ExportTargetPath)
+            If Not String.IsNullOrEmpty(TargetFolder) Then System.IO.Directory.CreateDirectory(TargetFolder)
             Return ExportTargetPath
         End Function
 
