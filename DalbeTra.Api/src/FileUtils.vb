@@ -60,9 +60,9 @@ Public Class FileUtils
         Dim SecondsSince1970 As Integer = BitConverter.ToInt32(b, i + LinkerTimestampOffset)
         Dim dt As New System.DateTime(1970, 1, 1, 0, 0, 0)
         dt = dt.AddSeconds(SecondsSince1970)
-        ' The stored seconds are UTC; this adds only the whole-hour part of the local offset at
-        ' that instant.
-        dt = dt.AddHours(TimeZone.CurrentTimeZone.GetUtcOffset(dt).Hours)
+        ' The stored seconds are UTC; this adds the full local offset, hours and minutes, at that
+        ' instant.
+        dt = dt.Add(TimeZone.CurrentTimeZone.GetUtcOffset(dt))
         Return dt
     End Function
 
@@ -139,7 +139,7 @@ Public Class FileUtils
 
     Public Shared Function GetProfilePath(LocalPath As String) As String
         Dim profilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
-        If LocalPath.StartsWith(profilePath) Then
+        If LocalPath = profilePath OrElse LocalPath.StartsWith(profilePath & Path.DirectorySeparatorChar) Then
             Return LocalPath.Replace(profilePath, "%UserProfile%")
         Else
             Return LocalPath
@@ -168,7 +168,9 @@ Public Class FileUtils
         Dim pdfReaderRegKey As RegistryKey = RegistryKeyByPath("Software\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe")
         If pdfReaderRegKey Is Nothing Then Return Nothing
         ' GetValue("") reads the key's default value, or Nothing if it has none.
-        Return pdfReaderRegKey.GetValue("")
+        Using pdfReaderRegKey
+            Return pdfReaderRegKey.GetValue("")
+        End Using
     End Function
 
     ''' <summary>
@@ -184,8 +186,11 @@ Public Class FileUtils
         Dim reg As RegistryKey = Registry.LocalMachine
         For Each pathName As String In pathNames
             If reg.GetSubKeyNames.Contains(pathName, StringComparer.InvariantCultureIgnoreCase) Then
+                Dim parentKey As RegistryKey = reg
                 reg = reg.OpenSubKey(pathName)
+                If parentKey IsNot Registry.LocalMachine Then parentKey.Close()
             Else
+                If reg IsNot Registry.LocalMachine Then reg.Close()
                 Return Nothing
             End If
         Next
@@ -278,7 +283,7 @@ Public Class FileUtils
         Dim testPath As String = targetPath
         ' PDF links may carry a fragment. "plan.pdf#page=3" is tested as "plan.pdf", but result
         ' keeps the fragment.
-        If (ext.Contains("#") AndAlso ext.StartsWith(".pdf")) Then
+        If (ext IsNot Nothing AndAlso ext.Contains("#") AndAlso ext.StartsWith(".pdf")) Then
             testPath = Path.Combine(Path.GetDirectoryName(targetPath), Path.GetFileNameWithoutExtension(targetPath) & ".pdf")
         End If
         If PathExists(testPath) Then
@@ -306,7 +311,7 @@ Public Class FileUtils
             Return relativepath
         End If
         Dim resultPath As String
-        If Not Path.IsPathRooted(relativepath) OrElse Path.GetPathRoot(relativepath) = "\\" Then
+        If Not Path.IsPathRooted(relativepath) OrElse Path.GetPathRoot(relativepath) = Path.DirectorySeparatorChar.ToString Then
 
             ' A leading separator means drive-root relative. Example: base "D:\Proj\Sub" and
             ' "\img\a.png" give "D:\img\a.png". The trim is needed because Path.Combine drops
