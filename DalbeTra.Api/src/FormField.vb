@@ -65,14 +65,14 @@ Namespace DalbeTra.Api
             If Parent Is Nothing Then Return True
 
             Dim allow = Parent?.View?.AllowNull(Name)
-            Return allow.Value
+            Return allow.GetValueOrDefault(True)
         End Function
 
         Public Overrides Function AllowOtherValues() As Boolean
             If Parent Is Nothing Then Return False
 
             Dim allow = Parent.View?.AllowOtherValues(Name)
-            Return allow.Value
+            Return allow.GetValueOrDefault(False)
         End Function
 
 
