@@ -31,6 +31,7 @@ Namespace DalbeTra.Api
             ' The replaced item is excluded, so replacing a field with one of the same name is
             ' allowed.
             CheckUnique(item.Name, Items(index))
+            If item.Parent IsNot Nothing AndAlso item.Parent IsNot _Form AndAlso item.Parent.Fields.Contains(item) Then item.Parent.Fields.Remove(item)
             Items(index).SetParent(Nothing)
             item.SetParent(_Form)
             MyBase.SetItem(index, item)
