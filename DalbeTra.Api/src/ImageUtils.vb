@@ -20,7 +20,7 @@ Public Module ImageUtils
         Using g As Graphics = Graphics.FromImage(bmp)
             Using ia As Imaging.ImageAttributes = New Imaging.ImageAttributes()
 
-                ia.SetColorMatrix(New Imaging.ColorMatrix(New Single()() {New Single() {0.3F, 0.3F, 0.3F, 0.0F, 0.0F}, New Single() {0.59F, 0.59F, 0.59F, 0.0F, 0.0F}, New Single() {0.59F, 0.59F, 0.59F, 0.0F, 0.0F}, New Single() {0.0F, 0.0F, 0.0F, 1.0F, 0.0F}, New Single() {0.0F, 0.0F,
+                ia.SetColorMatrix(New Imaging.ColorMatrix(New Single()() {New Single() {0.3F, 0.3F, 0.3F, 0.0F, 0.0F}, New Single() {0.59F, 0.59F, 0.59F, 0.0F, 0.0F}, New Single() {0.11F, 0.11F, 0.11F, 0.0F, 0.0F}, New Single() {0.0F, 0.0F, 0.0F, 1.0F, 0.0F}, New Single() {0.0F, 0.0F,
                 0.0F, 0.0F, 1.0F}}))
 
                 g.DrawImage(Image, rc, 0, 0, rc.Width, rc.Height, GraphicsUnit.Pixel, ia)
