@@ -280,6 +280,9 @@ Public MustInherit Class DalbeTraMatchViewer
     Protected Overrides Sub LoadXmlElementData(elt As XmlElement)
         MyBase.LoadXmlElementData(elt)
         ' Loaded matches replace the current ones.
+        For Each oldMatch In _IdMatches.Values
+            DetachMatchHandler(oldMatch)
+        Next
         _IdMatches.Clear()
         For Each matchesElt As XmlNode In elt.ChildNodes
             'Format du noeud
