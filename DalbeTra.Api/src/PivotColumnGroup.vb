@@ -68,17 +68,17 @@ Namespace DalbeTra.Api
         End Property
 
         ''' <summary>
-        ''' A blank Format returns plain ToString. Otherwise Nothing shows as "(Blank)" and DBNull
+        ''' Nothing shows as "(Blank)". A blank Format returns plain ToString. Otherwise DBNull shows
         ''' as "(Null)". Only Double, Decimal, Integer and DateTime use Format; any other type falls
         ''' back to ToString.
         ''' </summary>
         Public Function GetFormattedValue(value As Object) As String
 
-            If String.IsNullOrEmpty(Format) Then
-                Return value.ToString
-
-            ElseIf value Is Nothing Then
+            If value Is Nothing Then
                 Return "(Blank)"
+
+            ElseIf String.IsNullOrEmpty(Format) Then
+                Return value.ToString
 
             ElseIf IsDBNull(value) Then
                 Return "(Null)"
