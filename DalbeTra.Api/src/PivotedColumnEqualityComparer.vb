@@ -37,10 +37,10 @@ Public Class PivotedColumnEqualityComparer
 
     Public Overrides Function GetHashCode(obj As PivotedColumn) As Integer
         Dim key = obj.SortingKey(_Fields)
-        ' Keys that differ only in case must hash alike, so the hash is taken on the upper-cased
-        ' key.
+        ' Keys that differ only in case must hash alike, so the hash is taken with the same
+        ' invariant ignore-case rules that Equals uses.
         If IgnoreCase Then
-            Return key.ToUpper().GetHashCode()
+            Return StringComparer.InvariantCultureIgnoreCase.GetHashCode(key)
         Else
             Return key.GetHashCode()
         End If
