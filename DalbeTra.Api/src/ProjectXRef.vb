@@ -43,7 +43,7 @@ Namespace DalbeTra.Api
                 'Load dispatcher if not set or obsolete
                 If NeedReload() Then
                     'Load
-                    _Dispatcher = New SensDispatcher(Nothing, Filepath)
+                    _Dispatcher = New SensDispatcher(Nothing, GetResolvedFilepath())
                     ' Kept in UTC so it compares directly with File.GetLastWriteTimeUtc.
                     _DispatcherLoadedDateTimeUtc = Now().ToUniversalTime
                 End If
@@ -92,11 +92,16 @@ Namespace DalbeTra.Api
         End Function
 
         ''' <summary>
-        ''' Uses the unresolved Filepath and does not check that the file exists.
+        ''' Uses the resolved Filepath and does not check that the file exists.
         ''' </summary>
         Public Function NeedReload() As Boolean
             Return (_Dispatcher Is Nothing OrElse _
-                    _DispatcherLoadedDateTimeUtc < System.IO.File.GetLastWriteTimeUtc(Me.Filepath))
+                    _DispatcherLoadedDateTimeUtc < System.IO.File.GetLastWriteTimeUtc(GetResolvedFilepath()))
+        End Function
+
+        Private Function GetResolvedFilepath() As String
+            If Me.Parent IsNot Nothing Then Return Me.Parent.ResolveRelativePath(Me.Filepath, Nothing)
+            Return Me.Filepath
         End Function
 
         Public Function GetView(ByVal ViewId As Guid) As SensDataView
