@@ -16,9 +16,15 @@ Namespace DalbeTra.Api
 
         Public Shared Sub DownloadProxyFile(ByVal url As String, ByVal path As String)
             ' The proxy address is the one the system default proxy picks for this URL.
-            Dim proxy = New WebProxy(WebRequest.DefaultWebProxy.GetProxy(New Uri(url))) With {
-                .UseDefaultCredentials = True
-            }
+            ' When the system proxy returns the URL itself, the request goes out directly.
+            Dim target = New Uri(url)
+            Dim proxyUri = WebRequest.DefaultWebProxy.GetProxy(target)
+            Dim proxy As WebProxy = Nothing
+            If proxyUri IsNot Nothing AndAlso proxyUri <> target Then
+                proxy = New WebProxy(proxyUri) With {
+                    .UseDefaultCredentials = True
+                }
+            End If
             Using client As New WebClient With {.Proxy = proxy}
                 client.DownloadFile(url, path)
             End Using
