@@ -119,7 +119,7 @@ Namespace DalbeTra.Api
 
             If String.IsNullOrEmpty(Text) Then Exit Sub
 
-            Dim parts As String() = Text.Split({LIST_SEP}, StringSplitOptions.RemoveEmptyEntries)
+            Dim parts As String() = Text.Split({LIST_SEP}, StringSplitOptions.None)
             If parts.IsNullOrEmpty Then Exit Sub
 
             ' recents
