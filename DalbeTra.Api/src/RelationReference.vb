@@ -84,6 +84,7 @@ Public Class RelationReference
 
             'Set a flag to know if the view was activated before. If not, set will activate it
             Dim doActivate As Boolean = IsActive OrElse _View Is Nothing
+            If _View IsNot Nothing Then Deactivate()
 
             SetProperty(_View, value)
             If value IsNot Nothing Then
@@ -125,7 +126,7 @@ Public Class RelationReference
         Get
             ' Returns the placeholder without reading View, so an unlinked reference never tries
             ' to fetch.
-            If Not IsValid Then Return UNDEFINED_VIEW
+            If Not IsValid OrElse View Is Nothing Then Return UNDEFINED_VIEW
             Return View.Name
         End Get
     End Property
