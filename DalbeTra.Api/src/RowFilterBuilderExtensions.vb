@@ -21,7 +21,7 @@ Public Module RowFilterBuilderExtensions
     <System.Runtime.CompilerServices.Extension> _
      Public Function GetSharedSearchValue(ByVal FilterBuilders As IEnumerable(Of RowFilterBuilder)) As String
         Dim enumerable = FilterBuilders.Where(Function(b) b.ParentView.DataLoaded)
-        If enumerable.Distinct.Count = 1 Then
+        If enumerable.Select(Function(b) b.SearchValue).Distinct.Count = 1 Then
             Return (enumerable.First.SearchValue)
         End If
         Return Nothing
