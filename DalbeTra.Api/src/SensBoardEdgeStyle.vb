@@ -56,7 +56,7 @@ Partial Public Class SensBoardEdgeStyle : Inherits XmlSerializable
         Set(value As Integer)
             ' Assigning the current value again skips SetProperty entirely.
             If Not Equals(value, _Extent) Then
-                If _Extent < 0 OrElse _Extent > 10000 Then
+                If value < 0 OrElse value > 10000 Then
                     Throw New ArgumentOutOfRangeException(XML_BES_EXTENT, value, $"Edge extent must be between {0} and {10000}")
                 End If
                 Me.SetProperty(_Extent, value, XML_BES_EXTENT)
