@@ -365,6 +365,7 @@ Public MustInherit Class SensEditDataView
         MyBase.LoadXmlElementData(Elt)
         DataImports.Clear()
         _EditingPatterns.Clear()
+        _CachedForms.Clear()
         ' Children with other names are skipped here and left to the base class.
         For Each dataNode As XmlNode In Elt.ChildNodes
             Select Case dataNode.Name
