@@ -24,6 +24,7 @@ Namespace DalbeTra.Api
 
         Protected Overrides Sub SetItem(index As Integer, item As SensDataView)
             Dim itm As SensDataView = Items(index)
+            If (item.Parent IsNot Nothing AndAlso item.Parent IsNot Parent AndAlso item.Parent.DataViews.Contains(item)) Then item.Parent.DataViews.Remove(item)
             'On déconnecte du parent
             ReleaseItem(itm)
             MonitorItem(item)
