@@ -244,9 +244,10 @@ Public NotInheritable Class SensDispatcher
                     Dim destinationDirectory As String = FileUtils.GetAbsolutePath(SerializedDirectory, BackupDirectory)
                     Dim makeNewFile As Boolean = True
                     If Directory.Exists(destinationDirectory) Then
-                        ' A .bsxp file whose path contains the project name and whose last write
-                        ' counts as current for the frequency blocks a new backup in this period.
-                        If Directory.GetFiles(destinationDirectory, "*.bsxp").Any(Function(f) f.Contains(projectName) AndAlso BackupOnSave.IsCurrent(New FileInfo(f).LastWriteTime)) Then
+                        ' A .bsxp file named as this project's backup for its last write time, and
+                        ' whose last write counts as current for the frequency, blocks a new backup
+                        ' in this period.
+                        If Directory.GetFiles(destinationDirectory, "*.bsxp").Any(Function(f) IsBackupOf(f, projectName) AndAlso BackupOnSave.IsCurrent(New FileInfo(f).LastWriteTime)) Then
                             makeNewFile = False
                         End If
                     Else
@@ -255,14 +256,15 @@ Public NotInheritable Class SensDispatcher
                         Directory.CreateDirectory(destinationDirectory)
                     End If
                     If makeNewFile Then
-                        Dim backupFileName As String = projectName & String.Format(BackupVersionSuffix, Now) & ".bsxp"
+                        Dim backupTime As DateTime = Now
+                        Dim backupFileName As String = projectName & String.Format(BackupVersionSuffix, backupTime) & ".bsxp"
                         Dim backupFilePath As String = Path.Combine(destinationDirectory, backupFileName)
                         backupFilePath = FileUtils.MakeSafeFileName(backupFilePath)
                         ' File.Copy without overwrite throws if the target already exists.
                         File.Copy(SerializedFilePath, backupFilePath)
-                        ' Setting IsReadOnly in the initializer applies the attribute straight
-                        ' away, so backups are read-only.
-                        Dim backupFile As New FileInfo(backupFilePath) With {.IsReadOnly = True}
+                        ' Setting the properties in the initializer applies them straight away, so
+                        ' backups carry the backup time and are read-only.
+                        Dim backupFile As New FileInfo(backupFilePath) With {.LastWriteTime = backupTime, .IsReadOnly = True}
                     End If
                 End If
             End If
@@ -274,6 +276,11 @@ Public NotInheritable Class SensDispatcher
             End If
         End Try
     End Sub
+
+    Private Function IsBackupOf(filePath As String, projectName As String) As Boolean
+        ' Where the name was taken, MakeSafeFileName adds "-2", "-3" and so on.
+        Return Path.GetFileName(filePath).StartsWith(projectName & String.Format(BackupVersionSuffix, New FileInfo(filePath).LastWriteTime), StringComparison.OrdinalIgnoreCase)
+    End Function
 
 #End Region
 
