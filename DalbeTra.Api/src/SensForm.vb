@@ -277,7 +277,7 @@ Namespace DalbeTra.Api
         Private Sub Fields_ValueChanged(ByVal sender As Object, ByVal e As ComponentModel.ListChangedEventArgs) Handles _Fields.ListChanged
             If e.ListChangedType = ComponentModel.ListChangedType.ItemChanged Then
                 If e.PropertyDescriptor IsNot Nothing AndAlso e.PropertyDescriptor.Name = "Value" Then
-                    OnContextChanged(New EditingContextChangedEventArgs(Fields(e.OldIndex).Name))
+                    OnContextChanged(New EditingContextChangedEventArgs(Fields(e.NewIndex).Name))
                 End If
             ElseIf e.ListChangedType = ComponentModel.ListChangedType.ItemAdded Then
                 OnContextChanged(New EditingContextChangedEventArgs(Fields(e.NewIndex).Name))
