@@ -24,8 +24,9 @@ Public Class SensParametersList
     End Sub
 
     Protected Overrides Sub RemoveItem(index As Integer)
-        ReleaseItem(Items(index))
+        Dim item As SensParameter = Items(index)
         MyBase.RemoveItem(index)
+        If Not Items.Contains(item) Then ReleaseItem(item)
     End Sub
 
     Protected Overrides Sub ClearItems()
