@@ -290,7 +290,7 @@ Namespace DalbeTra.Api
                             Sequence = String.Format(base, Separator & Sequence & Separator)
                         Else
                             ' No exception is raised here; this message text becomes the sequence
-                            ' value itself.
+                            ' value itself, and Commit refuses it.
                             Sequence = ("The base value must contain the insert tag '{0}'")
                         End If
                     Case Else : Throw New ArgumentException(String.Format("Sequence position '{0}' is not supported", Position.ToString))
@@ -451,6 +451,9 @@ Namespace DalbeTra.Api
         End Sub
 
         Public Sub Commit()
+            If Position = SequenceValuePosition.Insert AndAlso Not String.IsNullOrEmpty(BaseValue) AndAlso Not BaseValue.Contains("{0}") Then
+                Throw New ArgumentException("The base value must contain the insert tag '{0}'")
+            End If
             Try
                 ' The flag is set before the event so handlers can already see IsCommitting.
                 _IsCommitting = True
