@@ -35,9 +35,9 @@ Public Class SharedSettings
     End Property
 
     Private Sub LoadSettings()
-        ' The dictionary is assigned before the checks, so a load that throws leaves it empty and
-        ' later reads do not retry.
-        __Settings = New Dictionary(Of String, String)()
+        ' The dictionary is assigned only after the file has been read, so a load that throws leaves
+        ' it unset and later reads retry.
+        Dim loaded As New Dictionary(Of String, String)()
         If String.IsNullOrEmpty(SettingsFilePath) Then Throw New ArgumentException("The settings file path cannot be empty")
 
         Dim lines As String()
@@ -67,17 +67,18 @@ Public Class SharedSettings
                 ' Lines without "=" and repeated keys throw here and are skipped, so the first
                 ' occurrence of a key wins.
                 Dim key As String = line.Split("="c)(0)
-                __Settings.Add(key, line.Substring(key.Length + 1))
+                loaded.Add(key, line.Substring(key.Length + 1))
             Catch ex As Exception
             End Try
         Next
 
+        __Settings = loaded
         _IsDirty = False
     End Sub
 
     Public Sub SaveSettings()
         Try
-            File.WriteAllLines(SettingsFilePath, __Settings.Select(Function(kvp) String.Format("{0}={1}", kvp.Key, kvp.Value)))
+            File.WriteAllLines(SettingsFilePath, Settings.Select(Function(kvp) String.Format("{0}={1}", kvp.Key, kvp.Value)))
             _IsDirty = False
         Catch ex As Exception
             Throw New ArgumentException(String.Format("{0} could not create or modify '{1}'.{2}", "DalbeTra", SettingsFilePath, Constants.mnl(2)) & "To ensure your licence configuration can be saved in the future, your Windows user must be granted modify access to this file.")
