@@ -153,7 +153,7 @@ Public Class SortBindingList(Of T)
 
     Protected Sub ReapplySort()
         If NeedSorting() Then
-            Sort(SortPropertyName)
+            Sort(SortPropertyName, _SortDirectionCore)
         End If
     End Sub
 
