@@ -114,6 +114,10 @@ Public Class ExpressionEvaluator
                                 If Not String.IsNullOrWhiteSpace(p.Text) Then
                                     ClosePart(p, ReferenceStack.LastOrDefault(), AllParts)
                                     p = New ParsingPart(Expression, i + 1, p.Type)
+                                ElseIf p.Type = ParsingPartType.Expression Then
+                                    ' Blanks before top-level text stay out of the part, so a call
+                                    ' that follows them is replaced from its name on.
+                                    p = New ParsingPart(Expression, i + 1, p.Type)
                                 End If
                             Case Else
                                 p.AppendText(curChar)
@@ -158,7 +162,7 @@ Public Class ExpressionEvaluator
                                 ' When still inside an outer function (more than one open), what
                                 ' follows continues as that function's argument; otherwise it is
                                 ' plain expression text again.
-                                p = New ParsingPart(Expression, p.EndIndex + 1, NewPartType)
+                                p = New ParsingPart(Expression, i + 1, NewPartType)
                             Case Else
                                 p.AppendText(curChar)
                         End Select
@@ -585,7 +589,7 @@ Public Class SensDataSourcesList
         MonitorItem(item)
         MyBase.SetItem(index, item)
         ' The replaced item is released only after the base replacement.
-        ReleaseItem(old)
+        If Not Object.ReferenceEquals(old, item) Then ReleaseItem(old)
     End Sub
 
     Protected Overrides Sub RemoveItem(index As Integer)
