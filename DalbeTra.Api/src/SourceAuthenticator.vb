@@ -92,11 +92,11 @@ Public NotInheritable Class SourceAuthenticator
         My.Settings.Save()
     End Sub
     ''' <summary>
-    ''' Saves even when nothing was removed, whatever the remember setting.
+    ''' Saves even when nothing was removed, when the remember setting is on.
     ''' </summary>
     Public Sub ClearCredentials(Source As SensDataSource)
         If HasCredentials(Source) Then _Credentials.Remove(Source.SourceId)
-        Save()
+        If My.Settings.SOURCE_CREDENTIALS_SAVE Then Save()
     End Sub
 End Class
 
