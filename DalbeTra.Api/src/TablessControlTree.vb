@@ -19,6 +19,11 @@ Public Class TablessControlTree
     Private _tabbedNodes As New List(Of TreeNode)
 
     ''' <summary>
+    ''' Regular-style font shared by the page nodes of the current build.
+    ''' </summary>
+    Private _regularFont As Font
+
+    ''' <summary>
     ''' Rebuilds the whole tree from the tab pages. Handlers are detached first so that repeated
     ''' rebuilds do not stack TextChanged subscriptions on the same page.
     ''' </summary>
@@ -29,6 +34,8 @@ Public Class TablessControlTree
         _tabbedNodes.Clear()
 
         Me.Nodes.Clear()
+        _regularFont?.Dispose()
+        _regularFont = New Font(Me.Font, FontStyle.Regular)
         Dim nodeToSelect As TreeNode = Nothing
         If LinkedTabControl IsNot Nothing Then
             For Each page As TabPage In LinkedTabControl.TabPages
@@ -52,7 +59,7 @@ Public Class TablessControlTree
                 End If
 
                 ' if we create nodes then set the font correctly
-                node.NodeFont = New Font(Me.Font, FontStyle.Regular)
+                node.NodeFont = _regularFont
                 node.Tag = page
                 AddHandler page.TextChanged, AddressOf TabRenamed
                 _tabbedNodes.Add(node)
