@@ -202,7 +202,9 @@ Public Class TreeViewStyled
         End If
 
         ' fill a background using the calculated background color
-        e.Graphics.FillRectangle(New SolidBrush(bc), e.Bounds)
+        Using bgBrush As New SolidBrush(bc)
+            e.Graphics.FillRectangle(bgBrush, e.Bounds)
+        End Using
         ' draw the text
         TextRenderer.DrawText(e.Graphics, e.Node.Text, f, r, fc, TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter)
 
@@ -223,7 +225,7 @@ Public Class TreeViewStyled
         ' is at least as wide as the closed glyph, and the hot variant is used while the pointer
         ' is inside it.
         If e.Node.Nodes.Count > 0 Then
-            Dim r2 As New Rectangle(e.Node.Bounds.X - pmWidth - ImageWidth - IMAGE_MARGIN, e.Bounds.Y, ImageWidth, e.Bounds.Height)
+            Dim r2 As New Rectangle(e.Node.Bounds.X - pmWidth - ImageWidth - IMAGE_MARGIN, e.Bounds.Y, pmWidth, e.Bounds.Height)
             Dim img2 As Image
             If r2.Contains(Me.PointToClient(MousePosition)) Then
                 img2 = If(e.Node.IsExpanded, Resources.Glyph_Tree_Open_Hot, Resources.Glyph_Tree_Closed_Hot)
@@ -246,7 +248,9 @@ Public Class TreeViewStyled
     Protected Sub PaintHighlight(ByVal e As DrawTreeNodeEventArgs, ByVal Color As Color)
         ' Bar of HighlightWidth at the row's left edge, inset by HighlightVerticalOffset at top
         ' and bottom, e.g. row 24 and offset 4 give a 16 pixel bar.
-        e.Graphics.FillRectangle(New SolidBrush(Color), New Rectangle(e.Bounds.X, e.Bounds.Y + Me.HighlightVerticalOffset, Me.HighlightWidth, e.Bounds.Height - 2 * Me.HighlightVerticalOffset))
+        Using hlBrush As New SolidBrush(Color)
+            e.Graphics.FillRectangle(hlBrush, New Rectangle(e.Bounds.X, e.Bounds.Y + Me.HighlightVerticalOffset, Me.HighlightWidth, e.Bounds.Height - 2 * Me.HighlightVerticalOffset))
+        End Using
     End Sub
 
     Private Function GetNodeImage(ByVal Node As TreeNode, ByVal selected As Boolean) As Image
