@@ -22,7 +22,11 @@ Public Class ViewerPropertiesList
     Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As PropertyWrapper)
         ' The old key goes first, so replacing with the same FullName works; a name another entry
         ' holds throws ArgumentException.
-        _UnicityIndex.Remove(Me.Item(index).FullName)
+        Dim oldKey As String = Me.Item(index).FullName
+        If _UnicityIndex.ContainsKey(item.FullName) AndAlso Not String.Equals(oldKey, item.FullName) Then
+            Throw New ArgumentException("An item with the same FullName is already in the list.")
+        End If
+        _UnicityIndex.Remove(oldKey)
         _UnicityIndex.Add(item.FullName, item)
         MyBase.SetItem(index, item)
     End Sub
