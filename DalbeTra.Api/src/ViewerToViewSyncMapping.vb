@@ -122,7 +122,7 @@ Public Module ViewerToViewSyncMappingExtension
 	Public Function OfTarget(mappings As IEnumerable(Of ViewerToViewSyncMapping), targetName As String) As List(Of ViewerToViewSyncMapping)
 		' Matching is culture-invariant and ignores case. The result is a new list, and it is
 		' empty when nothing matches.
-		Return (From m In mappings Where m.TargetName.Equals(targetName, StringComparison.InvariantCultureIgnoreCase)).ToList
+		Return (From m In mappings Where String.Equals(m.TargetName, targetName, StringComparison.InvariantCultureIgnoreCase)).ToList
 	End Function
 
 
