@@ -104,9 +104,9 @@ Public Class WebPublisher
         Dim Content = TryGetResponseString(response)
         If Content.Contains(LINK_MARKER) Then
             ' The link is read from the raw JSON text without a parser: take what follows "link":,
-            ' cut at the next comma, then drop the first and last character. For
+            ' cut at the next comma or closing brace, then drop the first and last character. For
             ' "link":"abc","id":1 this yields abc.
-            Dim LinkPart = Content.Split({LINK_MARKER}, StringSplitOptions.None)(1).Split(","c)(0)
+            Dim LinkPart = Content.Split({LINK_MARKER}, StringSplitOptions.None)(1).Split({","c, "}"c})(0)
             Return Mid(LinkPart, 2, LinkPart.Length - 2)
         Else
             Throw New WebPublishingException("Publication was successful but sharing link could not be found.")
