@@ -82,6 +82,8 @@ Public Class WebUtils
                     If useProxy And retryNoProxyOnFailed Then
                         wc.Proxy = Nothing
                         wc.DownloadFile(url, path)
+                    Else
+                        Throw ex
                     End If
                 Catch
                     Throw ex
