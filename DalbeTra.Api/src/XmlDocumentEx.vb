@@ -116,7 +116,9 @@ Namespace DalbeTra.Api
 
             Dim image As Bitmap
             Using mstream As New IO.MemoryStream(Convert.FromBase64String(node.InnerText))
-                image = Drawing.Image.FromStream(mstream)
+                Using img As Drawing.Image = Drawing.Image.FromStream(mstream)
+                    image = New Bitmap(img)
+                End Using
             End Using
 
             Return image
