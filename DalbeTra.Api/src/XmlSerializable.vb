@@ -296,7 +296,7 @@ Namespace DalbeTra.Api
         Public Sub SaveAs(path As String)
 
             Dim XmlDoc As XmlDocumentEx = ToXmlDoc()
-            Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
+            If Not String.IsNullOrEmpty(IO.Path.GetDirectoryName(path)) Then Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
 
             Dim TargetPath As String = path
             Dim IsReplacing As Boolean = False
@@ -396,6 +396,7 @@ Namespace DalbeTra.Api
                 XmlDoc.Load(filePathOrUrl)
             End If
 
+            _LastSavedElement = Nothing
             LoadXmlDoc(XmlDoc)
             SetSerializedFilePath(filePathOrUrl)
         End Sub
@@ -618,7 +619,9 @@ Namespace DalbeTra.Api
         Public Sub CancelEditObject() Implements ICancelEdit.CancelEditObject
 
             If _BackupElement Is Nothing Then Exit Sub
+            Dim CurrentFilePath As String = SerializedFilePath
             LoadXmlElement(_BackupElement)
+            SetSerializedFilePath(CurrentFilePath)
             _BackupElement = Nothing
         End Sub
 
