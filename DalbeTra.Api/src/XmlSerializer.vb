@@ -14,9 +14,9 @@ Public Class XmlSerializableInfo
 
     Public Sub New(Doc As XmlDocument)
 
-        ' The root is taken as the document's last child, which skips a leading XML declaration or
-        ' comment; that node must be an element.
-        Dim RootNode As XmlElement = Doc.LastChild
+        ' The root is taken as the document element, which skips any XML declaration, comment or
+        ' processing instruction before or after it.
+        Dim RootNode As XmlElement = Doc.DocumentElement
         ' A missing attribute leaves its field Nothing.
         Dim attr As XmlAttribute = RootNode.Attributes.GetNamedItem(XmlSerializer.XML_SRZ_ASSEMBLY)
         If attr IsNot Nothing Then _AssemblyName = attr.Value
