@@ -21,6 +21,7 @@ Public Class DalbeTraNWPlugin
     ''' </summary>
     Public Const PLUGIN_NAME As String = "DalbeTraNW.DalbeTraNWPlugin.ZALRILOR"
     Dim _Controller As DalbeTraController
+    Dim _Control As DalbeTraControl
 
     Public Sub New()
         AssemblyResolver.ResolveFor(AppDomain.CurrentDomain)
@@ -44,9 +45,19 @@ Public Class DalbeTraNWPlugin
     ''' creation and the command-line path call this.
     ''' </summary>
     Private Function InitializeControl() As Control
+        If _Control IsNot Nothing Then
+            _Control.Dispose()
+            _Control = Nothing
+        End If
+        If _Controller IsNot Nothing Then
+            _Controller.SaveSettings()
+            _Controller.Dispose()
+            _Controller = Nothing
+        End If
         Dim DalbetraViewer As NavisworksDalbeTraViewer = New NavisworksDalbeTraViewer(Me)
         _Controller = New DalbeTraController(DalbetraViewer, Nothing)
         Dim DalbeTraControl1 As New DalbeTraControl(_Controller)
+        _Control = DalbeTraControl1
 
         DalbeTraControl1.Dock = DockStyle.Fill
         ' Forces the handle and child controls to be created even though the pane has not been
@@ -59,11 +70,14 @@ Public Class DalbeTraNWPlugin
         ' The base pane is destroyed first, then settings are saved and the controller
         ' disposed. Errors are shown, not rethrown.
         MyBase.DestroyControlPane(pane)
+        _Control = Nothing
         Try
             'Make sure that the settings and state of the applications is saved upon exit
             If _Controller IsNot Nothing Then
-                _Controller.SaveSettings()
-                _Controller.Dispose()
+                Dim closingController As DalbeTraController = _Controller
+                _Controller = Nothing
+                closingController.SaveSettings()
+                closingController.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show("An error occured while closing DalbeTra control." & vbCrLf & ex.Message, "DalbeTra - Plugin", MessageBoxButtons.OK, MessageBoxIcon.Error)
