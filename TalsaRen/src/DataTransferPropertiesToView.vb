@@ -194,7 +194,7 @@ Public Class DataTransferPropertiesToView
                         Dim targetValue As Object = ResolveItemValue(item, CurrentTargetGroup, Inherit, UseDisplayUnit, baseType, skippedProperties, nvViewer)
                         ' Nothing means "leave unchanged". Rows are edited only when at least one
                         ' base row differs from the new value, which avoids needless edits.
-                        If targetValue IsNot Nothing AndAlso baseRows.Any(Function(r) Not Object.Equals(r(CurrentTargetGroup.Key), targetValue)) Then
+                        If targetValue IsNot Nothing AndAlso baseRows.Any(Function(r) Not Object.Equals(r(TargetView.GetBaseColumnName(CurrentTargetGroup.Key)), targetValue)) Then
                             TargetView.EditRows(baseRows, CurrentTargetGroup.Key, targetValue) 'update values
                         End If
                     Next
