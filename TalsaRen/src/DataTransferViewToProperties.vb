@@ -126,7 +126,7 @@ Public Class DataTransferViewToProperties
         Dim NwVW = DirectCast(viewer, NavisworksDalbeTraViewer)
         Dim IDM = NwVW.GetIdMatch(sourceView)
         If IDM Is Nothing Then
-            Throw New ArgumentNullException($"No IdMatch found for Navisworks viewer on the view ""{sourceView.Name}"".")
+            Throw New ArgumentNullException(NameOf(sourceView), $"No IdMatch found for Navisworks viewer on the view ""{sourceView.Name}"".")
         End If
 
         Dim nwDocument = Application.ActiveDocument
