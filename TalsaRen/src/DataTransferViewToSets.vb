@@ -114,7 +114,7 @@ Public Class DataTransferViewToSets
         Dim m = dalbeTraViewer.GetIdMatch(sourceView)
         ' Without an IdMatch, rows cannot be mapped to model items.
         If m Is Nothing Then
-            Throw New ArgumentNullException("No IdMatch found for Navisworks viewer on the view """ & sourceView.Name & """.")
+            Throw New ArgumentNullException(NameOf(sourceView), "No IdMatch found for Navisworks viewer on the view """ & sourceView.Name & """.")
         End If
 
         Dim currentDocument = Autodesk.Navisworks.Api.Application.ActiveDocument
