@@ -82,19 +82,21 @@ Public Class GenericTransferControl
     End Sub
 
     Private Sub DatabaseLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ConditionalPropertyLbl.LinkClicked
-        Dim pickerUF = New RestrictedValuesPickerUF("Select a View Property", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
+        Using pickerUF = New RestrictedValuesPickerUF("Select a View Property", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
         If pickerUF.ShowDialog() = DialogResult.OK Then
             ' Only the label text is set here; the OnPropertyChanged binding carries it to the
             ' transfer.
             CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
         End If
+        End Using
     End Sub
 
     Private Sub TimelinerLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ConditionalTimelinerFieldLbl.LinkClicked
-        Dim pickerUF = New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, Control).Text, Nothing)
+        Using pickerUF = New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, Control).Text, Nothing)
         If pickerUF.ShowDialog() = DialogResult.OK Then
             CType(sender, Control).Text = pickerUF.ValueCB.Text
         End If
+        End Using
     End Sub
 
     Private Sub NumberLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles NoMatchWeightQuantityLbl.LinkClicked
@@ -107,10 +109,11 @@ Public Class GenericTransferControl
             ReDim Preserve values(4)
             values(4) = value
         End If
-        Dim pickerUF = New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
+        Using pickerUF = New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
         If pickerUF.ShowDialog() = DialogResult.OK Then
             CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
         End If
+        End Using
     End Sub
 
     Private Sub AttachedObjectsLbl_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles AttachedObjectsLbl.LinkClicked
