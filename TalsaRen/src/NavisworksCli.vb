@@ -86,11 +86,13 @@ Public Class NavisworksCli
         addinProcess.StartInfo.UseShellExecute = False
         addinProcess.StartInfo.RedirectStandardError = True
         addinProcess.StartInfo.RedirectStandardOutput = True
+        addinProcess.EnableRaisingEvents = True
         addinProcess.Start()
         ' Asynchronous reads start only after Start; the call blocks until the viewer exits.
         addinProcess.BeginErrorReadLine()
         addinProcess.BeginOutputReadLine()
         addinProcess.WaitForExit()
+        addinProcess.Dispose()
     End Sub
 
     Public Shared Function CheckViewerEnabled(ByVal ViewerName As String) As Boolean
@@ -127,7 +129,11 @@ Public Class NavisworksCli
 
     Private Shared Sub LogError(ByVal sender As Object, ByVal e As System.Diagnostics.DataReceivedEventArgs)
         Dim Data As String = e.Data
-        ' Empty or null error lines are still reported, as "Unknown Error".
+        ' A null line marks the end of the stream and is not reported.
+        If Data Is Nothing Then
+            Return
+        End If
+        ' Empty error lines are still reported, as "Unknown Error".
         If String.IsNullOrEmpty(Data) Then
             Data = "Unknown Error"
         End If
@@ -269,7 +275,7 @@ Public Class NavisworksCli
         While relativePaths.Count > 0
             ' Only the first child with a matching name is followed, and the match is
             ' case-sensitive.
-            Dim currentFolder As FolderItem = CType(current.Children.FirstOrDefault(Function(c) c.DisplayName = relativePaths(0)), FolderItem)
+            Dim currentFolder As FolderItem = current.Children.OfType(Of FolderItem)().FirstOrDefault(Function(c) c.DisplayName = relativePaths(0))
             If currentFolder Is Nothing Then
                 Return current
             End If
