@@ -293,7 +293,7 @@ Public Class ProgressTransferControl
         If _Transfer.ForecastMode = ForecastDurationMode.Calendar_Duration_to_Date Then
             plannedDurationLbl.Text = "from ""Actual Start"" Date to"
             RefEndDateLbl.Visible = _Transfer.ForecastDuration
-            RefEndDateLbl.Text = Now.ToString("dd-MMM-yyyy")
+            RefEndDateLbl.DataBindings("Text")?.ReadValue()
         Else
             RefEndDateLbl.Visible = False
             plannedDurationLbl.Text = "as planned duration"
