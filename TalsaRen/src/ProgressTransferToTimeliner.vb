@@ -333,9 +333,6 @@ Public Class ProgressTransferToTimeliner
         Dim errorsDuration As Double = 0
         Dim totalDuration As Double = 0
 
-        ' The date is taken once so every task in the run measures elapsed time to the same day.
-        Dim nowDate = Now.Date
-
         Try
             oProgress = BeginProgress("DalbeTra: Transfering Data", "Transfering data from the Source to Timeliner")
 
@@ -355,8 +352,8 @@ Public Class ProgressTransferToTimeliner
                     taskName = taskEdit.DisplayName 'Output purpose
 
                     Dim actualStart As Date = Date.MaxValue
-                    ' This stays Date.MinValue when no finished row has a finish date, and it is
-                    ' still written as the actual end date when progress is 100.
+                    ' This stays Date.MinValue when no finished row has a finish date, and the
+                    ' actual end date is then cleared.
                     Dim actualFinish As Date = Date.MinValue
 
                     Dim totalWeight As Double = 0
@@ -507,9 +504,9 @@ Public Class ProgressTransferToTimeliner
                     End If
 
                     taskEdit.ProgressPercent = totalProgress
-                    ' The end date is only set when the stored percent is exactly 100. Otherwise
-                    ' it is cleared.
-                    If taskEdit.ProgressPercent = 100 Then
+                    ' The end date is only set when the stored percent is exactly 100 and a finish
+                    ' date was found. Otherwise it is cleared.
+                    If taskEdit.ProgressPercent = 100 AndAlso actualFinish <> Date.MinValue Then
                         taskEdit.ActualEndDate = actualFinish
                     Else
                         taskEdit.ActualEndDate = Nothing
@@ -544,10 +541,10 @@ Public Class ProgressTransferToTimeliner
                                     Dim plannedD2D As Double
                                     If totalProgress > 0 Then
                                         ' This counts work days from the actual start set above
-                                        ' for this task to the run date. Remaining time is
+                                        ' for this task to the reference date. Remaining time is
                                         ' extrapolated from the pace so far. Example: 6 elapsed
                                         ' days at 40% gives 6*60/40 = 9 days.
-                                        plannedD2D = calendar.NetWorkDays(taskEdit.ActualStartDate.Value, nowDate)
+                                        plannedD2D = calendar.NetWorkDays(taskEdit.ActualStartDate.Value, ReferenceToDate)
                                         totalRemainingDuration = plannedD2D * (100 - totalProgress) / totalProgress
                                     Else
                                         'Default for 0% progress, if less than 100 will be > 0 Remaining
