@@ -114,6 +114,6 @@ Public Module PropertiesToViewMappingExtension
     Public Function OfTarget(ByVal mappings As IEnumerable(Of PropertiesToViewMapping), ByVal targetName As String) As List(Of PropertiesToViewMapping)
         ' Matching ignores case and culture. A new list is always returned, and it is empty when
         ' nothing matches.
-        Return mappings.Where(Function(m) m.TargetName.Equals(targetName, StringComparison.InvariantCultureIgnoreCase)).ToList
+        Return mappings.Where(Function(m) String.Equals(m.TargetName, targetName, StringComparison.InvariantCultureIgnoreCase)).ToList
     End Function
 End Module
