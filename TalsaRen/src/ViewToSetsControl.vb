@@ -186,8 +186,11 @@ Public Class ViewToSetsControl
     Private Sub GroupingFieldsDG_SyncSelection(sender As Object, e As EventArgs) Handles GroupingFieldsDG.SelectionChanged
         If _pendingSelectionSync Then
             _pendingSelectionSync = False
-            GroupingFieldsDG.ClearSelection()
-            GroupingFieldsDG.Rows(GetHoverRowIndex).Selected = True
+            Dim hoverRow As Integer = GetHoverRowIndex()
+            If hoverRow >= 0 Then
+                GroupingFieldsDG.ClearSelection()
+                GroupingFieldsDG.Rows(hoverRow).Selected = True
+            End If
         End If
 
         SetRowsIcons()
