@@ -135,7 +135,7 @@ Partial Class BoardAppearanceEditor
         Me.TableLayoutPanel1.Controls.Add(Me.FooterExtentNud, 2, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.RightSideBarExtentNud, 2, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.LeftSideBarExtentNud, 2, 4)
-        Me.TableLayoutPanel1.Controls.Add(Me.HeaderExtentNud, 4, 3)
+        Me.TableLayoutPanel1.Controls.Add(Me.HeaderExtentNud, 2, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.FooterCBx, 0, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.RightSideBarCBx, 0, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.LeftSideBarCBx, 0, 4)
