@@ -66,6 +66,7 @@ Public Class BookmarkConfigurationUF
                 If Object.Equals(row.DataBoundItem, _PreferredBookmark) Then
                     ' Selecting the row raises SelectionChanged, which binds this bookmark and
                     ' redraws the row icons.
+                    _PreferredBookmark = Nothing
                     row.Selected = True
                     Exit Sub
                 End If
@@ -287,7 +288,8 @@ Public Class BookmarkConfigurationUF
             _pendingSelectionSync = False
 
             BookmarkDG.ClearSelection()
-            BookmarkDG.Rows(GetHoverRowIndex()).Selected = True
+            Dim HoverRowIndex As Integer = GetHoverRowIndex()
+            If HoverRowIndex >= 0 AndAlso HoverRowIndex <> BookmarkDG.NewRowIndex Then BookmarkDG.Rows(HoverRowIndex).Selected = True
         End If
     End Sub
 
