@@ -104,6 +104,10 @@ Public Class CalendarSetupUF
         End Try
     End Sub
 
+    Private Sub Form_Closed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler CType(_Calendar, XmlSerializable).PropertyChanged, AddressOf Calendar_PropertyChanged
+    End Sub
+
     Private Sub SaveCalendarBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveCalendarBtn.Click
         Dim saveFileDlg As New SaveFileDialog
         saveFileDlg.AddExtension = True
