@@ -610,6 +610,7 @@ Public Class Canvas : Inherits UserControl
 
         ' Clear the layout
         ClearLayout()
+        If _Board Is Nothing Then Exit Sub
 
         ' Fully rebuild the layout
         For Each e As BoardElement In _Board.Elements
@@ -673,6 +674,8 @@ Public Class Canvas : Inherits UserControl
     Private Sub DeletePanel(panel As CanvasPanel)
         If Equals(SelectedPanel, panel) Then ClearSelection()
         CanvasLayout.Controls.Remove(panel)
+        panel.ReleaseElement()
+        panel.Dispose()
     End Sub
 
     ''' <summary>
@@ -818,7 +821,7 @@ Public Class Canvas : Inherits UserControl
         If EditMode Then
             If _IsResizing Then
                 OnResizeDrop(e)
-            ElseIf _IsDragMove Then
+            ElseIf _IsDragMove AndAlso _DraggedPanel IsNot Nothing Then
             Else
                 ResetDragDropAndResize()
             End If
@@ -1144,6 +1147,7 @@ Public Class Canvas : Inherits UserControl
         If _SourcePanel Is Nothing Then Exit Sub
 
         Try
+            If _TargetLocation.IsEmpty Then Exit Sub
             ' Size change implies a move if the cursor is on the left or the top
             If _TargetLocation.Position <> _SourceLocation.Position Then
 
@@ -1182,9 +1186,13 @@ Public Class Canvas : Inherits UserControl
     Private Sub Canvaslayout_CellPaint(sender As Object, e As System.Windows.Forms.TableLayoutCellPaintEventArgs) Handles CanvasLayout.CellPaint
         If EditMode Then
             If _TargetLocation.Contains(e.Column, e.Row) Then
-                e.Graphics.FillRectangle(New SolidBrush(DropBackColor), e.CellBounds)
+                Using b As New SolidBrush(DropBackColor)
+                    e.Graphics.FillRectangle(b, e.CellBounds)
+                End Using
             ElseIf _TargetSquatterLocation.Contains(e.Column, e.Row) Then
-                e.Graphics.FillRectangle(New SolidBrush(SwapBackColor), e.CellBounds)
+                Using b As New SolidBrush(SwapBackColor)
+                    e.Graphics.FillRectangle(b, e.CellBounds)
+                End Using
             End If
         End If
     End Sub
@@ -1196,7 +1204,9 @@ Public Class Canvas : Inherits UserControl
     Private Sub CanvasLayout_Paint(sender As Object, e As PaintEventArgs) Handles CanvasLayout.Paint
         If EditMode Then
             If _SourcePanel IsNot Nothing Then
-                e.Graphics.DrawRectangle(New Pen(SelectedPanelBorderColor, 2) With {.DashStyle = Drawing2D.DashStyle.Dot}, _SourcePanel.Bounds)
+                Using pn As New Pen(SelectedPanelBorderColor, 2) With {.DashStyle = Drawing2D.DashStyle.Dot}
+                    e.Graphics.DrawRectangle(pn, _SourcePanel.Bounds)
+                End Using
                 If _TargetSquatter IsNot Nothing Then
                     ' Mask the squatter icon
                     Dim MaskedSquatterFormat As New StringFormat With {
@@ -1205,7 +1215,9 @@ Public Class Canvas : Inherits UserControl
                                 }
                     Dim SquatterRectangle As New Rectangle(_TargetSquatter.Left, _TargetSquatter.Top, _TargetSquatter.Width, _TargetSquatter.Height)
 
-                    e.Graphics.DrawString("Swap", New Font(Font.FontFamily, 18, Drawing.FontStyle.Bold), Brushes.DarkOrange, SquatterRectangle, MaskedSquatterFormat)
+                    Using swapFont As New Font(Font.FontFamily, 18, Drawing.FontStyle.Bold)
+                        e.Graphics.DrawString("Swap", swapFont, Brushes.DarkOrange, SquatterRectangle, MaskedSquatterFormat)
+                    End Using
 
                 End If
             End If
