@@ -336,11 +336,13 @@ Public Class CanvasPanel
 
         If Me.EditMode Then
             Dim BorderColor = _Canvas.GetPanelBorderColor(Me)
-            Dim CanvasRect As Rectangle = e.ClipRectangle
+            Dim CanvasRect As Rectangle = Me.ClientRectangle
             ' The frame sits halfway into the handle margin. A margin of 8 insets it by 4.
             CanvasRect.Inflate(CInt(-0.5 * _HandlesMargin), CInt(-0.5 * _HandlesMargin))
 
-            e.Graphics.DrawRectangle(New Pen(BorderColor, 2.0!), CanvasRect)
+            Using FramePen As New Pen(BorderColor, 2.0!)
+                e.Graphics.DrawRectangle(FramePen, CanvasRect)
+            End Using
             Me.PaintHandles(e.Graphics, CanvasRect, BorderColor)
         End If
     End Sub
@@ -362,14 +364,17 @@ Public Class CanvasPanel
         g.FillEllipse(fillpen, New Rectangle(CInt(r.Left + r.Width / 2.0 - d / 2.0), CInt(r.Bottom - d / 2.0), d, d))
         g.FillEllipse(fillpen, New Rectangle(CInt(r.Left - d / 2.0), CInt(r.Top + r.Height / 2.0 - d / 2.0), d, d))
         g.FillEllipse(fillpen, New Rectangle(CInt(r.Right - d / 2.0), CInt(r.Top + r.Height / 2.0 - d / 2.0), d, d))
+        fillpen.Dispose()
     End Sub
 
     Private Sub OnBackGroundPnl_Paint(sender As Object, e As PaintEventArgs) Handles BackgroundPnl.Paint
         If Me.BorderWidth > 0 Then
             ' A GDI+ pen is centred on the path, so the rectangle is pulled in by half the width.
             ' Width 3 passes 2 to TrimBottomRight and 1 to TrimTopLeft.
-            Dim BorderRect = e.ClipRectangle.TrimBottomRight(CInt(Math.Ceiling(Me.BorderWidth / 2.0))).TrimTopLeft(CInt(Math.Floor(Me.BorderWidth / 2.0)))
-            e.Graphics.DrawRectangle(New Pen(Me.BorderColor, Me.BorderWidth), BorderRect)
+            Dim BorderRect = Me.BackgroundPnl.ClientRectangle.TrimBottomRight(CInt(Math.Ceiling(Me.BorderWidth / 2.0))).TrimTopLeft(CInt(Math.Floor(Me.BorderWidth / 2.0)))
+            Using BorderPen As New Pen(Me.BorderColor, Me.BorderWidth)
+                e.Graphics.DrawRectangle(BorderPen, BorderRect)
+            End Using
         End If
     End Sub
 
@@ -410,7 +415,9 @@ Public Class CanvasPanel
         Dim View As SensDataView = CType(Element, BoardDataElement).View
         If View Is Nothing Then Return
 
+        Dim OldCtrl As Control = If(_IsDataViewMode AndAlso Me.ControlPanel.Controls.Count > 0, Me.ControlPanel.Controls(0), Nothing)
         SafeRemoveControl()
+        If OldCtrl IsNot Nothing Then OldCtrl.Dispose()
 
         Dim NewCtrl As Control
         If _IsDataViewMode Then
@@ -484,7 +491,7 @@ Public Class CanvasPanel
             Else
                 Return CanvasPanelHitTestResults.Left
             End If
-        ElseIf pt.X > Me.ClientRectangle.Width - _HandlesMargin Then
+        ElseIf pt.X >= Me.ClientRectangle.Width - _HandlesMargin Then
             If pt.Y < _HandlesMargin Then
                 Return CanvasPanelHitTestResults.TopRight
             ElseIf pt.Y > Me.ClientRectangle.Height - _HandlesMargin Then
