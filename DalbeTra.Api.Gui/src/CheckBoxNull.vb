@@ -53,9 +53,14 @@ Public Class CheckBoxNull
                     OnPropertyChanged("Value")
                 End If
             Else
-                ' _IsNull is cleared only by OnCheckStateChanged, when the check state actually
-                ' changes.
-                Checked = CBool(value)
+                ' _IsNull is cleared by OnCheckStateChanged when the check state actually
+                ' changes, or here when the check state already matches the new value.
+                Dim newChecked As Boolean = CBool(value)
+                If _IsNull AndAlso Checked = newChecked Then
+                    _IsNull = False
+                    OnPropertyChanged("Value")
+                End If
+                Checked = newChecked
             End If
         End Set
     End Property
