@@ -151,10 +151,10 @@ Public Class ColorButton : Inherits Button : Implements INotifyPropertyChanged
         ' Flat buttons inset by their border width, other styles by 4 pixels.
         Dim padding As Integer = IIf(Me.FlatStyle = FlatStyle.Flat, Me.FlatAppearance.BorderSize, 4)
         Dim r As New Rectangle(
-                               pevent.ClipRectangle.Left + padding,
-                               pevent.ClipRectangle.Top + padding,
-                               pevent.ClipRectangle.Width - 2 * padding,
-                               pevent.ClipRectangle.Height - 2 * padding
+                               Me.ClientRectangle.Left + padding,
+                               Me.ClientRectangle.Top + padding,
+                               Me.ClientRectangle.Width - 2 * padding,
+                               Me.ClientRectangle.Height - 2 * padding
                                )
 
         Dim g = pevent.Graphics
