@@ -117,14 +117,20 @@ Public Class ColumnCustomFilter
     ''' </summary>
     Public Function RowFilter() As String
         Dim rf As String = Nothing
-        If FilterValue1 <> "" Then rf &= String.Format("{0} {1} '{2}'", PropertyName, FilterType1.Operator(), FilterValue1)
+        If FilterValue1 <> "" Then rf &= Condition(FilterType1, FilterValue1)
         If FilterValue2 <> "" Then
             ' The joiner is added only after a first condition, so a lone second condition has no
             ' leading AND or OR.
             If rf <> "" Then rf &= IIf(Alternative, " OR ", " AND ")
-            rf &= String.Format("{0} {1} '{2}'", PropertyName, FilterType2.Operator(), FilterValue2)
+            rf &= Condition(FilterType2, FilterValue2)
         End If
         Return rf
+    End Function
+
+    Private Function Condition(filterType As CustomRowFilterType, value As String) As String
+        Dim v As String = value.Replace("'", "''")
+        If filterType = CustomRowFilterType.Contains Then v = "*" & v & "*"
+        Return String.Format("{0} {1} '{2}'", PropertyName, filterType.Operator(), v)
     End Function
 
     ''' <summary>
