@@ -56,7 +56,7 @@ Partial Public Class DalbeTraControl
             ' TRIG_FILTER_GRID at once.
             Me.Trig_Grid_FilterCBx.Bind(NameOf(Trig_Grid_FilterCBx.Checked), My.MySettings.Default, NameOf(My.MySettings.Default.TRIG_FILTER_GRID), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
             Me.Trig_Grid_FilterCBx.Enabled = _Controller.IsDataLoaded
-            Me.Trig_Grid_FilterCBx.Bind(NameOf(Trig_Grid_FilterCBx.Enabled), _Controller, NameOf(_Controller.IsDataLoaded), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+            Me.Trig_Grid_FilterCBx.Bind(NameOf(Trig_Grid_FilterCBx.Enabled), _Controller, NameOf(_Controller.IsDataLoaded), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
 
             Me.Trig_Grid_SelectCbx.Checked = My.MySettings.Default.TRIG_SELECT_GRID
             Me.Trig_Grid_SelectCbx.Bind(NameOf(Trig_Grid_SelectCbx.Checked), My.MySettings.Default, NameOf(My.MySettings.Default.TRIG_SELECT_GRID), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
@@ -64,7 +64,7 @@ Partial Public Class DalbeTraControl
             Me.Trig_3D_SelectCbx.Checked = My.MySettings.Default.TRIG_SELECT_3D
             Me.Trig_3D_SelectCbx.Bind(NameOf(Trig_3D_SelectCbx.Checked), My.MySettings.Default, NameOf(My.MySettings.Default.TRIG_SELECT_3D), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
             Me.Trig_3D_SelectCbx.Enabled = _Controller.IsDataLoaded
-            Me.Trig_3D_SelectCbx.Bind(NameOf(Trig_3D_SelectCbx.Enabled), _Controller, NameOf(_Controller.IsDataLoaded), DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+            Me.Trig_3D_SelectCbx.Bind(NameOf(Trig_3D_SelectCbx.Enabled), _Controller, NameOf(_Controller.IsDataLoaded), DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
 
             ' Without reframe support the reframe checkbox stays hidden and its Checked state is
             ' neither set nor bound.
