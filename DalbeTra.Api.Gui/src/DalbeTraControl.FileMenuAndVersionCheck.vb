@@ -321,6 +321,8 @@ Partial Public Class DalbeTraControl
                     Using UrlDialog As New OpenUrlDialog()
                         If UrlDialog.ShowDialog() = DialogResult.OK Then
                             filename = UrlDialog.FileName
+                        Else
+                            Return
                         End If
                     End Using
                 Else
