@@ -307,8 +307,9 @@ Partial Public Class DalbeTraControl
     End Sub
 
     Private Sub AboutMI_Click(sender As Object, e As EventArgs) Handles AboutMI.Click
-        Dim ab As New AboutUF(Me._Controller.Viewer)
-        ab.ShowDialog()
+        Using ab As New AboutUF(Me._Controller.Viewer)
+            ab.ShowDialog()
+        End Using
     End Sub
 
     Private Sub JumpStartLlbl_Click(sender As Object, e As EventArgs) Handles JumpStartLlbl.Click
@@ -355,10 +356,14 @@ Partial Public Class DalbeTraControl
         ' Paints the splitter gap in two strips. For example, with SplitterDistance 250,
         ' SplitterWidth 4 and a 25-pixel toolbar, this fills x 250, y 0, 4 by 25 in the toolbar
         ' color.
-        e.Graphics.FillRectangle(New SolidBrush(MainTS.BackColor), pos, 0, width, height)
+        Using toolbarBrush As New SolidBrush(MainTS.BackColor)
+            e.Graphics.FillRectangle(toolbarBrush, pos, 0, width, height)
+        End Using
 
         ' The second strip starts at the toolbar height and is as tall as ShadowPnl, in its color.
-        e.Graphics.FillRectangle(New SolidBrush(ShadowPnl.BackColor), pos, height, width, ShadowPnl.Height)
+        Using shadowBrush As New SolidBrush(ShadowPnl.BackColor)
+            e.Graphics.FillRectangle(shadowBrush, pos, height, width, ShadowPnl.Height)
+        End Using
     End Sub
 
 #End Region 'ui
