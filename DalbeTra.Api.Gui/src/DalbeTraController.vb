@@ -91,6 +91,8 @@ Namespace DalbeTra.Api.Gui
                     ' detached under the same condition.
                     If MatchViewer IsNot Nothing Then _
                         RemoveHandler MatchViewer.IdMatchChanged, AddressOf OnViewerIdMatchCanged
+                    If ModelExportViewerExtensions.IsModelExportViewer(Viewer) Then _
+                        RemoveHandler CType(Viewer, XmlSerializable).PropertyChanged, AddressOf ViewerHasModel_Changed
 
                     ' Dispose the autorefresh timer
                     If _AutoRefreshTimer IsNot Nothing Then
@@ -372,6 +374,7 @@ Namespace DalbeTra.Api.Gui
 
         Private Function UIMessageBox(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
             ' UI invoke threadsafe messagebox
+            If SynchronizingObject Is Nothing Then Return MessageBox.Show(text, caption, buttons, icon)
 
             Return UIInvoke(Function() MessageBox.Show(text, caption, buttons, icon), Nothing)
 
@@ -749,7 +752,7 @@ Namespace DalbeTra.Api.Gui
             ' The flag is raised before the worker starts and is cleared only in the completed
             ' handler's Finally block. Cancellation and errors still reset it.
             SetProperty(_IsRestoringProjects, True, NameOf(IsRestoringProjects))
-            restoreWorker.RunWorkerAsync()
+            restoreWorker.RunWorkerAsync(Dispatchers.Select(Function(d) d.SerializedFilePath).ToList)
 
         End Sub
 
@@ -770,7 +773,7 @@ Namespace DalbeTra.Api.Gui
                 Try
                     ' Paths already open are skipped, so a restore after opening the same project
                     ' by hand does not duplicate it.
-                    If Dispatchers.Any(Function(d) d.SerializedFilePath = file) Then Continue For ' Already open
+                    If DirectCast(e.Argument, List(Of String)).Contains(file) Then Continue For ' Already open
 
                     If IO.File.Exists(file) OrElse XmlSerializable.IsSerializationUrl(file) Then FilesToLoad.Add(file)
 
