@@ -916,6 +916,8 @@ Partial Public Class DalbeTraDataControl
         End Try
     End Sub
 
+    Private _LinksMenu As ContextMenu
+
     Private Sub OpenLinks(ByVal linksString As String, ByVal namesString As String)
         Dim urls = GuiUtilities.ParseNamedUrls(linksString, namesString)
 
@@ -928,7 +930,9 @@ Partial Public Class DalbeTraDataControl
         If urls.Count = 1 Then
             Me.DataView.OpenLink(urls(0).Url, isAlt)
         Else
+            If _LinksMenu IsNot Nothing Then _LinksMenu.Dispose()
             Dim menu As New ContextMenu
+            _LinksMenu = menu
             For Each namedUrl In urls
                 Dim mi As New MenuItemHyperlink(namedUrl.Url, namedUrl.Name)
                 AddHandler mi.Click, AddressOf HyperlinkMenuItemClicked
