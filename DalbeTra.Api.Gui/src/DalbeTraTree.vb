@@ -141,6 +141,11 @@ Public Class DalbeTraTree
     Private _FilteredSearch As New TextSearch
 
     Private Sub FilterNodes()
+        If Me.InvokeRequired Then
+            Me.Invoke(Sub() FilterNodes())
+            Exit Sub
+        End If
+
         Try
             Me.BeginUpdate()
             'Start by building the standard tree
@@ -676,10 +681,14 @@ Public Class DalbeTraTree
                 ' Inflate(0, -4) trims 4 px from both top and bottom, so the box is 8 px shorter
                 ' than the node bounds.
                 rect.Inflate(0, -2 * HIGHLIGHT_BOX_VERTICAL_MARGIN)
-                e.Graphics.FillRectangle(New SolidBrush(GetSearchHighlightColor), rect)
+                Using brush As New SolidBrush(GetSearchHighlightColor)
+                    e.Graphics.FillRectangle(brush, rect)
+                End Using
                 ' A border is drawn only when the whole node text is the match.
                 If match.Equals(text) Then
-                    e.Graphics.DrawRectangle(New Pen(SearchMatchColor), rect)
+                    Using pen As New Pen(SearchMatchColor)
+                        e.Graphics.DrawRectangle(pen, rect)
+                    End Using
                 End If
             Next
         End If
