@@ -11,6 +11,7 @@ Namespace DalbeTra.Api.Gui
 Public Class DataGridViewHeaderGroup
     Private WithEvents _Grid As DataGridView
     Private _HeaderGrids As New List(Of DataGridViewHeader)
+    Private _HeaderGroups As New List(Of HeaderGroup)
 
     Private _HeadersSeparator As String = "_"
 
@@ -122,6 +123,7 @@ Public Class DataGridViewHeaderGroup
                         Me._HeaderGrids(i - 1).Columns.Add(dgCol)
 
                         headerColsGrouped(i) = New HeaderGroup(dgCol, key)
+                        Me._HeaderGroups.Add(headerColsGrouped(i))
                     End If
 
                     ' When the lower group was continued rather than created, this adds the same
@@ -148,6 +150,10 @@ Public Class DataGridViewHeaderGroup
     End Sub
 
     Private Sub ClearHeaders()
+        For Each g In Me._HeaderGroups
+            g.Release()
+        Next
+        Me._HeaderGroups.Clear()
         For Each dg In Me._HeaderGrids
             Me.Controls.Remove(dg)
             dg.Dispose()
@@ -171,6 +177,10 @@ Public Class DataGridViewHeaderGroup
         Function GetChildColumns() As List(Of DataGridViewColumn)
             Return Me._ChildColumns.ToList
         End Function
+
+        Sub Release()
+            Me._ChildColumnsGrid = Nothing
+        End Sub
 
         ReadOnly Property Width As Integer
             Get
@@ -251,9 +261,9 @@ Public Class DataGridViewHeaderGroup
 
     Private Sub Grid_ColumnsChanged(sender As Object, e As System.EventArgs) Handles _Grid.ColumnAdded, _Grid.ColumnDisplayIndexChanged, _Grid.ColumnRemoved
         If Me._IsParsingHeaders Then Return
-        ' This cast requires Grid to be a DalbeTraSearchGridView. Changes made while its data
+        ' This check applies only when Grid is a DalbeTraSearchGridView. Changes made while its data
         ' source is changing are skipped, and DataSourceChanged reparses.
-        If CType(Me._Grid, DalbeTraSearchGridView).IsDataSourceChanging Then Return
+        If TypeOf Me._Grid Is DalbeTraSearchGridView AndAlso CType(Me._Grid, DalbeTraSearchGridView).IsDataSourceChanging Then Return
 
         If Me._Grid.Visible AndAlso Me.Visible Then Me.ParseHeaders()
     End Sub
