@@ -128,10 +128,10 @@ Partial Public Class DispatcherControl
     Private Sub SequenceEditorUF_Closed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
         ' Nothing was committed to the object
 
+        Me.DetachSequenceHandlers()
         _EditingSequence = Nothing
         _SequenceEditingForm.Dispose()
         _SequenceEditingForm = Nothing
-        Me.DetachSequenceHandlers()
     End Sub
 
     Private Sub AttachSequenceHandlers()
@@ -145,6 +145,7 @@ Partial Public Class DispatcherControl
         ' never added does nothing.
         If Me._Controller.IsMatchViewer Then RemoveHandler Me._Controller.SelectionViewer.SelectionChanged, AddressOf Me.Append3DSelectionToSequence
         RemoveHandler MainDGV.SelectionChanged, AddressOf Me.AppendGridSelectionToSequence
+        If _EditingSequence IsNot Nothing Then RemoveHandler _EditingSequence.SequenceCommitted, AddressOf SequenceCommited
     End Sub
 
     Private Sub AppendGridSelectionToSequence(sender As Object, e As System.EventArgs)
@@ -549,6 +550,10 @@ Partial Public Class DispatcherControl
                 Dim response As System.Windows.Forms.DialogResult = MessageBox.Show(String.Format("Do you want to execute action '{0}'?", Action.Name), "DalbeTra - Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If response = Windows.Forms.DialogResult.Yes Then
                     Action.ExecuteAction()
+                    iterationsNumber += 1
+                    If countRows > 1 Then
+                        Me.ExecuteUserActionLoop(Action, baseRows, rowIndex + 1, isYesToAll, iterationsNumber)
+                    End If
                 Else
                     Throw New WarningException("User canceled.")
                 End If
