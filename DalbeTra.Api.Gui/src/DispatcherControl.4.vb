@@ -500,7 +500,7 @@ Partial Public Class DispatcherControl
             'DataView.Rowfilter is limited to 32768 chars... But this is also the case for RowFilters as set in a DataGridView and they dont seem to bind the DataView if they exceed the limit.. 
             'Furthermore, SQL (the underlying RDBMS used to modelize the .ACC in IxleRel) cannot have a RowFilter exceeded 30000 characters.
             'And so, the current implementation of DalbeTra, converting the DataView. RowFilters into SQL string, is limited to rowFilters of lower than 30000 
-            If filter.Length > 35000 Then
+            If filter.Length > 30000 Then
                 Throw New ArgumentException("The filter is too long (" & filter.Length & " characters), it cannot be applied. Consider selecting less objects in 3D or creating a simpler ID Match.")
             End If
             ' _IsViewFiltering is True only while the filter is applied, and Finally resets it
