@@ -322,8 +322,9 @@ Partial Public Class DispatcherControl
     End Sub
 
     Private Sub AboutMI_Click(sender As Object, e As EventArgs) Handles AboutMI.Click
-        Dim uf As New AboutUF(_Controller.Viewer)
-        uf.ShowDialog()
+        Using uf As New AboutUF(_Controller.Viewer)
+            uf.ShowDialog()
+        End Using
     End Sub
 
     Private Sub JumpStartLlbl_Click(sender As Object, e As EventArgs) Handles JumpStartLlbl.Click
@@ -484,7 +485,7 @@ Partial Public Class DispatcherControl
         Dim str As String = value.ToString()
         'str might contains vbCrLf and vbTab...
         If New String() {vbTab, vbCrLf, vbLf, vbCr}.Any(Function(s) str.Contains(s)) Then
-            Return String.Format("""{0}""", str)
+            Return String.Format("""{0}""", str.Replace("""", """"""))
         Else
             Return str
         End If
