@@ -202,6 +202,7 @@ Public Class EditSequenceUF
                     _Sequence.Items.RemoveAt(i)
                 End If
             Next
+            Sequence.RefreshSequenceValues(0)
         Catch ex As Exception
             MessageBox.Show("Error deleting rows." & vbCrLf & ex.Message, "DalbeTra Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
