@@ -1,7 +1,7 @@
 Imports System.Runtime.CompilerServices
 
 Namespace DalbeTra.Api.Gui
-Public Module GuiExtensions
+Partial Public Module GuiExtensions
 
 
     ''' <summary>
