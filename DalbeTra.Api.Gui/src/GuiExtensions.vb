@@ -359,7 +359,7 @@ Partial Public Module GuiExtensions
         ' [Width NC pour chaque tabpage][bottom la plus éloignée - height.h] + padding.bottom, ou bien 0 mais une valeur est strictement positive
         Dim bottomPadding = From t As TabPage In TabControl.TabPages
                             From c As Control In t.Controls
-                            Select c.Bottom - t.Height - t.Padding.Bottom + TAB_CONTROL_PAGE_BORDERS
+                            Select c.Bottom - t.Height + t.Padding.Bottom + TAB_CONTROL_PAGE_BORDERS
 
         ' Si tous les contrôles sont rendus visibles, tous les onglets sont chargés.
         ' De même certains onglets peuvent être vides
@@ -368,8 +368,8 @@ Partial Public Module GuiExtensions
         ' Ajouter la padding bottom nécessaire en allongeant le TabControl
         With TabControl
             ' The height changes by the largest overflow over all pages. Example: a control with
-            ' bottom 210 on a page 200 high with bottom padding 3 gives 210 - 200 - 3 + 3 = 10, so
-            ' the control grows by 10. If every page has spare room, the maximum is negative and
+            ' bottom 210 on a page 200 high with bottom padding 3 gives 210 - 200 + 3 + 3 = 16, so
+            ' the control grows by 16. If every page has spare room, the maximum is negative and
             ' the control shrinks by that amount.
             .Height += bottomPadding.Max()
         End With
@@ -532,7 +532,7 @@ Partial Public Module GuiExtensions
             ' Récupération de la valeur contenue à l'injection de la ligne
             Dim sourceObject As Object = row(columnName)
             Dim value As String
-            If sourceObject Is Nothing Then
+            If sourceObject Is Nothing OrElse IsDBNull(sourceObject) Then
                 ' Valeur vide : laisse apparaitre ""
                 value = ""
             ElseIf Not String.IsNullOrEmpty(format) Then
