@@ -23,7 +23,7 @@ Public Module GuiUtilities
         If DefaultName Is Nothing Then
             If Serializable.HasSerializedPath Then DefaultName = Path.GetFileNameWithoutExtension(Serializable.HasSerializedPath)
         End If
-        Using Dialog As New SaveFileDialog() With {.AddExtension = True, .Filter = Filter & "|All Files|*.*" _
+        Using Dialog As New SaveFileDialog() With {.AddExtension = True, .Filter = Filter _
                     , .DefaultExt = DefaultExt _
                     , .FileName = DefaultName}
             If Dialog.ShowDialog() = DialogResult.OK Then
@@ -149,8 +149,8 @@ Public Module GuiUtilities
     Public Function TryConfigureNewProject(ByVal Controller As DalbeTraController) As Boolean
         Try
             Dim node = New SensDispatcher(Controller.Viewer)
-            With New DataNodeConfigurationUF(node)
-                If .ShowDialog() = DialogResult.OK Then
+            Using Dlg As New DataNodeConfigurationUF(node)
+                If Dlg.ShowDialog() = DialogResult.OK Then
                     Controller.Dispatchers.Add(node)
                     Return True
                 Else
@@ -159,7 +159,7 @@ Public Module GuiUtilities
                     node.Dispose()
                     Throw New WarningException("Operation canceled.")
                 End If
-            End With
+            End Using
         Catch ex As WarningException
             MessageBox.Show(ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch ex As Exception
@@ -174,19 +174,21 @@ Public Module GuiUtilities
     ''' </summary>
     ''' <remarks>Takes a parameter so that it is not dependant from the project directly to secure reuse</remarks>
     Public Function PickNewSourceAndConfigure(ByVal SourcesProvider As SensDataSourcesProvider) As SensDataSource
-        With New DataSourceProviderUF(SourcesProvider)
-            If .ShowDialog() = DialogResult.OK Then
-                Dim Creator = CType(.SourcesLbx.SelectedItem, SensDataSourceCreator)
+        Using Provider As New DataSourceProviderUF(SourcesProvider)
+            If Provider.ShowDialog() = DialogResult.OK Then
+                Dim Creator = CType(Provider.SourcesLbx.SelectedItem, SensDataSourceCreator)
                 Dim Source As SensDataSource = Creator.CreateInstance()
-                If New DataSourceConfigurationUF(Source).ShowDialog() = DialogResult.OK Then
-                    Return Source
-                Else
-                    Throw New WarningException("Operation canceled.")
-                End If
+                Using Config As New DataSourceConfigurationUF(Source)
+                    If Config.ShowDialog() = DialogResult.OK Then
+                        Return Source
+                    Else
+                        Throw New WarningException("Operation canceled.")
+                    End If
+                End Using
             Else
                 Throw New WarningException("Operation canceled.")
             End If
-        End With
+        End Using
     End Function
 
     Public Sub TryCreateOpenDirectory(ByVal Directory As String)
@@ -299,7 +301,11 @@ Public Module GuiUtilities
                     End Using
                 Case Else
                     ' The typed text is converted to the input's declared type.
-                    Dim res As String = InputBox(String.Format("Value for missing input '{0}' for transfer", input.Name), "Input", input.Value.ToString())
+                    Dim res As String = InputBox(String.Format("Value for missing input '{0}' for transfer", input.Name), "Input", Convert.ToString(input.Value))
+                    If String.IsNullOrEmpty(res) Then
+                        e.Cancel = True
+                        Return
+                    End If
                     input.Value = CTypeDynamic(res, input.Type)
             End Select
         Next
