@@ -46,5 +46,12 @@ Public Class HelpButton
         End If
     End Sub
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            Me.ToolTip.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class
 End Namespace
