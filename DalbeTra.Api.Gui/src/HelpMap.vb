@@ -12,6 +12,7 @@ Public Module HelpMap
     ''' other value is treated as a page path relative to the versioned root.
     ''' </summary>
     Public Sub HelpMe(parent As Control, Optional topic As String = "")
+        Dim oldCursor As Cursor = parent.Cursor
         Try
             ' The wait cursor covers the launch delay, and Finally restores it whether or not the
             ' help opened.
@@ -26,7 +27,7 @@ Public Module HelpMap
             ' caller.
             MessageBox.Show("No help will come to you: " & ex.Message, "You are on your own", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
-            parent.Cursor = Cursors.Default
+            parent.Cursor = oldCursor
         End Try
     End Sub
 
