@@ -43,6 +43,8 @@ Public Class ICancelEditForm
         Catch ex As Exception
             ' An exception does not set e.Cancel, so the form still closes after this message.
             MessageBox.Show("An error occured while attempting to recover the configuration, edits may be lost." & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            MyBase.OnClosing(e)
         End Try
     End Sub
 
