@@ -78,6 +78,7 @@ Public Class ImageEditingControl
         End Get
         Set(ByVal value As System.Drawing.Image)
             ImagePB.Image = value
+            RaiseEvent ControlValueChanged(Me, New EditingControlValueChangedEventArgs())
             OnValueAssigned(EventArgs.Empty)
         End Set
     End Property
@@ -123,7 +124,12 @@ Public Class ImageEditingControl
             If dlg.ShowDialog = DialogResult.OK Then
                 ' The field receives the raw file bytes, not an Image. The picture box updates
                 ' through the binding, and FieldPropertyChanged then raises ValueAssigned.
-                _Field.Value = IO.File.ReadAllBytes(dlg.FileName)
+                Try
+                    _Field.Value = IO.File.ReadAllBytes(dlg.FileName)
+                    RaiseEvent ControlValueChanged(Me, New EditingControlValueChangedEventArgs())
+                Catch ex As Exception
+                    MessageBox.Show("The image cannot be read: " & ex.Message, "DalbeTra Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                End Try
             End If
         End Using
     End Sub
@@ -132,7 +138,10 @@ Public Class ImageEditingControl
         Try
             ' The clipboard image is converted to bytes so that the field holds the same type as
             ' after Browse. With no image on the clipboard, nothing changes.
-            If Clipboard.ContainsImage Then _Field.Value = New ImageConverter().ConvertTo(Clipboard.GetImage, GetType(Byte()))
+            If Clipboard.ContainsImage Then
+                _Field.Value = New ImageConverter().ConvertTo(Clipboard.GetImage, GetType(Byte()))
+                RaiseEvent ControlValueChanged(Me, New EditingControlValueChangedEventArgs())
+            End If
         Catch ex As Exception
             MessageBox.Show("The image cannot be read: " & ex.Message, "DalbeTra Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
