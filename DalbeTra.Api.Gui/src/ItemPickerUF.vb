@@ -31,7 +31,7 @@ Public Class ItemPickerUF
             Else
                 pu.PropertiesCb.DropDownStyle = ComboBoxStyle.DropDownList
             End If
-            pu.PropertiesCb.DataSource = Items
+            pu.PropertiesCb.DataSource = If(TypeOf Items Is System.Collections.IList, Items, New List(Of T)(Items))
             pu.PropertiesCb.DisplayMember = DisplayMember
             pu._HelpTopic = HelpMapTopic
 
