@@ -88,6 +88,7 @@ Partial Public Class LayoutColorFilterPickerUF
 
     Private Function CheckShowColumnWarning() As Boolean
         Dim f = DirectCast(ColorFiltersCB.SelectedItem, ColorFilter)
+        Dim showWarning As Boolean = False
 
         If f IsNot Nothing Then
             ' Line breaks in the property name are flattened so it reads as one name.
@@ -96,14 +97,15 @@ Partial Public Class LayoutColorFilterPickerUF
                                             "If this is not the desired behaviour it can be overriden for each column to use its own values."
             ' The warning shows when at least one column reads values from a column other than
             ' itself.
-            FilterColumnWarningPnl.Visible = Not _Columns.IsNullOrEmpty() AndAlso _Columns.Any(Function(c) c.Name <> f.FilteredProperty)
+            showWarning = Not _Columns.IsNullOrEmpty() AndAlso _Columns.Any(Function(c) c.Name <> f.FilteredProperty)
+            FilterColumnWarningPnl.Visible = showWarning
         Else
             ' No available color filter
             FilterColumnWarningPnl.Visible = False
         End If
 
         ' Load uses this result to decide whether it may accept on the user's behalf.
-        Return FilterColumnWarningPnl.Visible
+        Return showWarning
     End Function
 
     Private Sub EditFilterBtn_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles EditFilterBtn.LinkClicked
