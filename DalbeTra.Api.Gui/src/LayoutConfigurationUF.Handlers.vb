@@ -257,7 +257,7 @@ Partial Public Class LayoutConfigurationUF
     End Sub
 
     Private Sub SaveViewMI_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveBtn.Click
-        Dim d As New SaveFileDialog With {.AddExtension = True, .Filter = "Component Files|*.bsxc|All Files|*.*", .DefaultExt = ".bsxc", .FileName = "Layout - " & _Layout.Name}
+        Using d As New SaveFileDialog With {.AddExtension = True, .Filter = "Component Files|*.bsxc|All Files|*.*", .DefaultExt = ".bsxc", .FileName = "Layout - " & _Layout.Name}
         If d.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
                 _Layout.SaveAs(d.FileName)
@@ -265,6 +265,7 @@ Partial Public Class LayoutConfigurationUF
                 MessageBox.Show("GridView cannot be saved." & Constants.mnl(2) & "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
+        End Using
     End Sub
 
     Private Sub LoadViewMI_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LoadBtn.Click
