@@ -22,6 +22,11 @@ Namespace DalbeTra.Api.Gui
         ''' <remarks>This method should not be called if you're using the member of the Error property of DataGridView.</remarks>
         Public Overloads Sub SetError(control As Control, value As String)
 
+            If String.IsNullOrEmpty(value) Then
+                MyBase.SetError(control, value)
+                Return
+            End If
+
             'split the text in words
             Dim tWords = Split(value, " ")
             Dim tline = ""
