@@ -340,7 +340,8 @@ Public Class ParametersConfigConfigurationUF
             ConfigurationsDG.ClearSelection()
             ' The dragged configuration was already moved to the row under the mouse during
             ' DragOver, so selecting that row keeps the dragged item highlighted.
-            ConfigurationsDG.Rows(GetHoverRowIndex()).Selected = True
+            Dim HoverRowIndex As Integer = GetHoverRowIndex()
+            If HoverRowIndex >= 0 AndAlso HoverRowIndex <> ConfigurationsDG.NewRowIndex Then ConfigurationsDG.Rows(HoverRowIndex).Selected = True
 
         End If
 
