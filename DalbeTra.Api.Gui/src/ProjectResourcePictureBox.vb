@@ -66,7 +66,12 @@ Public Class ProjectResourcePictureBox
 #Region "Handle changes"
 
     Private Sub Node_ImagesChanged(sender As Object, e As ComponentModel.ListChangedEventArgs)
-        ' A negative index, such as on a list reset, points at no item to check.
+        ' A reset or a deletion leaves no item to check at the index, so the image is fetched again.
+        If e.ListChangedType = ListChangedType.Reset OrElse e.ListChangedType = ListChangedType.ItemDeleted Then
+            FetchResourceImage()
+            Return
+        End If
+        ' A negative index points at no item to check.
         If e.NewIndex < 0 Then Return
         ' Only changes to the image this box shows cause a refresh.
         If _Node.Images(e.NewIndex).ImageId <> _ResourceId Then Return
@@ -87,6 +92,7 @@ Public Class ProjectResourcePictureBox
     End Sub
 
     Protected Overrides Sub OnClick(e As EventArgs)
+        MyBase.OnClick(e)
         ' With no resource, a click goes straight to the picker. Otherwise the menu opens at the
         ' cursor.
         If _ResourceId = Guid.Empty Then
