@@ -121,7 +121,7 @@ Public Class RowFilterBuilder
                                     template = "[{0}]='{1}'"
                             End Select
                             If rf <> "" Then rf &= " OR "
-                            rf &= String.Format(template, column.ColumnName, SearchValue)
+                            rf &= String.Format(template, column.ColumnName, value)
                         Next
                 End Select
         End Select
