@@ -44,7 +44,7 @@ Namespace DalbeTra.Api.Gui
             ' call carries it. If no event follows, it stays stored until the next event or the
             ' next call.
             _EventId = EventId
-            GetRowFilterBuilder(view).SetColumnValuesFilter(columnName, values, True)
+            GetRowFilterBuilder(view).SetColumnValuesFilter(columnName, values, included)
         End Sub
         Public Sub RemoveColumnValuesFilter(View As SensDataView, columnName As String, EventId As Guid)
             _EventId = EventId
