@@ -58,7 +58,7 @@ Public Class SharingResultUF
       ' %0D%0A is an encoded line break, so the address sits on its own line below "Take a look:".
       mailto = "mailto:" + String.Format("?Subject={0} Shared a Report on BIMWatcher",
                                          LicenceHolder.Holder.LicensedUser) +
-               String.Format("&Body=Take a look:%0D%0A{0}", UrlTB.Text)
+               String.Format("&Body=Take a look:%0D%0A{0}", Uri.EscapeDataString(UrlTB.Text))
       Process.Start(mailto)
       If My.Settings.SHARING_CLOSE_AFTER_ACTION Then
         DelayedClose()
@@ -93,10 +93,16 @@ Public Class SharingResultUF
   ' Add a little delay.
   Private Sub DelayedClose()
     Me.Cursor = Cursors.WaitCursor
-    Threading.Thread.Sleep(1000)
-    Me.Close()
-    ' After Dispose the window cannot be shown again.
-    Me.Dispose()
+    Dim closeTimer As New Windows.Forms.Timer With {.Interval = 1000}
+    AddHandler closeTimer.Tick, Sub(s, ev)
+                                  closeTimer.Stop()
+                                  closeTimer.Dispose()
+                                  If Me.IsDisposed Then Return
+                                  Me.Close()
+                                  ' After Dispose the window cannot be shown again.
+                                  Me.Dispose()
+                                End Sub
+    closeTimer.Start()
   End Sub
 
 End Class
