@@ -11,6 +11,7 @@ Partial Public Class SourceAuthenticationPicker
 
 
     Public Sub BindSource(ByVal Source As SensDataSource)
+        _Source = Nothing
         SetAllowedValues(Source.SupportedAuthenticationModes().Select(Function(m) m.Name))
         SetValues(Source.EnabledAuthenticationModes.Select(Function(m) m.Name))
         ' Assigned last so the stickers added above don't re-add already enabled modes to the
@@ -41,7 +42,9 @@ Partial Public Class SourceAuthenticationPicker
     Public Sub SetValues(ByVal Values As IEnumerable(Of String))
         ' Each removal raises OnControlRemoved, so once bound, clearing also disables the matching
         ' modes on the source.
+        Dim oldControls = Controls.OfType(Of Control)().ToList()
         Controls.Clear()
+        oldControls.ForEach(Sub(c) c.Dispose())
         Values.ToList.ForEach(Sub(v) AddValue(v))
     End Sub
     Public Sub AddValue(ByVal Value As String)
@@ -53,16 +56,16 @@ Partial Public Class SourceAuthenticationPicker
         MyBase.OnControlAdded(e)
         If Not _Source Is Nothing AndAlso TypeOf e.Control Is Sticker Then
             Dim sticker = DirectCast(e.Control, Sticker)
-            ' Each added sticker enables the supported mode whose name equals its label.
-            _Source.EnabledAuthenticationModes.Add(_Source.SupportedAuthenticationModes.First(Function(m) m.Name = sticker.Label))
+            ' Each added sticker enables the supported mode whose name matches its label, ignoring case.
+            _Source.EnabledAuthenticationModes.Add(_Source.SupportedAuthenticationModes.First(Function(m) String.Equals(m.Name, sticker.Label, StringComparison.InvariantCultureIgnoreCase)))
         End If
     End Sub
     Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
         MyBase.OnControlRemoved(e)
         If Not _Source Is Nothing AndAlso TypeOf e.Control Is Sticker Then
             Dim sticker = DirectCast(e.Control, Sticker)
-            ' Removing a sticker disables the enabled mode with the same name.
-            _Source.EnabledAuthenticationModes.Remove(_Source.EnabledAuthenticationModes.First(Function(m) m.Name = sticker.Label))
+            ' Removing a sticker disables the enabled mode with the same name, ignoring case.
+            _Source.EnabledAuthenticationModes.Remove(_Source.EnabledAuthenticationModes.First(Function(m) String.Equals(m.Name, sticker.Label, StringComparison.InvariantCultureIgnoreCase)))
         End If
     End Sub
     Public Function GetValues() As IEnumerable(Of String)
