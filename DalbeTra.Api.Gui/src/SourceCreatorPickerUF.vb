@@ -23,7 +23,7 @@ Public Class SourceCreatorPickerUF
         Dim ContentSize As New Size(CONTENT_WIDTH, CONTENT_HEIGHT)
         Dim ContentMargin As New Padding(MARGIN)
         Dim n As Integer = 1
-        Using sotxtFont As New Font("Microsoft Sans Serif", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+        Dim sotxtFont As New Font("Microsoft Sans Serif", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             For Each sdsc As SensDataSourceCreator In SourceCreators
                 Dim sb As New Button
                 With sb
@@ -47,7 +47,6 @@ Public Class SourceCreatorPickerUF
                 Me.SourceFPnl.Controls.Add(sb)
                 n += 1
             Next
-        End Using
 
         ' The designer text holds a {0} placeholder, filled with the file name only.
         Me.Label1.Text = String.Format(Me.Label1.Text, Path.GetFileName(FileName))
