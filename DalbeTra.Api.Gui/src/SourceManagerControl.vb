@@ -988,7 +988,7 @@ Partial Public Class SourceManagerControl
 
     Private Sub Manager_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _SourceTree.DragDrop
         Dim receiver As SensDispatcher = Nothing
-        Dim node = _SourceTree.GetNodeAt(Me.PointToClient(Control.MousePosition))
+        Dim node = _SourceTree.GetNodeAt(_SourceTree.PointToClient(New Point(e.X, e.Y)))
         ' GetNodeAt returns a plain TreeNode. Only a DalbeTraTreeNode supplies a receiving
         ' project, and a drop off any node passes Nothing.
         If node IsNot Nothing AndAlso TypeOf (node) Is DalbeTraTreeNode Then
