@@ -21,9 +21,11 @@ Public Class Sticker
         MyBase.OnPaintBackground(e)
         ' DrawRectangle spans width plus one pixel, so subtracting one keeps the border inside the
         ' control; the designer's Padding of 1 leaves that ring unpainted by the panel.
-        e.Graphics.DrawRectangle(New Pen(Me.BorderColor, 1), _
-                                 Me.ClientRectangle.X, Me.ClientRectangle.Y, _
-                                 Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+        Using borderPen As New Pen(Me.BorderColor, 1)
+            e.Graphics.DrawRectangle(borderPen, _
+                                     Me.ClientRectangle.X, Me.ClientRectangle.Y, _
+                                     Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+        End Using
     End Sub
 
 
