@@ -46,7 +46,7 @@ Namespace DalbeTra.Api.Gui
         End Set
     End Property
     Private _ShadowBandWidth As Integer = 1
-    <Category("Tiles")> <DefaultValue(10)> <Description("The width of gradient bands in the shadow")> _
+    <Category("Tiles")> <DefaultValue(1)> <Description("The width of gradient bands in the shadow")> _
     Public Property ShadowBandWidth() As Integer
         Get
             Return _ShadowBandWidth
@@ -203,6 +203,7 @@ Namespace DalbeTra.Api.Gui
                 Next
             Next
         End If
+        PenBackground.Dispose()
     End Sub
 #End Region ' PROTECTED METHODS
 
