@@ -15,7 +15,9 @@ Namespace DalbeTra.Api.Gui
         ''' </summary>
         Public Sub UpdateTabTree()
             'Clear
+            Dim oldNodes = Me.Nodes.Cast(Of TreeNode)().ToArray()
             Me.Nodes.Clear()
+            DisposeNodeFonts(oldNodes)
 
             ' Remembers the node for the currently selected tab so that selection survives the
             ' rebuild.
@@ -77,6 +79,13 @@ Namespace DalbeTra.Api.Gui
                     End If
                 End If
             End If
+        End Sub
+
+        Private Sub DisposeNodeFonts(nodeCollection As IEnumerable)
+            For Each node As TreeNode In nodeCollection
+                If node.NodeFont IsNot Nothing Then node.NodeFont.Dispose()
+                DisposeNodeFonts(node.Nodes)
+            Next
         End Sub
 
 #Region "Linked Tab Control"
