@@ -55,6 +55,7 @@ Namespace DalbeTra.Api.Gui
                     ' StartIndex lines up with Text.
                     geo_start += toCalc.Length
                     toCalc = word
+                    fitSize = TextRenderer.MeasureText(g, word, font, bounds.Size, flags)
                 Else
                     fitSize = s
                     toCalc += word
