@@ -118,9 +118,11 @@ Namespace DalbeTra.Api.Gui
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
-            ' Example with the defaults and a clip rectangle at X=0, Bottom=22, Width=23: the band
+            ' Example with the defaults and an item of Height=22, Width=23: the band
             ' is at x=4, y=22-4-2=16, width 23-2*4=15, height 4.
-            e.Graphics.FillRectangle(New SolidBrush(Color), New Rectangle(CInt((e.ClipRectangle.X + ColorBandSideMargin)), CInt((e.ClipRectangle.Bottom - ColorBandHeight - ColorBandBottomMargin)), CInt((e.ClipRectangle.Width - (2 * ColorBandSideMargin))), ColorBandHeight))
+            Using brush As New SolidBrush(Color)
+                e.Graphics.FillRectangle(brush, New Rectangle(CInt(ColorBandSideMargin), CInt((Me.Height - ColorBandHeight - ColorBandBottomMargin)), CInt((Me.Width - (2 * ColorBandSideMargin))), ColorBandHeight))
+            End Using
         End Sub
 
         Public Property ShareColors As Boolean = True
