@@ -161,7 +161,7 @@ Public Class TransferConfigurationUF
     End Sub
 
     Private Sub SaveBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBtn.Click
-        Dim sfd As New SaveFileDialog With {
+        Using sfd As New SaveFileDialog With {
             .AddExtension = True,
             .Filter = "Component Files|*.bsxc|All Files|*.*",
             .DefaultExt = ".bsxc",
@@ -174,6 +174,7 @@ Public Class TransferConfigurationUF
                                 "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
+        End Using
     End Sub
 
     Private Sub ImportExportBtn_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportExportBtn.DropDownOpened
