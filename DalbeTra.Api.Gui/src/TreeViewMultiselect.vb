@@ -90,6 +90,7 @@ Namespace DalbeTra.Api.Gui
                     End If
                 Case Keys.Shift
                     Dim addList As New Queue(Of TreeNode)
+                    If _FirstNode Is Nothing Then _FirstNode = ToNode
                     Dim currNode = _FirstNode
                     Dim toNde = ToNode
                     Dim IsAC = ToNode.IsAncestorOrSelf(_FirstNode)
