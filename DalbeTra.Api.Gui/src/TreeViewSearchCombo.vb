@@ -184,6 +184,9 @@ Public Class TreeViewSearchComboControlHost
         Me._ColumnName = ColumnName
         Me._MaxItems = maxItems
         If Me._ValuesHash = Me.ComputeValuesHash() Then Return
+        ' Reset so the new cache can be loaded into the tree again. Until it arrives nothing is loaded.
+        Me._NodesCache = Nothing
+        Me._FullyLoaded = False
 
         ' ReadWrite Data on UI Thread (not thread-safe)
         Try
@@ -209,11 +212,9 @@ Public Class TreeViewSearchComboControlHost
         Dim hasFilters As Boolean = clvFilter IsNot Nothing AndAlso clvFilter.HasValues
         Me._ColumnValues = Me._View.ColumnDistinctStringValues(Me._ColumnName)
         Dim activeValues As List(Of String) = Me._View.ColumnDistinctActiveStringValues(Me._ColumnName)
-        ' Reset so the new cache can be loaded into the tree again.
-        Me._FullyLoaded = False
 
         ' Set up structure to receive values on UI thread 
-        Me._NodesCache = New List(Of NodeCache)
+        Dim nodes As New List(Of NodeCache)
         Dim orphanCount As Integer = 0
         For Each value As String In Me._ColumnValues
             Dim node As New NodeCache With {
@@ -223,19 +224,21 @@ Public Class TreeViewSearchComboControlHost
             If activeValues.Contains(value) = False Then
                 node.Filtered = True
                 orphanCount += 1
-                Me._NodesCache.Add(node)
+                nodes.Add(node)
             Else
                 ' Insert non-filtered value before filtered values
-                Me._NodesCache.Insert(Me._NodesCache.Count - orphanCount, node)
+                nodes.Insert(nodes.Count - orphanCount, node)
             End If
 
         Next
+        e.Result = nodes
     End Sub
 
     ' Executed on UI thread
     Private Sub LoadValuesCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         Try
             If e.Error Is Nothing AndAlso Not e.Cancelled Then
+                Me._NodesCache = DirectCast(e.Result, List(Of NodeCache))
                 Me.LoadValuesInTree(Me._MaxItems)
             Else
                 ' Dropping the cache makes LoadMoreValues do nothing until the next successful
@@ -271,7 +274,7 @@ Public Class TreeViewSearchComboControlHost
             Me.TreeView.BeginUpdate()
             ' Rebuilds from scratch each call, so earlier nodes are re-added rather than appended.
             Me.TreeView.ClearNodes()
-            Me.SearchValue = ""
+            Me.TreeView.SearchValue = ""
             Me.ComboControl.SetStatus("Loading...")
 
             Dim i = 0
@@ -290,6 +293,7 @@ Public Class TreeViewSearchComboControlHost
             Me._FullyLoaded = True
             Me.ComboControl.SetStatus("All Loaded", True, True)
         Finally
+            Me.TreeView.SearchValue = Me.SearchValue
             Me.TreeView.EndUpdate()
         End Try
     End Sub
