@@ -202,7 +202,9 @@ Namespace DalbeTra.Api.Gui
             End If
 
             'Background
-            e.Graphics.FillRectangle(New SolidBrush(nodeBackColor), e.Bounds)
+            Using backBrush As New SolidBrush(nodeBackColor)
+                e.Graphics.FillRectangle(backBrush, e.Bounds)
+            End Using
 
             'Text
             TextRenderer.DrawText(e.Graphics, e.Node.Text,
@@ -248,6 +250,7 @@ Namespace DalbeTra.Api.Gui
                               CInt(e.Bounds.Y + (e.Bounds.Height - glyph.Width) / 2),
                               glyph.Width, glyph.Width)
                 e.Graphics.DrawImage(glyph, rglyph)
+                glyph.Dispose()
             End If
 
             'Highlight
@@ -261,8 +264,10 @@ Namespace DalbeTra.Api.Gui
         Protected Sub PaintHighlight(e As DrawTreeNodeEventArgs, Color As Color)
             ' The bar sits at the row's left edge, inset top and bottom by the offset. Example:
             ' row 35 and offset 4 give a bar 27 tall.
-            e.Graphics.FillRectangle(New SolidBrush(Color), New Rectangle(e.Bounds.X, e.Bounds.Y + HighlightVerticalOffset,
-                                                                            HighlightWidth, e.Bounds.Height - 2 * HighlightVerticalOffset))
+            Using highlightBrush As New SolidBrush(Color)
+                e.Graphics.FillRectangle(highlightBrush, New Rectangle(e.Bounds.X, e.Bounds.Y + HighlightVerticalOffset,
+                                                                        HighlightWidth, e.Bounds.Height - 2 * HighlightVerticalOffset))
+            End Using
         End Sub
 
         'Obtains images of nodes
