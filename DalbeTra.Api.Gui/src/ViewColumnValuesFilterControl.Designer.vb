@@ -47,7 +47,7 @@ Partial Class ViewColumnValuesFilterControl
         Me.Tylt.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.Tylt.Controls.Add(Me.TreeView, 0, 2)
         Me.Tylt.Controls.Add(Me.OKBtn, 3, 4)
-        Me.Tylt.Controls.Add(Me.SearchToggleBtn, 5, 0)
+        Me.Tylt.Controls.Add(Me.SearchToggleBtn, 4, 0)
         Me.Tylt.Controls.Add(Me.SelectResultBtn, 2, 0)
         Me.Tylt.Controls.Add(Me.UncheckAllBtn, 1, 0)
         Me.Tylt.Controls.Add(Me.CheckAllBtn, 0, 0)
