@@ -115,11 +115,12 @@ Namespace DalbeTra.Api.Gui
 					For Each index As Integer In SelectedIndexes
 						' Each moved record becomes a new DataRow with copied values. The old
 						' DataRow object is discarded, and the new row's state is Added.
-						Dim oldRow As DataRow = tbl.Rows(index)
+						Dim oldRow As DataRow = DirectCast(Rows(index).DataBoundItem, DataRowView).Row
+						Dim targetRow As DataRow = DirectCast(Rows(index + ToStep).DataBoundItem, DataRowView).Row
 						Dim newRow = tbl.NewRow()
 						newRow.ItemArray = oldRow.ItemArray
 						tbl.Rows.Remove(oldRow)
-						tbl.Rows.InsertAt(newRow, index + ToStep)
+						tbl.Rows.InsertAt(newRow, tbl.Rows.IndexOf(targetRow) + If(ToStep > 0, 1, 0))
 					Next
 				End If
 
@@ -172,7 +173,7 @@ Namespace DalbeTra.Api.Gui
 			If RowIndex < FirstDisplayedScrollingRowIndex + MarginTop Then
 				FirstDisplayedScrollingRowIndex = Math.Max(RowIndex - MarginTop, 0)
 			ElseIf RowIndex > FirstDisplayedScrollingRowIndex + visibleRowCount - MarginTop Then
-				FirstDisplayedScrollingRowIndex = Math.Min(RowIndex - visibleRowCount + MarginTop, RowCount)
+				FirstDisplayedScrollingRowIndex = Math.Min(RowIndex - visibleRowCount + MarginTop, RowCount - 1)
 			End If
 		End Sub
 
@@ -193,7 +194,7 @@ Namespace DalbeTra.Api.Gui
 		Public Function CanMoveSelectedRows([Step] As Integer) As Integer
 			If [Step] = 0 Then Return 0 'Can't move
 
-			If NewRowIndex > 0 AndAlso Rows(NewRowIndex).Selected Then Return 0 'Can't move rows to the bottom if there is a selected row on new row index
+			If NewRowIndex > -1 AndAlso Rows(NewRowIndex).Selected Then Return 0 'Can't move rows to the bottom if there is a selected row on new row index
 
 			Select Case ManualSort
 				Case DataGridViewManualSortMode.SingleRow
@@ -230,7 +231,7 @@ Namespace DalbeTra.Api.Gui
 			'Clear seletion when clicking nowhere (white field below last row)
 			MyBase.OnMouseClick(e)
 
-			If HitTest(e.X, e.Y) Is HitTestInfo.Nowhere Then
+			If HitTest(e.X, e.Y).Type = DataGridViewHitTestType.None Then
 				ClearSelection()
 			End If
 		End Sub
