@@ -170,6 +170,12 @@ Public Class P6WSDataSourceProjectPickerUF
         Return String.Join("  |  ", attributes)
     End Function
 
+    Private Sub P6WSDataSourceProjectPickerUF_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If projectNodesFont IsNot Nothing Then
+            projectNodesFont.Dispose()
+        End If
+    End Sub
+
     Private Sub P6WSDataSourceProjectPickerUF_HelpRequested(sender As Object, e As EventArgs) Handles Me.HelpRequested, FiltersHelpBtn.LinkClicked
         HelpMap.HelpMe(Me, "ProjectFilters.html")
     End Sub
