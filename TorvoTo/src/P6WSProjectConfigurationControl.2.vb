@@ -20,6 +20,7 @@ Partial Public Class P6WSProjectConfigurationControl
     End Sub
 
     Private Sub ParentTableBtn_Click(sender As Object, e As EventArgs) Handles ParentTableBtn.Click
+        If ProjectLst.SelectedItem Is Nothing Then Exit Sub
         Dim ProjectId As Integer = CType(ProjectLst.SelectedItem, Project).ObjectId
         Dim projectName As String = CType(ProjectLst.SelectedItem, Project).Name
 
