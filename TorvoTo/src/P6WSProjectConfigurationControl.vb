@@ -135,13 +135,15 @@ Public Class P6WSProjectConfigurationControl
             ' Then remove selected fields from tree
             For Each selectedField In _ProjectView.FieldsFilter
                 ' Find with searchAllChildren True matches Name at every level, category nodes
-                ' included. Any node named like a selected field is removed, for example a
-                ' user-defined field whose title equals that name. This pass goes by name only,
-                ' whereas the Contains check above goes by PrimaveraField equality.
+                ' included. Only field nodes of the selected field's own service are removed.
+                ' This pass goes by name and service, whereas the Contains check above goes by
+                ' PrimaveraField equality.
                 Dim t = AvailableFieldsTree.Nodes.Find(selectedField.WebServiceName, True)
                 If t IsNot Nothing Then
                     For Each tn As TreeNode In t
-                        tn.Remove()
+                        If TypeOf tn.Tag Is PrimaveraField AndAlso CType(tn.Tag, PrimaveraField).ReferenceService = selectedField.ReferenceService Then
+                            tn.Remove()
+                        End If
                     Next
                 End If
             Next
@@ -547,7 +549,7 @@ Public Class P6WSProjectConfigurationControl
             ' Reselects the field at its new row so repeated clicks keep moving the same field.
             SelectedFieldsListbox.SelectedItem = field
         Catch ex As Exception
-            MessageBox.Show("Fields cannot be reordered." & vbCrLf & ex.Message, "DalbeTra Error", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Error)
+            MessageBox.Show("Fields cannot be reordered." & vbCrLf & ex.Message, "DalbeTra Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -571,7 +573,7 @@ Public Class P6WSProjectConfigurationControl
 
             SelectedFieldsListbox.SelectedItem = field
         Catch ex As Exception
-            MessageBox.Show("Fields cannot be reordered." & vbCrLf & ex.Message, "DalbeTra Error", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Error)
+            MessageBox.Show("Fields cannot be reordered." & vbCrLf & ex.Message, "DalbeTra Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
