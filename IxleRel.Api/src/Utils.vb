@@ -6,9 +6,9 @@ Imports System.Xml
 Public Module Utils
 
     Public Function FileContent(filepath As String) As String
-        ' FileStream(path, FileMode) opens with read-write access, so the caller needs write
-        ' permission even to read. A missing file throws.
-        Using stream As New FileStream(filepath, FileMode.Open)
+        ' The file is opened for reading only and shared with other readers and writers, so no
+        ' write permission is needed. A missing file throws.
+        Using stream As New FileStream(filepath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             Using reader As New StreamReader(stream)
                 Return reader.ReadToEnd()
             End Using
