@@ -203,6 +203,7 @@ Public Class TextDataView
 
         Dim tempTable As New DataTable
         Dim lineNumber As Integer
+        Dim remainingFields As New List(Of String())
 
         'We parse the first lines to get column and type
         Using parser = New TextFieldParser(filepath)
@@ -232,7 +233,7 @@ Public Class TextDataView
                 tempTable.Rows.Add(headerFields)
             End If
 
-            ' Only the first _RowsToScan lines (10) feed type detection. With headers that is ten
+            ' Only the first _RowsToScan lines (10) pick the types; later lines can only force String. With headers that is ten
             ' data rows; without headers the first line counts as one of them.
             While Not parser.EndOfData AndAlso lineNumber < _RowsToScan
                 Dim fields = parser.ReadFields
@@ -245,6 +246,11 @@ Public Class TextDataView
                 End If
                 tempTable.Rows.Add(fields)
                 lineNumber += 1
+            End While
+
+            ' The remaining lines are kept so the detected types can be checked against every row.
+            While Not parser.EndOfData
+                remainingFields.Add(parser.ReadFields())
             End While
 
         End Using
@@ -303,6 +309,9 @@ Public Class TextDataView
             End If
 
             If bestType Is Nothing Then
+                bestType = GetType(String)
+            End If
+            If bestType IsNot GetType(String) AndAlso remainingFields.Any(Function(f) col.Ordinal < f.Length AndAlso Not String.IsNullOrEmpty(f(col.Ordinal)) AndAlso Not FitsColumnType(f(col.Ordinal), bestType, table.Locale)) Then
                 bestType = GetType(String)
             End If
             table.Columns.Add(col.ColumnName, bestType)
@@ -452,17 +461,30 @@ Public Class TextDataView
     End Sub
 
     ''' <summary>
-    ''' Quotes are doubled, then the value is wrapped if it holds a comma, semicolon, quote or line
-    ''' feed. Example: a"b,c becomes "a""b,c".
+    ''' When TextQualified is set, quotes are doubled, then the value is wrapped if it holds a comma,
+    ''' semicolon, quote, line feed or the delimiter. Example: a"b,c becomes "a""b,c".
     ''' </summary>
     Private Function EscapeString(value As String) As String
+        If Not TextQualified Then Return value
         If value.Contains(QUOTE) Then
             value = value.Replace(QUOTE, DOUBLE_QUOTE)
         End If
-        If (value.IndexOfAny(CHAR_TO_QUOTE) > -1) Then
+        If (value.IndexOfAny(CHAR_TO_QUOTE) > -1) OrElse value.Contains(Delimiter) Then
             value = (QUOTE & value) + QUOTE
         End If
         Return value
+    End Function
+
+    Private Function FitsColumnType(value As String, destType As Type, provider As IFormatProvider) As Boolean
+        If destType Is GetType(Date) Then
+            Return Date.TryParse(value, Nothing) OrElse Date.TryParseExact(value, Me.DateFormat, Nothing, DateTimeStyles.None, Nothing)
+        End If
+        Try
+            Convert.ChangeType(value, destType, provider)
+            Return True
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException OrElse TypeOf ex Is InvalidCastException
+            Return False
+        End Try
     End Function
 
     Public Overrides Function GetAllowedValues(ColumnName As String, Context As EditingContext) As List(Of FieldAllowedValue)
