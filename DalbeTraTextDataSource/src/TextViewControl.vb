@@ -40,7 +40,7 @@ Public Class TextViewControl
         DateFormatCB.Items.AddRange(DateUtils.DateTextFormats)
         ' A saved format missing from the preset list is added so it still appears in the
         ' drop-down.
-        If Not String.IsNullOrEmpty(_View.DateFormat) Then DateFormatCB.Items.Add(_View.DateFormat)
+        If Not String.IsNullOrEmpty(_View.DateFormat) AndAlso Not DateFormatCB.Items.Contains(_View.DateFormat) Then DateFormatCB.Items.Add(_View.DateFormat)
         DateFormatCB.Text = _View.DateFormat
         GuiUtils.Bind(DateFormatCB, "Text", _View, "DateFormat", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
 
