@@ -41,6 +41,7 @@ Public NotInheritable Class SplashScreenUF
         Dim theIconPen = If(DesktopBounds.Contains(Control.MousePosition), If(theCloseRect.Contains(Me.PointToClient(Control.MousePosition)), New Pen(Color.Teal, 2), Pens.Teal), Pens.LightGray)
         e.Graphics.DrawLine(theIconPen, theCloseRect.Location, theCloseRect.BottomRight)
         e.Graphics.DrawLine(theIconPen, theCloseRect.BottomLeft, theCloseRect.TopRight)
+        If theIconPen IsNot Pens.Teal AndAlso theIconPen IsNot Pens.LightGray Then theIconPen.Dispose()
 
     End Sub
 
@@ -48,7 +49,9 @@ Public NotInheritable Class SplashScreenUF
     Private Sub PaintString(ByVal graphics As System.Drawing.Graphics, ByVal refLabel As Label, Optional ByVal LabelText As String = "")
         ' Empty assembly info falls back to the designer text.
         If String.IsNullOrEmpty(LabelText) Then LabelText = refLabel.Text
-        graphics.DrawString(LabelText, refLabel.Font, New SolidBrush(refLabel.ForeColor), refLabel.Location)
+        Using theBrush As New SolidBrush(refLabel.ForeColor)
+            graphics.DrawString(LabelText, refLabel.Font, theBrush, refLabel.Location)
+        End Using
     End Sub
 
     ' Mouse handling to close or move the form
