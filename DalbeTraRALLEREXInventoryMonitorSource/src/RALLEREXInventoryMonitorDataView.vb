@@ -165,9 +165,9 @@ Public Class RALLEREXInventoryMonitorDataView
         ' actionedSince is always sent. It is left empty when FilterByDate is off.
         result &= "&actionedSince="
         If Me.FilterByDate Then
-            ' The "/" in a custom format is replaced by the current culture's date separator, so
-            ' the text sent depends on the machine's regional settings.
-            result &= Me.DateFilter.ToString("dd/MM/yyyy HH:mm:ss")
+            ' The invariant culture keeps "/" as the date separator, so the text sent does not
+            ' depend on the machine's regional settings.
+            result &= Me.DateFilter.ToString("dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         If Projects.Count > 0 Then
