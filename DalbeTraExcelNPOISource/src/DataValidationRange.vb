@@ -26,13 +26,16 @@ Public Class DataValidationRange
         SheetName = refSheet.SheetName
       Case 2
         SheetName = sPart(0)
+        If SheetName.Length >= 2 AndAlso SheetName.StartsWith("'") AndAlso SheetName.EndsWith("'") Then
+          SheetName = SheetName.Substring(1, SheetName.Length - 2).Replace("''", "'")
+        End If
         rangeExpr = sPart(1)
       Case Else
         Throw New ArgumentException($"Address '{address}' is not valid for data validation.", address)
     End Select
     Dim rangeCl() As String = rangeExpr.Split(":")
     Dim firstRef As New CellReference(rangeCl(0))
-    Dim lastRef As New CellReference(rangeCl(1))
+    Dim lastRef As New CellReference(rangeCl(rangeCl.Length - 1))
     ' Corners are normalised, so "B5:A1" gives rows 0 to 4 and columns 0 to 1.
     MyBase.FirstRow = Math.Min(firstRef.Row, lastRef.Row)
     MyBase.LastRow = Math.Max(firstRef.Row, lastRef.Row)
