@@ -31,9 +31,9 @@ Public Class ExcelColumnMapping
 
     Dim cl As ICell
     If HasHeader Then
-      cl = sheet.GetRow(StartRowIndex - HeadersOffset).GetCell(_SheetColumnIndex)
+      cl = sheet.GetRow(StartRowIndex - HeadersOffset)?.GetCell(_SheetColumnIndex)
     Else
-      cl = sheet.GetRow(StartRowIndex).GetCell(_SheetColumnIndex)
+      cl = sheet.GetRow(StartRowIndex)?.GetCell(_SheetColumnIndex)
     End If
 
     Dim sColumnName As String
