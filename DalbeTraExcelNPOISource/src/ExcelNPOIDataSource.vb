@@ -272,11 +272,12 @@ Public Class ExcelNPOIDataSource
     End Sub
 
     Private Function WaitForFile(path As String, mode As Io.FileMode, access As Io.FileAccess, share As Io.FileShare, timeout As System.TimeSpan) As Io.FileStream
-        Dim starttime = Now.TimeOfDay
+        Dim starttime = Now
         ' Only IOException is retried. Any other exception escapes at once.
-        While (Now.TimeOfDay - starttime < timeout)
+        While (Now - starttime < timeout)
+            Dim s As Io.FileStream = Nothing
             Try
-                Dim s As New Io.FileStream(path, mode, access, share)
+                s = New Io.FileStream(path, mode, access, share)
                 ' Excel 2007 does not lock the file if opening is sufficient,
                 ' reading a byte catches some cases where a write access test is needed
                 s.ReadByte()
@@ -284,6 +285,7 @@ Public Class ExcelNPOIDataSource
                 s.Seek(0, Io.SeekOrigin.Begin)
                 Return s
             Catch ex As Io.IOException
+                If s IsNot Nothing Then s.Dispose()
                 Threading.Thread.Sleep(50)
             End Try
         End While
@@ -432,6 +434,8 @@ Public Class ExcelNPOIDataSource
         If _FileListener IsNot Nothing Then
             RemoveHandler _FileListener.Renamed, AddressOf Workbook_Renamed
             RemoveHandler _FileListener.Changed, AddressOf Workbook_Changed
+            _FileListener.EnableRaisingEvents = False
+            _FileListener.Dispose()
             _FileListener = Nothing
         End If
     End Sub
@@ -442,7 +446,7 @@ Public Class ExcelNPOIDataSource
 
     Private Sub Workbook_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
         ' Ignores the change events caused by SaveWorkbook.
-        If _IsSaving Then Return
+        If _IsSaving OrElse Not HasExternalChanges() Then Return
         OnDataChanged(New DataChangedEventArgs(Now, DataChangeType.Global, DataChangeRefreshType.AutoRefresh, Nothing, Nothing))
     End Sub
 
