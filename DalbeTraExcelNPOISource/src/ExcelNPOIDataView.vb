@@ -360,7 +360,7 @@ Public Class ExcelNPOIDataView
                 ' The first character of the expression is dropped and the rest is parsed as a
                 ' cell reference.
                 Dim cRef As New CellReference(Mid(e.Expression, 2))
-                e.Result = ParentSource.Workbook.GetSheet(cRef.SheetName)?.GetRow(cRef.Row)?.GetCell(cRef.Col).Text
+                e.Result = ParentSource.Workbook.GetSheet(cRef.SheetName)?.GetRow(cRef.Row)?.GetCell(cRef.Col)?.Text
         End Select
         e.Evaluated = True
     End Sub
