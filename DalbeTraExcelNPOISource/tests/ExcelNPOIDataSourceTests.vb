@@ -4,6 +4,7 @@ Imports DalbeTra.Api
 Imports DalbeTra.Api.Gui
 Imports System.Windows.Forms
 Imports NPOI.SS.UserModel
+Imports NPOI.XSSF.UserModel
 Imports Xunit
 
 ''' <summary>
@@ -105,6 +106,25 @@ Public Class ExcelNPOIDataSourceTests
 
         view.Refresh(RefreshReason.User)
         Assert.Equal({"Anna", "Bob", "Cid"}, Column(view, "Name"))
+    End Sub
+
+    <Theory>
+    <InlineData("City list", "'City list'!$A$1:$A$4", "Paris,Lyon,Rome,Oslo")>
+    <InlineData("Lists", "Lists!$A$4", "Oslo")>
+    Public Sub ReadsTheAllowedValuesOfAValidationRange(sheetName As String, formula As String, values As String)
+        Dim projectPath = OpenPeople().ParentDispatcher.SerializedFilePath
+        Dim workbookPath = Path.Combine(Path.GetDirectoryName(projectPath), "People.xlsx")
+        Dim wb As IWorkbook
+        Using s = File.OpenRead(workbookPath)
+            wb = WorkbookFactory.Create(s)
+        End Using
+        wb.SetSheetName(1, sheetName)
+        CType(wb.GetSheet("People"), XSSFSheet).GetCTWorksheet().dataValidations.dataValidation(0).formula1 = formula
+        Using s = File.Create(workbookPath)
+            wb.Write(s)
+        End Using
+
+        Assert.Equal(values.Split(","c), Reopen(projectPath).GetAllowedValues("City", Nothing).Select(Function(v) v.Value))
     End Sub
 
     <Fact>

@@ -27,6 +27,14 @@ Public Class TextDataSourceTests
         Return view
     End Function
 
+    ''' <summary>The test project on a csv text of the test's own, with text qualification as given.</summary>
+    Private Shared Function OpenCsv(csv As String, textQualified As Boolean) As TextDataView
+        Dim projectPath = OpenPeople().ParentDispatcher.SerializedFilePath
+        File.WriteAllText(Path.Combine(Path.GetDirectoryName(projectPath), "People.csv"), csv)
+        File.WriteAllText(projectPath, File.ReadAllText(projectPath).Replace("TextQualified=""True""", $"TextQualified=""{textQualified}"""))
+        Return Reopen(projectPath)
+    End Function
+
     <Fact>
     Public Sub LoadsTheFileWithTypesAndParameters()
         Assert.Equal("Text File", SensDataSourcesProvider.Provider.GetSourceInstantiator(GetType(TextDataSource).FullName).DisplayName)
@@ -64,6 +72,28 @@ Public Class TextDataSourceTests
         Assert.Equal({"Ann", "Cid", "Dan"}, reloaded.AllRecords.Select(Function(r) CStr(r("Name"))))
         Assert.Equal({35, 29, 52}, reloaded.AllRecords.Select(Function(r) CInt(r("Age"))))
         Assert.Equal("Likes ""tea"", coffee", reloaded.AllRecords.First()("Note"))
+    End Sub
+
+    <Fact>
+    Public Sub KeepsLaterRowsThatDoNotFitTheTypesOfTheFirstRows()
+        Dim view = OpenCsv("Name,Born,Age" & vbLf & String.Concat(Enumerable.Range(1, 10).Select(Function(i) $"P{i},1990-04-{i:00},{i}" & vbLf)) & "P11,unknown,n/a" & vbLf, True)
+
+        Assert.Equal({GetType(String), GetType(String), GetType(String)}, view.BaseColumns.Select(Function(c) c.DataType))
+        Assert.Equal("unknown", view.AllRecords(10)("Born"))
+        Assert.Equal("n/a", view.AllRecords(10)("Age"))
+    End Sub
+
+    <Fact>
+    Public Sub SavesQuotesAndSemicolonsAsTheyAreWithoutTextQualification()
+        Dim view = OpenCsv("Name,Note" & vbLf & "Ann,5"" tall; fair" & vbLf, False)
+        Dim form As New SensForm(view, "Name")
+        form.Fields(0).Value = "Anna"
+        GetType(TextDataView).GetMethod("EditRowsData", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(view, New Object() {New DataRow() {view.AllRecords.First()}, form, "tester", Now})
+
+        Dim reloaded = Reopen(view.ParentDispatcher.SerializedFilePath)
+        Assert.Equal("Anna", reloaded.AllRecords.First()("Name"))
+        Assert.Equal("5"" tall; fair", reloaded.AllRecords.First()("Note"))
     End Sub
 
     <Fact>
