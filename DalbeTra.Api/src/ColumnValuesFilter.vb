@@ -47,7 +47,7 @@ Public Class ColumnValuesFilter
 
 	Public Overrides Function ToString() As String
 		If Values.IsNullOrEmpty() Then
-			Return String.Format("{0}, empty)", ColumnName)
+			Return String.Format("{0}, empty", ColumnName)
 		End If
 		Return String.Format("{0}, {1} value(s) {2}", ColumnName, Values.Count, IIf(Include, "included", "excluded"))
 	End Function

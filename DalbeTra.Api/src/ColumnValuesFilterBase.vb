@@ -165,7 +165,7 @@ Public Class ColumnValuesFilterBase
 
 	Public Overrides Function ToString() As String
 		If _Values.IsNullOrEmpty() Then
-			Return String.Format("{0}, empty)", ColumnName)
+			Return String.Format("{0}, empty", ColumnName)
 		End If
 		Return String.Format("{0}, {1} value(s)", ColumnName, _Values.Count)
 	End Function
