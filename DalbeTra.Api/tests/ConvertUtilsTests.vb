@@ -15,4 +15,12 @@ Public Class ConvertUtilsTests
         Assert.Equal(DalbeTraDataType.Decimal, "Money".DalbeTraDataTypeFromString())
     End Sub
 
+    <Fact>
+    Public Sub DateAllowedValueLoadsAsSaved()
+        ' As a project holds it: the value's text, with its midnight time.
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml($"<FieldAllowedValue DataType=""Date"" DisplayName="""" Value=""{New Date(2024, 3, 1)}"" />")
+        Assert.Equal(New Date(2024, 3, 1), New FieldAllowedValue(doc.DocumentElement).Value)
+    End Sub
+
 End Class

@@ -76,6 +76,16 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub ViewOfAnotherProjectIsFoundBesideTheProject()
+        Dim project As New SensDispatcher(Nothing, NewProject())
+        SaveUnsecured(project, Path.Combine(project.SerializedDirectory, "Other.bsxp"))
+        ' A board element names the other project by a path relative to this one.
+        Dim cities = project.DataNode.GetView(Guid.Parse(CITIES_ID), "Other.bsxp")
+        Assert.Equal("Cities", cities.Name)
+        Assert.NotSame(project.DataNode.GetView(Guid.Parse(CITIES_ID), False), cities)
+    End Sub
+
+    <Fact>
     Public Sub FilterOfAViewCrossesItsRelation()
         Dim project As New SensDispatcher(Nothing, NewProject())
         Dim people = project.DataNode.GetView(Guid.Parse(PEOPLE_ID), False)
