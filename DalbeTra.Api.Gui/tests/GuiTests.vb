@@ -470,4 +470,36 @@ Public Class GuiTests
         Assert.Equal(pivoted, reopened.ColumnsNames())
     End Sub
 
+    <Fact>
+    Public Sub ResourcePictureBoxLetsGoOfItsDeletedImage()
+        Dim node = PeopleProject().DataNode
+        node.Images.Add(New SensImage("Icon", New Bitmap(4, 4)))
+        Dim logo As New SensImage("Logo", New Bitmap(8, 8))
+        node.Images.Add(logo)
+        Dim box As New ProjectResourcePictureBox With {.Node = node, .ResourceId = logo.ImageId}
+        Assert.Same(logo.Image, box.Image)
+        node.Images.Remove(logo)
+        Assert.Null(box.Image)
+    End Sub
+
+    <Fact>
+    Public Sub GridMovesTheSelectedRecordOfATableWithDeletedRows()
+        Dim table As New DataTable()
+        table.Columns.Add("Name")
+        For Each name In {"Ann", "Bob", "Cid", "Dan"}
+            table.Rows.Add(name)
+        Next
+        table.AcceptChanges()
+        table.Rows(0).Delete()
+        Dim grid As New DalbeTraGridView With {.AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .DataSource = table}
+        InWindow(grid,
+            Sub()
+                grid.ClearSelection()
+                grid.Rows(0).Selected = True
+                grid.MoveSelectedRows(1)
+                Assert.Equal({"Cid", "Bob", "Dan"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                Assert.Equal("Bob", CStr(grid.SelectedRows.Cast(Of DataGridViewRow).Single().Cells(0).Value))
+            End Sub)
+    End Sub
+
 End Class
