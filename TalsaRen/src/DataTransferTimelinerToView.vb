@@ -75,7 +75,7 @@ Public Class DataTransferTimelinerToView
             Dim IdMatch As IDMatch = myViewer.GetIdMatch(targetView)
 
             If IdMatch Is Nothing Then
-                Throw New System.ArgumentNullException("No IdMatch found for Navisworks viewer to execute the report on the view '" & targetView.Name & "'.")
+                Throw New System.ArgumentNullException(NameOf(targetView), "No IdMatch found for Navisworks viewer to execute the report on the view '" & targetView.Name & "'.")
             End If
 
             ' Every mapped column is checked before the progress bar opens and before any row is

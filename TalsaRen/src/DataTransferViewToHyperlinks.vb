@@ -124,7 +124,7 @@ Public Class DataTransferViewToHyperlinks
 
         ' The IdMatch maps view rows to model items; without it no row can be placed.
         Dim idMatch As IDMatch = navisworksViewer.GetIdMatch(sourceView)
-        If idMatch Is Nothing Then Throw New ArgumentNullException("No IdMatch found for Navisworks viewer on the view '" & sourceView.Name & "'.")
+        If idMatch Is Nothing Then Throw New ArgumentNullException(NameOf(sourceView), "No IdMatch found for Navisworks viewer on the view '" & sourceView.Name & "'.")
 
         Dim nwDoc As Document = Application.ActiveDocument
         Dim progress As Progress = Nothing

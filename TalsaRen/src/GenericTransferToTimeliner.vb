@@ -81,7 +81,7 @@ Public Class GenericTransferToTimeliner
             ExecuteDirectTransfer(vw, sourceView)
         Else
             Dim match = vw.GetIdMatch(sourceView)
-            If match Is Nothing Then Throw New ArgumentNullException("No IdMatch found for Navisworks viewer to execute the report on the view """ & sourceView.Name & """.")
+            If match Is Nothing Then Throw New ArgumentNullException(NameOf(sourceView), "No IdMatch found for Navisworks viewer to execute the report on the view """ & sourceView.Name & """.")
             ExecuteMatchTransfer(vw, match, sourceView)
         End If
     End Sub

@@ -489,7 +489,7 @@ Partial Public Class NavisworksDalbeTraViewer
         ' GetIdMatch must run before GetMap is used by the filter methods.
         Dim Match As DalbeTra.Api.IDMatch = GetIdMatch(filter.View) 'must ensure the "_Maps" does exist
         If Match Is Nothing Then
-            Throw New ArgumentNullException("No IdMatch found for Navisworks viewer on the view """ & filter.View.Name & """.")
+            Throw New ArgumentNullException(NameOf(filter), "No IdMatch found for Navisworks viewer on the view """ & filter.View.Name & """.")
         End If
 
         If filter.MultiMatchResolution Then

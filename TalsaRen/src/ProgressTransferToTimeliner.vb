@@ -294,7 +294,7 @@ Public Class ProgressTransferToTimeliner
         Dim sensMatch = nwViewer.GetIdMatch(sourceView)
 
         If sensMatch Is Nothing Then
-            Throw New ArgumentNullException("No IdMatch found for Navisworks viewer to execute the report on the view """ + sourceView.Name + """.")
+            Throw New ArgumentNullException(NameOf(sourceView), "No IdMatch found for Navisworks viewer to execute the report on the view """ + sourceView.Name + """.")
         End If
 
         ' The node's work calendar is only used by the calendar-based forecast modes.
