@@ -131,17 +131,19 @@ Public Class ProgressTransferControl
     Private Sub DatabaseLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles RefDurationDBLbl.LinkClicked, ActualFinishLbl.LinkClicked, ActualStartLbl.LinkClicked, CompletePropertyLbl.LinkClicked, ProgressPropertyLbl.LinkClicked, ConditionalPropertyLbl.LinkClicked, PropertyWeightLbl.LinkClicked
         ' The picker is restricted to the view's columns, with the label's current text
         ' preselected.
-        Dim uf As New RestrictedValuesPickerUF("Select a column from the View", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
+        Using uf As New RestrictedValuesPickerUF("Select a column from the View", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
         If uf.ShowDialog = DialogResult.OK Then
             CType(sender, LinkLabel).Text = uf.ValueCB.Text
         End If
+        End Using
     End Sub
     Private Sub TimelinerLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles RefDurationTLLbl.LinkClicked, ConditionalTimelinerFieldLbl.LinkClicked
         ' Only known Timeliner fields can be picked here.
-        Dim uf As New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, LinkLabel).Text, Nothing)
+        Using uf As New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, LinkLabel).Text, Nothing)
         If uf.ShowDialog = DialogResult.OK Then
             CType(sender, LinkLabel).Text = uf.ValueCB.Text
         End If
+        End Using
     End Sub
 
     Private Sub TimelinerUserLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles DurationMappingLbl.LinkClicked
@@ -166,10 +168,11 @@ Public Class ProgressTransferControl
             ReDim Preserve values(values.Length)
             values(values.Length - 1) = value
         End If
-        Dim uf As New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
+        Using uf As New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
         If uf.ShowDialog = DialogResult.OK Then
             CType(sender, LinkLabel).Text = uf.ValueCB.Text
         End If
+        End Using
     End Sub
 
     ''' <summary>
