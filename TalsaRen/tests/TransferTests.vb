@@ -93,6 +93,19 @@ Public Class TransferTests
     End Sub
 
     <Fact>
+    Public Sub ProgressReportLeavesNoActualEndWhenTheFinishedRowsHaveNoFinishDate()
+        ' The project's progress report, read with a finish column that is empty on every row.
+        Viewer.Transfers.First(Function(t) t.TransferName = "Progress Report to Timeliner").LoadXmlString(
+            "<ProgressTransferToTimeliner TransferType=""TalsaRen.ProgressTransferToTimeliner, TalsaRen"" TransferName=""Progress Report to Timeliner"" SourceViewId=""3c9d2f4e-8a1b-4c6d-9e2f-7a5b1c3d4e60"" PreferredRoot=""Construction"" " &
+            "StartPropertyName=""Start"" FinishPropertyName=""PlannedStart"" IsCalculatedProgress=""True"" ProgressPropertyName=""Progress"" ProgressDivisor=""100"" NoMatchWeight=""0"" />")
+        Run("Progress Report to Timeliner")
+
+        Dim task = DirectCast(Application.ActiveDocument.Timeliner, DocumentTimeliner).Tasks.First().Children.Cast(Of TimelinerTask)().First()
+        Assert.Equal(100.0, task.ProgressPercent)
+        Assert.Null(task.ActualEndDate)
+    End Sub
+
+    <Fact>
     Public Sub TimelinerToViewStopsAtTheViewsLicenceCheckAndLeavesTheFile()
         Dim before = File.ReadAllText(CsvPath)
 
