@@ -486,7 +486,7 @@ Public Class CanvasPanel
         If pt.X < _HandlesMargin Then
             If pt.Y < _HandlesMargin Then
                 Return CanvasPanelHitTestResults.TopLeft
-            ElseIf pt.Y > Me.ClientRectangle.Height - _HandlesMargin Then
+            ElseIf pt.Y >= Me.ClientRectangle.Height - _HandlesMargin Then
                 Return CanvasPanelHitTestResults.BottomLeft
             Else
                 Return CanvasPanelHitTestResults.Left
@@ -494,7 +494,7 @@ Public Class CanvasPanel
         ElseIf pt.X >= Me.ClientRectangle.Width - _HandlesMargin Then
             If pt.Y < _HandlesMargin Then
                 Return CanvasPanelHitTestResults.TopRight
-            ElseIf pt.Y > Me.ClientRectangle.Height - _HandlesMargin Then
+            ElseIf pt.Y >= Me.ClientRectangle.Height - _HandlesMargin Then
                 Return CanvasPanelHitTestResults.BottomRight
             Else
                 Return CanvasPanelHitTestResults.Right
