@@ -796,7 +796,7 @@ Partial Public Class DalbeTraDataControl
     ''' </summary>
     Private Shared Function EscapeGridCellValue(value As Object) As String
         Dim text As String = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString())
-        Return If(text.IndexOfAny({ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}) >= 0, """" & text & """", text)
+        Return If(text.IndexOfAny({ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}) >= 0, """" & text.Replace("""", """""") & """", text)
     End Function
 
     ''' <summary>
