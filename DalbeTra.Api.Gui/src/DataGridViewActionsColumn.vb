@@ -47,9 +47,11 @@ Public Class DataGridViewActionsColumn
         For i As Integer = 0 To bands.Count - 1
             Dim band = bands(i)
             band.Offset(e.CellBounds.Left)
-            TextRenderer.DrawText(e.Graphics, Actions(i).Name, New Font(font, FontStyle.Underline),
-                                  New Rectangle(band.TextLeft, e.CellBounds.Top, band.GetWidth(), e.CellBounds.Height),
-                                  Color.Teal, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+            Using underline As New Font(font, FontStyle.Underline)
+                TextRenderer.DrawText(e.Graphics, Actions(i).Name, underline,
+                                      New Rectangle(band.TextLeft, e.CellBounds.Top, band.GetWidth(), e.CellBounds.Height),
+                                      Color.Teal, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+            End Using
         Next
         e.Handled = True
     End Sub
