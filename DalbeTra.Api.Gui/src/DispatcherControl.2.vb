@@ -103,13 +103,13 @@ Partial Public Class DispatcherControl
             GuiUtils.Bind(Trigger3DCbx, "Checked", My.MySettings.Default, "TRIG_FILTER_GRID", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
             Trigger3DCbx.Enabled = _Controller.IsActiveViewLoaded
             ' The toggle is only usable once the active view has loaded data.
-            GuiUtils.Bind(Trigger3DCbx, "Enabled", _Controller, "IsActiveViewLoaded", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+            GuiUtils.Bind(Trigger3DCbx, "Enabled", _Controller, "IsActiveViewLoaded", DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
 
             'OnPropertyChanged required, DataSourceUpdateMode is effectivly changing to OnPropertyChanged after the first use
             TriggerGridCbx.Checked = My.MySettings.Default.TRIG_SELECT_3D
             GuiUtils.Bind(TriggerGridCbx, "Checked", My.MySettings.Default, "TRIG_SELECT_3D", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
             TriggerGridCbx.Enabled = _Controller.IsActiveViewLoaded
-            GuiUtils.Bind(TriggerGridCbx, "Enabled", _Controller, "IsActiveViewLoaded", DataSourceUpdateMode.OnPropertyChanged, ControlUpdateMode.OnPropertyChanged)
+            GuiUtils.Bind(TriggerGridCbx, "Enabled", _Controller, "IsActiveViewLoaded", DataSourceUpdateMode.Never, ControlUpdateMode.OnPropertyChanged)
         End If
 
         IsolateBtn.Visible = _Controller.IsAppearancesViewer
