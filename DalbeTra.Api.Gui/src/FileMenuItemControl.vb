@@ -77,5 +77,12 @@ Public Class FileMenuItemControl
         RaiseEvent FileRemoved(Me, e)
     End Sub
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            _ToolTip.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class
 End Namespace
