@@ -432,6 +432,24 @@ Public Class GuiTests
     End Sub
 
     <Fact>
+    Public Sub CopiedRowQuotesAValueHoldingATab()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim file As String = Path.Combine(dir, "notes.csv")
+        IO.File.WriteAllLines(file, {"Name,Note", "Ann,say ""hi""" & vbTab & "twice"})
+        Dim source As New CsvTestSource()
+        source.LoadSourceFile(file)
+        Dim view = source.DataViews(0)
+        view.Refresh(RefreshReason.User)
+        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        InWindow(control,
+            Sub()
+                Click(Find(Of DalbeTraSearchGridView)(control), "OnCellMouseClick", 1, 0, MouseButtons.Left)
+                MenuItem(control, "CopyRowValueMI").PerformClick()
+                Assert.Equal("Name" & vbTab & "Note" & vbCrLf & "Ann" & vbTab & """say """"hi""""" & vbTab & "twice""", Clipboard.GetText())
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PivotItemSetsThePivotShownAndSavedWithTheProject()
         Dim project = PeopleProject()
         Dim view = project.DataNode.GetViews(False).Single()
