@@ -276,6 +276,7 @@ Public Class SqlTextEditorUF
         ' Free the work object
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         worker.Dispose()
+        If IsDisposed Then Return
         'Handle Errors
         If Not e.Error Is Nothing Then
             MessageBox.Show(e.Error.Message)
