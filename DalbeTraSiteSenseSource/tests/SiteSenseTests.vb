@@ -20,7 +20,9 @@ Public Class SiteSenseTests
         IO.File.WriteAllText(file, "project,ssguid,assm,date,percent,step" & vbLf &
                              "P1,6f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-123456ABC-SM01,2024-05-01T08:00:00,50,Delivered" & vbLf &
                              "P2,7f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-654321 XYZ-ST02,2024-05-02T09:00:00,100,Installed" & vbLf &
-                             "P2,8f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-111222DEF,2024-05-03T10:00:00,25,Ordered" & vbLf)
+                             "P2,8f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-111222DEF,2024-05-03T10:00:00,25,Ordered" & vbLf &
+                             "P3,9f9619ff-8b86-d011-b42d-00c04fc964ff,,2024-05-04T11:00:00,0,Planned" & vbLf &
+                             "P3,af9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-333444GHI-SM01,2024-05-05T12:00:00,75,Delivered" & vbLf)
         Dim free As New TcpListener(IPAddress.Loopback, 0)
         free.Start()
         Dim port As Integer = CType(free.LocalEndpoint, IPEndPoint).Port
@@ -62,6 +64,13 @@ Public Class SiteSenseTests
         Dim byLogin = LoadView(False, "pw", "P2")
         byLogin.Refresh(RefreshReason.User)
         Assert.Equal({"7f|654321-XY-Z|2024-05-02 09:00|100|Installed", "8f|111222-DE-F|2024-05-03 10:00|25|Ordered"}, Rows(byLogin))
+    End Sub
+
+    <Fact>
+    Public Sub ARowWithoutAnAssemblyLeavesTheOtherMarksClean()
+        Dim view = LoadView(False, "pw", "P3")
+        view.Refresh(RefreshReason.User)
+        Assert.Equal({"9f||2024-05-04 11:00|0|Planned", "af|333444-GH-I|2024-05-05 12:00|75|Delivered"}, Rows(view))
     End Sub
 
     <Fact>
