@@ -258,13 +258,13 @@ Partial Public Class LayoutConfigurationUF
 
     Private Sub SaveViewMI_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveBtn.Click
         Using d As New SaveFileDialog With {.AddExtension = True, .Filter = "Component Files|*.bsxc|All Files|*.*", .DefaultExt = ".bsxc", .FileName = "Layout - " & _Layout.Name}
-        If d.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Try
-                _Layout.SaveAs(d.FileName)
-            Catch ex As Exception
-                MessageBox.Show("GridView cannot be saved." & Constants.mnl(2) & "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            End Try
-        End If
+            If d.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Try
+                    _Layout.SaveAs(d.FileName)
+                Catch ex As Exception
+                    MessageBox.Show("GridView cannot be saved." & Constants.mnl(2) & "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End Try
+            End If
         End Using
     End Sub
 

@@ -24,29 +24,29 @@ Public Class SourceCreatorPickerUF
         Dim ContentMargin As New Padding(MARGIN)
         Dim n As Integer = 1
         Dim sotxtFont As New Font("Microsoft Sans Serif", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-            For Each sdsc As SensDataSourceCreator In SourceCreators
-                Dim sb As New Button
-                With sb
-                    .Dock = DockStyle.Top
-                    .Font = sotxtFont
-                    .Size = ContentSize
-                    .Margin = ContentMargin
-                    .TextImageRelation = TextImageRelation.ImageBeforeText
-                    .Location = New Point(0, 0)
-                    .ImageAlign = ContentAlignment.MiddleLeft
-                    .UseVisualStyleBackColor = True
-                    .Name = "Button" & n.ToString
-                    ' Passes the button height less 20 pixels, so a 65-pixel button gives 45.
-                    .Image = sdsc.Icon.Fit(.DisplayRectangle.Height - 20, True)
-                    .Text = "   " & sdsc.DisplayName
-                    .TabIndex = n
-                    ' Button_Click reads the creator back from Tag.
-                    .Tag = sdsc
-                End With
-                AddHandler sb.Click, AddressOf Button_Click
-                Me.SourceFPnl.Controls.Add(sb)
-                n += 1
-            Next
+        For Each sdsc As SensDataSourceCreator In SourceCreators
+            Dim sb As New Button
+            With sb
+                .Dock = DockStyle.Top
+                .Font = sotxtFont
+                .Size = ContentSize
+                .Margin = ContentMargin
+                .TextImageRelation = TextImageRelation.ImageBeforeText
+                .Location = New Point(0, 0)
+                .ImageAlign = ContentAlignment.MiddleLeft
+                .UseVisualStyleBackColor = True
+                .Name = "Button" & n.ToString
+                ' Passes the button height less 20 pixels, so a 65-pixel button gives 45.
+                .Image = sdsc.Icon.Fit(.DisplayRectangle.Height - 20, True)
+                .Text = "   " & sdsc.DisplayName
+                .TabIndex = n
+                ' Button_Click reads the creator back from Tag.
+                .Tag = sdsc
+            End With
+            AddHandler sb.Click, AddressOf Button_Click
+            Me.SourceFPnl.Controls.Add(sb)
+            n += 1
+        Next
 
         ' The designer text holds a {0} placeholder, filled with the file name only.
         Me.Label1.Text = String.Format(Me.Label1.Text, Path.GetFileName(FileName))

@@ -166,14 +166,14 @@ Public Class TransferConfigurationUF
             .Filter = "Component Files|*.bsxc|All Files|*.*",
             .DefaultExt = ".bsxc",
             .FileName = _Transfer.TransferName & " - Transfer"}
-        If sfd.ShowDialog = DialogResult.OK Then
-            Try
-                _Transfer.SaveAs(sfd.FileName)
-            Catch ex As Exception
-                MessageBox.Show("Timeliner phrase cannot be saved." & Constants.mnl(2) &
-                                "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            End Try
-        End If
+            If sfd.ShowDialog = DialogResult.OK Then
+                Try
+                    _Transfer.SaveAs(sfd.FileName)
+                Catch ex As Exception
+                    MessageBox.Show("Timeliner phrase cannot be saved." & Constants.mnl(2) &
+                                    "Details:" & vbCrLf & ex.Message, "DalbeTra", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End Try
+            End If
         End Using
     End Sub
 

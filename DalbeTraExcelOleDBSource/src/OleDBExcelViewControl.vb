@@ -40,10 +40,10 @@ Public Class OleDBExcelViewControl
     Try
       Me.Cursor = Cursors.WaitCursor
       Using Frm As SampleDataUF = New SampleDataUF(_View)
-      ' The wait cursor covers only building the sample form and is reset before the modal dialog
-      ' opens.
-      Me.Cursor = Cursors.Default
-      Frm.ShowDialog()
+        ' The wait cursor covers only building the sample form and is reset before the modal dialog
+        ' opens.
+        Me.Cursor = Cursors.Default
+        Frm.ShowDialog()
       End Using
     Catch Err As Exception
       ' An exception can skip the earlier reset, so it is repeated here.

@@ -83,19 +83,19 @@ Public Class GenericTransferControl
 
     Private Sub DatabaseLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ConditionalPropertyLbl.LinkClicked
         Using pickerUF = New RestrictedValuesPickerUF("Select a View Property", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
-        If pickerUF.ShowDialog() = DialogResult.OK Then
-            ' Only the label text is set here; the OnPropertyChanged binding carries it to the
-            ' transfer.
-            CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
-        End If
+            If pickerUF.ShowDialog() = DialogResult.OK Then
+                ' Only the label text is set here; the OnPropertyChanged binding carries it to the
+                ' transfer.
+                CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
+            End If
         End Using
     End Sub
 
     Private Sub TimelinerLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ConditionalTimelinerFieldLbl.LinkClicked
         Using pickerUF = New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, Control).Text, Nothing)
-        If pickerUF.ShowDialog() = DialogResult.OK Then
-            CType(sender, Control).Text = pickerUF.ValueCB.Text
-        End If
+            If pickerUF.ShowDialog() = DialogResult.OK Then
+                CType(sender, Control).Text = pickerUF.ValueCB.Text
+            End If
         End Using
     End Sub
 
@@ -110,9 +110,9 @@ Public Class GenericTransferControl
             values(4) = value
         End If
         Using pickerUF = New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
-        If pickerUF.ShowDialog() = DialogResult.OK Then
-            CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
-        End If
+            If pickerUF.ShowDialog() = DialogResult.OK Then
+                CType(sender, LinkLabel).Text = pickerUF.ValueCB.Text
+            End If
         End Using
     End Sub
 

@@ -132,17 +132,17 @@ Public Class ProgressTransferControl
         ' The picker is restricted to the view's columns, with the label's current text
         ' preselected.
         Using uf As New RestrictedValuesPickerUF("Select a column from the View", False, _AvailableProperties, CType(sender, LinkLabel).Text, Nothing)
-        If uf.ShowDialog = DialogResult.OK Then
-            CType(sender, LinkLabel).Text = uf.ValueCB.Text
-        End If
+            If uf.ShowDialog = DialogResult.OK Then
+                CType(sender, LinkLabel).Text = uf.ValueCB.Text
+            End If
         End Using
     End Sub
     Private Sub TimelinerLbls_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles RefDurationTLLbl.LinkClicked, ConditionalTimelinerFieldLbl.LinkClicked
         ' Only known Timeliner fields can be picked here.
         Using uf As New RestrictedValuesPickerUF("Select a Timeliner field", False, Utilities.TimelinerFields, CType(sender, LinkLabel).Text, Nothing)
-        If uf.ShowDialog = DialogResult.OK Then
-            CType(sender, LinkLabel).Text = uf.ValueCB.Text
-        End If
+            If uf.ShowDialog = DialogResult.OK Then
+                CType(sender, LinkLabel).Text = uf.ValueCB.Text
+            End If
         End Using
     End Sub
 
@@ -169,9 +169,9 @@ Public Class ProgressTransferControl
             values(values.Length - 1) = value
         End If
         Using uf As New RestrictedValuesPickerUF("Select or enter a number", True, values, value, GetType(Double))
-        If uf.ShowDialog = DialogResult.OK Then
-            CType(sender, LinkLabel).Text = uf.ValueCB.Text
-        End If
+            If uf.ShowDialog = DialogResult.OK Then
+                CType(sender, LinkLabel).Text = uf.ValueCB.Text
+            End If
         End Using
     End Sub
 
