@@ -9,15 +9,19 @@ Namespace DalbeTra.Api.Gui
     Public Class TablessControlTree
         Inherits TreeViewStyled
 
+        ''' <summary>
+        ''' Regular-style font shared by the page nodes of the current build.
+        ''' </summary>
+        Private _RegularFont As Font
 
         ''' <summary>
         ''' Remove existing nodes and adds nodes for each tab page.
         ''' </summary>
         Public Sub UpdateTabTree()
             'Clear
-            Dim oldNodes = Me.Nodes.Cast(Of TreeNode)().ToArray()
             Me.Nodes.Clear()
-            DisposeNodeFonts(oldNodes)
+            _RegularFont?.Dispose()
+            _RegularFont = New Font(Font, FontStyle.Regular)
 
             ' Remembers the node for the currently selected tab so that selection survives the
             ' rebuild.
@@ -50,7 +54,7 @@ Namespace DalbeTra.Api.Gui
                     End If
                     ' Page nodes get a regular font while group nodes keep the control font, which
                     ' ApplyDalbeTraStyle makes bold.
-                    tabNode.NodeFont = New Font(Font, FontStyle.Regular)
+                    tabNode.NodeFont = _RegularFont
                     ' The TabPage in Tag is what makes a node selectable in OnBeforeSelect and
                     ' what OnAfterSelect switches to.
                     tabNode.Tag = myPage
@@ -79,13 +83,6 @@ Namespace DalbeTra.Api.Gui
                     End If
                 End If
             End If
-        End Sub
-
-        Private Sub DisposeNodeFonts(nodeCollection As IEnumerable)
-            For Each node As TreeNode In nodeCollection
-                If node.NodeFont IsNot Nothing Then node.NodeFont.Dispose()
-                DisposeNodeFonts(node.Nodes)
-            Next
         End Sub
 
 #Region "Linked Tab Control"
