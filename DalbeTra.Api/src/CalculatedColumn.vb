@@ -40,16 +40,14 @@ Public Class CalculatedColumn
             SetProperty(_Expression, value, XML_CC_EXPRESSION)
         End Set
     End Property
-    Private _Evaluator As ExpressionEvaluator
     ''' <summary>
     ''' Applies the Evaluator for Parameters replacement
     ''' </summary>
     ''' <param name="Parameters">If Nothing is provided, only constant expressions will work</param>
     ''' <returns></returns>
     Private Function PreProcessedExpression(ByVal Parameters As ParametersStore) As String
-        ' The evaluator is rebuilt on every call, so the result always reflects the given Parameters.
-        _Evaluator = New ExpressionEvaluator(Expression, Parameters)
-        Return _Evaluator.ResultExpression
+        ' A new evaluator on every call, so the result always reflects the given Parameters.
+        Return New ExpressionEvaluator(Expression, Parameters).ResultExpression
     End Function
 
     Private _Type As DalbeTraDataType = DalbeTraDataType.Text
