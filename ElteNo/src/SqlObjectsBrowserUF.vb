@@ -105,22 +105,6 @@ Public Class SqlObjectsBrowserUF
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing when the form is disposed before the marshalled call runs.
-    ''' </summary>
-    Private Function AddNodeThreadSafe(nodes As System.Windows.Forms.TreeNodeCollection, key As String, text As String) As TreeNode
-        If InvokeRequired Then
-            Try
-                Return DirectCast(Invoke(Function() nodes.Add(key, text)), TreeNode)
-            Catch ex As ObjectDisposedException
-                Return Nothing
-            End Try
-        Else
-            Return nodes.Add(key, text)
-        End If
-        ' Http://msdn.microsoft.com/en-us/subscriptions/bb518371.aspx
-    End Function
-
-    ''' <summary>
     ''' Finds the node with the key under parent (the tree root when parent is Nothing) or adds it
     ''' with the tag, on the UI thread once the form has its window. Returns Nothing when the worker
     ''' is cancelled or the form is disposed.
@@ -147,17 +131,6 @@ Public Class SqlObjectsBrowserUF
             Return Nothing
         End Try
     End Function
-
-    Private Sub SetNodeTagThreadSafe(node As TreeNode, tag As Object)
-        If InvokeRequired Then
-            Try
-                Invoke(Sub() node.Tag = tag)
-            Catch ex As ObjectDisposedException
-            End Try
-        Else
-            node.Tag = tag
-        End If
-    End Sub
 
     ''' <summary>
     ''' Return the names of the current selection, formated with the proper brackets and schemas requested by the user

@@ -177,7 +177,6 @@ Public Class SqlTextEditorUF
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         Dim searchKey As String = e.Argument(0)
         Dim schema As String = e.Argument(1)
-        Dim boldFont As Font = _NodeFont
 
         For Each def As SqlObjectDefinition In _AllObjects
             If worker.CancellationPending Then
@@ -211,7 +210,7 @@ Public Class SqlTextEditorUF
                 Dim tableColl() As TreeNode = rootNode.Nodes.Find(def.ParentFullName, False)
                 If tableColl.Length = 0 Then
                     rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ParentFullName, def.ParentFullName)
-                    rootNode.NodeFont = boldFont
+                    rootNode.NodeFont = _NodeFont
                     Me.SetNodeTagThreadSafe(rootNode, def.ParentObject)
                 Else
                     rootNode = tableColl(0)
@@ -221,7 +220,7 @@ Public Class SqlTextEditorUF
                     Dim colNode() As TreeNode = rootNode.Nodes.Find(def.ColumnName, False)
                     If colNode.Length = 0 Then
                         rootNode = AddNodeThreadSafe(rootNode.Nodes, def.ColumnName, def.ColumnName)
-                        rootNode.NodeFont = boldFont
+                        rootNode.NodeFont = _NodeFont
                         Me.SetNodeTagThreadSafe(rootNode, def)
                     End If
                 End If
