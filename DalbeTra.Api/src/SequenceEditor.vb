@@ -291,7 +291,7 @@ Namespace DalbeTra.Api
                         Else
                             ' No exception is raised here; this message text becomes the sequence
                             ' value itself, and Commit refuses it.
-                            Sequence = ("The base value must contain the insert tag '{0}'")
+                            Sequence = INSERT_TAG_MISSING
                         End If
                     Case Else : Throw New ArgumentException(String.Format("Sequence position '{0}' is not supported", Position.ToString))
                 End Select
@@ -452,7 +452,7 @@ Namespace DalbeTra.Api
 
         Public Sub Commit()
             If Position = SequenceValuePosition.Insert AndAlso Not String.IsNullOrEmpty(BaseValue) AndAlso Not BaseValue.Contains("{0}") Then
-                Throw New ArgumentException("The base value must contain the insert tag '{0}'")
+                Throw New ArgumentException(INSERT_TAG_MISSING)
             End If
             Try
                 ' The flag is set before the event so handlers can already see IsCommitting.
@@ -483,6 +483,7 @@ Namespace DalbeTra.Api
 #End Region
 
 #Region "Gestion XML"
+        Private Const INSERT_TAG_MISSING As String = "The base value must contain the insert tag '{0}'"
         Private Const XML_SE_ROOT As String = "SequenceEditor"
         Private Const XML_SE_TARGET_PROPERTY As String = "TargetProperty"
         Private Const XML_SE_SCHEME As String = "Scheme"
