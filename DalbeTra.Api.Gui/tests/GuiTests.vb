@@ -103,9 +103,14 @@ Public Class GuiTests
 
     ''' <summary>A loaded view of four people and their city.</summary>
     Private Shared Function PeopleView() As SensDataView
+        Return CsvView("Name,City", "Ann,Paris", "Bob,Lyon", "Cid,Rome", "Dan,Paris")
+    End Function
+
+    ''' <summary>A loaded view of a csv file holding the given lines.</summary>
+    Private Shared Function CsvView(ParamArray lines As String()) As SensDataView
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         Dim file As String = Path.Combine(dir, "people.csv")
-        IO.File.WriteAllLines(file, {"Name,City", "Ann,Paris", "Bob,Lyon", "Cid,Rome", "Dan,Paris"})
+        IO.File.WriteAllLines(file, lines)
         Dim source As New CsvTestSource()
         source.LoadSourceFile(file)
         Dim view = source.DataViews(0)
@@ -433,14 +438,7 @@ Public Class GuiTests
 
     <Fact>
     Public Sub CopiedRowQuotesAValueHoldingATab()
-        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
-        Dim file As String = Path.Combine(dir, "notes.csv")
-        IO.File.WriteAllLines(file, {"Name,Note", "Ann,say ""hi""" & vbTab & "twice"})
-        Dim source As New CsvTestSource()
-        source.LoadSourceFile(file)
-        Dim view = source.DataViews(0)
-        view.Refresh(RefreshReason.User)
-        Dim control As New DalbeTraDataControl(view, New TestViewer)
+        Dim control As New DalbeTraDataControl(CsvView("Name,Note", "Ann,say ""hi""" & vbTab & "twice"), New TestViewer)
         InWindow(control,
             Sub()
                 Click(Find(Of DalbeTraSearchGridView)(control), "OnCellMouseClick", 1, 0, MouseButtons.Left)
