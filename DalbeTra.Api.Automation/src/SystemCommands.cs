@@ -1077,8 +1077,8 @@ namespace DalbeTra.Api.Automation
                     else if (cmd.HasArg("-template"))
                     {
                         var skeleton = cmd.GetArgValue("-template");
-                        if (string.IsNullOrEmpty(skeleton) || !File.Exists(skeleton))
-                            throw new AutomationException("Email body template '"+skeleton+"' cannot be found or loaded.");
+                        if (string.IsNullOrEmpty(skeleton) || !File.Exists(skeleton) || !new[] { ".htm", ".html" }.Contains(Path.GetExtension(skeleton).ToLowerInvariant()))
+                            throw new AutomationException("Email body template '"+skeleton+"' cannot be found or loaded as a html file.");
                         else
                             body = File.ReadAllText(skeleton);
                     }

@@ -38,6 +38,14 @@ namespace DalbeTra.Api.Automation.Tests
         }
 
         [Fact]
+        public void EmailTakesItsBodyOnlyFromAnHtmlTemplate()
+        {
+            var file = Path.GetTempFileName();
+            var cmd = ParsedCommand.Parse(new[] { "-m", "-host=localhost", "-port=1", "-usr=a@example.com", "-pwd=x", "-subject=s", "-to=b@example.com", "-template=" + file }).Single();
+            Assert.Contains("html", Assert.Throws<AutomationException>(() => SystemCommands.CommandEmail(cmd, null)).Message);
+        }
+
+        [Fact]
         public void PicksTheLatestVersionAndTheNamedVersionsLowestFeature()
         {
             var file = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(typeof(ViewerInfo).Assembly.Location), "CommandViewers")).FullName, "Versioned.xml");
