@@ -60,9 +60,9 @@ Public Class SiteSenseDataSource
     Dim requestUrl As String = Me.Url & "/Api/" & Format
 
     If AuthenticateByKey Then
-      requestUrl &= "/" & _Password
+      requestUrl &= "/" & Uri.EscapeDataString(If(_Password, ""))
     Else
-      requestUrl &= "/username=" & Login & ",password=" & _Password
+      requestUrl &= "/username=" & Uri.EscapeDataString(If(Login, "")) & ",password=" & Uri.EscapeDataString(If(_Password, ""))
     End If
 
     requestUrl &= "/" & DataQuery

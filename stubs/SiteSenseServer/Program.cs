@@ -55,7 +55,7 @@ namespace SiteSenseServer
                 try
                 {
                     // {root}/Api/{format}/{credentials}/{query}/{Name=Value}...
-                    var path = ctx.Request.Url.AbsolutePath.Substring(rootPath.TrimEnd('/').Length).Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries).Select(Uri.UnescapeDataString).ToArray();
+                    var path = ctx.Request.RawUrl.Substring(rootPath.TrimEnd('/').Length).Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries).Select(Uri.UnescapeDataString).ToArray();
                     if (path.Length < 4 || path[0] != "Api") throw new SiteSenseException("Not found", ctx.Request.Url.AbsolutePath);
                     if (path[1] != "Xml") throw new SiteSenseException("Unsupported format", path[1]);
                     Authenticate(path[2]);
