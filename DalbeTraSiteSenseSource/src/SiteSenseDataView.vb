@@ -178,7 +178,8 @@ Public Class SiteSenseDataView
 
     s = s.Replace(" ", "").Replace("-", "").Replace("_", "").Replace(".", "")
 
-    s = s.Insert(6, "-").Insert(9, "-")
+    If s.Length > 6 Then s = s.Insert(6, "-")
+    If s.Length > 9 Then s = s.Insert(9, "-")
 
     Return s
   End Function

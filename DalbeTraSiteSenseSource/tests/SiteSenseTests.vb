@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The Site Sense source against the Site Sense stand-in (stubs/SiteSenseServer), started on a progress file made
-''' here (projects P1 and P2) with the key K1 and the login bob/pw. Without a licence the configuration cannot be
+''' here (projects P1 and P2) with the key K1/# and the login bob/pw. Without a licence the configuration cannot be
 ''' changed, so the source and its view are loaded from project XML.
 ''' </summary>
 Public Class SiteSenseTests
@@ -22,12 +22,14 @@ Public Class SiteSenseTests
                              "P2,7f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-654321 XYZ-ST02,2024-05-02T09:00:00,100,Installed" & vbLf &
                              "P2,8f9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-111222DEF,2024-05-03T10:00:00,25,Ordered" & vbLf &
                              "P3,9f9619ff-8b86-d011-b42d-00c04fc964ff,,2024-05-04T11:00:00,0,Planned" & vbLf &
-                             "P3,af9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-333444GHI-SM01,2024-05-05T12:00:00,75,Delivered" & vbLf)
+                             "P3,af9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-333444GHI-SM01,2024-05-05T12:00:00,75,Delivered" & vbLf &
+                             "P3,bf9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-12AB,2024-05-06T13:00:00,10,Planned" & vbLf &
+                             "P3,cf9619ff-8b86-d011-b42d-00c04fc964ff,RH3-SD-1234567,2024-05-07T14:00:00,20,Planned" & vbLf)
         Dim free As New TcpListener(IPAddress.Loopback, 0)
         free.Start()
         Dim port As Integer = CType(free.LocalEndpoint, IPEndPoint).Port
         free.Stop()
-        Dim t As New Thread(Sub() SiteSenseServer.Program.Main({$"http://127.0.0.1:{port}/", file, "--key", "K1", "--login", "bob:pw"})) With {.IsBackground = True}
+        Dim t As New Thread(Sub() SiteSenseServer.Program.Main({$"http://127.0.0.1:{port}/", file, "--key", "K1/#", "--login", "bob:pw"})) With {.IsBackground = True}
         t.Start()
         For i = 1 To 50
             Try
@@ -57,7 +59,7 @@ Public Class SiteSenseTests
 
     <Fact>
     Public Sub LoadsTheProgressOfTheProjectAskedByKeyOrByLogin()
-        Dim byKey = LoadView(True, "K1")
+        Dim byKey = LoadView(True, "K1/#")
         byKey.Refresh(RefreshReason.User)
         Assert.Equal({"6f|123456-AB-C|2024-05-01 08:00|50|Delivered"}, Rows(byKey))
 
@@ -67,10 +69,10 @@ Public Class SiteSenseTests
     End Sub
 
     <Fact>
-    Public Sub ARowWithoutAnAssemblyLeavesTheOtherMarksClean()
+    Public Sub ARowWithoutAnAssemblyOrWithAShortOneLeavesTheOtherMarksClean()
         Dim view = LoadView(False, "pw", "P3")
         view.Refresh(RefreshReason.User)
-        Assert.Equal({"9f||2024-05-04 11:00|0|Planned", "af|333444-GH-I|2024-05-05 12:00|75|Delivered"}, Rows(view))
+        Assert.Equal({"9f||2024-05-04 11:00|0|Planned", "af|333444-GH-I|2024-05-05 12:00|75|Delivered", "bf|12AB|2024-05-06 13:00|10|Planned", "cf|123456-7|2024-05-07 14:00|20|Planned"}, Rows(view))
     End Sub
 
     <Fact>
