@@ -94,6 +94,17 @@ namespace Pango.Tests
         }
 
         [Fact]
+        public void ListenersOfAPointsSetReadTheChangedSet()
+        {
+            var set = new PointsSet(new Pango.Geometry.Point(1, 0, 0));
+            Assert.Equal(1, set.LeftBottomMost.X);
+            double seen = 0;
+            set.ListChanged += (s, e) => seen = set.LeftBottomMost.X;
+            set.Add(new Pango.Geometry.Point(-1, 0, 0));
+            Assert.Equal(-1, seen);
+        }
+
+        [Fact]
         public void ChainageAlongAnAlignment()
         {
             var document = SampleDocument.Build();

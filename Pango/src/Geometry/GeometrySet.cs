@@ -65,10 +65,9 @@ namespace Pango.Geometry
 
         protected override void OnListChanged(ListChangedEventArgs e)
         {
-            base.OnListChanged(e);
-            // Runs after the listeners, so cached values are cleared after subscribers have been
-            // notified.
+            // Cleared before the listeners run, so they read values of the changed set.
             this.ClearCache();
+            base.OnListChanged(e);
         }
 
         #endregion
