@@ -21,7 +21,7 @@ Public Module GuiUtilities
             Filter = "Component Files|*.bsxc|All Files|*.*"
         End If
         If DefaultName Is Nothing Then
-            If Serializable.HasSerializedPath Then DefaultName = Path.GetFileNameWithoutExtension(Serializable.HasSerializedPath)
+            If Serializable.HasSerializedPath Then DefaultName = Path.GetFileNameWithoutExtension(Serializable.SerializedFilePath)
         End If
         Using Dialog As New SaveFileDialog() With {.AddExtension = True, .Filter = Filter _
                     , .DefaultExt = DefaultExt _
