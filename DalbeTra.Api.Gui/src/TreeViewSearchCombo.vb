@@ -153,7 +153,8 @@ Public Class TreeViewSearchComboControlHost
 
     Dim _View As SensDataView
     Dim _ColumnName As String
-    Dim _ColumnValues As List(Of String)
+    ' The last loader started; the values of an older one still running are not shown
+    Dim _Loader As BackgroundWorker
     Dim _MaxItems As Integer
     Dim _ValuesHash As String
     Private Function ComputeValuesHash() As String
@@ -200,6 +201,7 @@ Public Class TreeViewSearchComboControlHost
         ' Setup status, start getting ColumnValues on another thread
         Me.ComboControl.SetStatus("Loading...")
         Dim loader As New BackgroundWorker
+        Me._Loader = loader
         AddHandler loader.DoWork, AddressOf Me.LoadValuesWorker
         AddHandler loader.RunWorkerCompleted, AddressOf Me.LoadValuesCompleted
         loader.RunWorkerAsync()
@@ -210,13 +212,13 @@ Public Class TreeViewSearchComboControlHost
     Private Sub LoadValuesWorker(sender As Object, e As DoWorkEventArgs)
         Dim clvFilter As ColumnValuesFilter = Me._View.FilterBuilder.GetColumnValuesFilter(Me._ColumnName, False)
         Dim hasFilters As Boolean = clvFilter IsNot Nothing AndAlso clvFilter.HasValues
-        Me._ColumnValues = Me._View.ColumnDistinctStringValues(Me._ColumnName)
+        Dim columnValues As List(Of String) = Me._View.ColumnDistinctStringValues(Me._ColumnName)
         Dim activeValues As List(Of String) = Me._View.ColumnDistinctActiveStringValues(Me._ColumnName)
 
         ' Set up structure to receive values on UI thread 
         Dim nodes As New List(Of NodeCache)
         Dim orphanCount As Integer = 0
-        For Each value As String In Me._ColumnValues
+        For Each value As String In columnValues
             Dim node As New NodeCache With {
                     .Name = value,
                     .Checked = If(hasFilters, clvFilter.Values.Contains(value) = clvFilter.Include, True)
@@ -237,6 +239,7 @@ Public Class TreeViewSearchComboControlHost
     ' Executed on UI thread
     Private Sub LoadValuesCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         Try
+            If sender IsNot Me._Loader Then Return
             If e.Error Is Nothing AndAlso Not e.Cancelled Then
                 Me._NodesCache = DirectCast(e.Result, List(Of NodeCache))
                 Me.LoadValuesInTree(Me._MaxItems)

@@ -16,8 +16,8 @@ Public Class ViewColumnValuesFilterControl
     Private _View As SensDataView
     ' The name of the column we are filtering
     Private _ColumnName As String
-    ' Internally loads the column values from the DB
-    Private _ColumnValues As List(Of String)
+    ' The last worker started; the values of an older one still running are not shown
+    Private _Worker As BackgroundWorker
     ' Maximum number of items to show in the preview
     Private _MaxItems As Integer
     ' Validator saving and restoring view column values statet
@@ -221,7 +221,13 @@ Public Class ViewColumnValuesFilterControl
 
         SetStatus("Loading...")
 
+        ' These are reset before results arrive so LoadValuesInTree will not skip the new list as
+        ' already fully loaded.
+        _FullyLoaded = False
+        _NodesStates = Nothing
+
         Dim worker As New BackgroundWorker
+        _Worker = worker
         AddHandler worker.DoWork, AddressOf LoadValuesWorker
         AddHandler worker.RunWorkerCompleted, AddressOf LoadValuesCompleted
         worker.RunWorkerAsync()
@@ -231,21 +237,16 @@ Public Class ViewColumnValuesFilterControl
     ' Runs in separated thread to load Values with DB request and internal processing
     Private Sub LoadValuesWorker(sender As Object, e As DoWorkEventArgs)
 
-        ' These are reset before results arrive so LoadValuesInTree will not skip the new list as
-        ' already fully loaded.
-        _FullyLoaded = False
-        _NodesStates = Nothing
-
         Dim filter As ColumnValuesFilter = _View.FilterBuilder.GetColumnValuesFilter(_ColumnName, False)
         Dim isfiltered As Boolean = (Not filter Is Nothing) AndAlso filter.HasValues
-        _ColumnValues = _View.ColumnDistinctStringValues(_ColumnName)
+        Dim columnValues As List(Of String) = _View.ColumnDistinctStringValues(_ColumnName)
         Dim activeValues As List(Of String) = _View.ColumnDistinctActiveStringValues(_ColumnName)
 
         Dim lstRes As New List(Of NodeFilterState)()
         Dim inactive As Integer = 0
         Dim lstOrdered As New List(Of String)
 
-        For Each value As String In _ColumnValues
+        For Each value As String In columnValues
             Dim nodeFilterState As New NodeFilterState With
             {
                 .Name = value,
@@ -269,7 +270,7 @@ Public Class ViewColumnValuesFilterControl
     ' Runs in main thread to display loaded values
     Private Sub LoadValuesCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         Try
-            If e.Cancelled Then
+            If e.Cancelled OrElse sender IsNot _Worker Then
                 Exit Sub
             End If
             If Not e.Error Is Nothing Then

@@ -177,6 +177,27 @@ Public Class GuiTests
     End Sub
 
     <Fact>
+    Public Sub ColumnFilterShowsTheValuesOfTheLastColumnAsked()
+        Dim view = CsvView({"Name,City"}.Concat(Enumerable.Range(0, 8000).Select(Function(i) $"N{i},{If(i Mod 2 = 0, "Paris", "Rome")}")).ToArray())
+        Dim control As New ViewColumnValuesFilterControl(True)
+        InWindow(control,
+            Sub()
+                Dim tree = Find(Of TreeViewSearch)(control)
+                Dim watch = Diagnostics.Stopwatch.StartNew()
+                control.LoadValuesPreview(view, "Name", 1)
+                Assert.True(Pump(Function() tree.Nodes.Count = 1))
+                Dim took = watch.Elapsed
+                ' The filter opened on Name, then on City while the names still load.
+                control.LoadValuesPreview(view, "Name", 1)
+                Dim started = Now
+                Pump(Function() Now > started + TimeSpan.FromTicks(took.Ticks \ 4))
+                control.LoadValuesPreview(view, "City", 1)
+                Pump(Function() Now > started + took + took)
+                Assert.Equal({"Paris"}, tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LayoutEditorNeedsALicence()
         Dim source As New CsvTestSource()
         Dim view As New CsvTestView(source)
