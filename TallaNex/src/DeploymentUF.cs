@@ -21,8 +21,8 @@ namespace TallaNex
                 ApplyBtn.Text = "&Upgrade";
                 UpgradeFromVersion = fromVersion;
                 // This recovers the name from the existing schema, e.g. "ABC_TallaNex" gives "ABC".
-                // Every underscore is removed, not only the separator.
-                ProjectPrefixTB.Text = store.Schema.Replace("TallaNex", "").Replace("_", "");
+                // Only the trailing separator is removed, so "A_B_TallaNex" gives "A_B".
+                ProjectPrefixTB.Text = store.Schema.Replace("TallaNex", "").TrimEnd('_');
                 ProjectPrefixTB.Enabled = false;
             }
             UpdateTargetSchema();
