@@ -65,7 +65,7 @@ namespace TallaNex
                     break;
                 case ListChangedType.ItemDeleted:
                     if (!_isRemoving && !_isSyncing)
-                        this.RemoveAt(e.NewIndex);
+                        base.RemoveItem(e.NewIndex);
                     break;
                 case ListChangedType.Reset:
                     // A reset from the base list rebuilds every host from scratch.

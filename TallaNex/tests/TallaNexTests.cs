@@ -152,6 +152,7 @@ namespace TallaNex.Tests
             stores.Add(new SQLDumpster("Server=db1", "") { StoreName = "Copy" });       // "New Dumpster" copying a store
             hosts.RemoveAt(2);                                                            // the delete column
             var moved = hosts[2]; hosts.RemoveAt(2); hosts.Insert(0, moved);              // a drag to the top
+            stores.Insert(1, new SQLDumpster("Server=db3", "") { StoreName = "Gone" }); stores.RemoveAt(1); // a store taken out of the list itself
             string kept = "Copy|Server=db1||300,Main|Server=db1;Database=Models|dss|60,Backup|Server=db2|dbo|300";
             Assert.Equal(kept, Stores());
 
@@ -161,6 +162,13 @@ namespace TallaNex.Tests
             Assert.Equal(kept, Stores());
             stores.LoadFile(file, merge: true);
             Assert.Equal(kept + "," + kept, Stores());
+        }
+
+        [Fact]
+        public void UpgradeTargetsTheSchemaOfAStoreWhoseNameHasUnderscores()
+        {
+            using (var form = new DeploymentUF(new SQLDumpster("Server=db1", "A_B_TallaNex"), new Version(1, 0)))
+                Assert.Equal("A_B_TallaNex", form.Controls.Find("NameLbl", true).Single().Text);
         }
 
         [Fact]
